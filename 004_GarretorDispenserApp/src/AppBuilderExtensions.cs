@@ -1,0 +1,12 @@
+using Microsoft.Extensions.Configuration;
+
+namespace Garretor.DispenserApp
+{
+    public static class AppBuilderExtensions
+    {
+        public static IConfiguration GetConfiguration(this IAppBuilder builder)
+        {
+            return (builder as DefaultAppBuilder).Configuration;
+        }
+    }
+}

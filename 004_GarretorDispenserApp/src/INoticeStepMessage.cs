@@ -1,0 +1,7 @@
+namespace Garretor.DispenserApp
+{
+    public interface INoticeStepMessage
+    {
+        void OnStepMessage(string message);
+    }
+}
