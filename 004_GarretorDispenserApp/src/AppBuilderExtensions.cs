@@ -2,7 +2,7 @@ using Microsoft.Extensions.Configuration;
 
 namespace Garretor.DispenserApp
 {
-    public static class AppBuilderExtensions
+    public static partial class AppBuilderExtensions
     {
         public static IConfiguration GetConfiguration(this IAppBuilder builder)
         {

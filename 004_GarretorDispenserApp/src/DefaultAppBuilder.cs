@@ -21,9 +21,14 @@ namespace Garretor.DispenserApp
 
         public void Config(string[] args)
         {
+            Config(args, Directory.GetCurrentDirectory());
+        }
+
+        public void Config(string[] args, string path)
+        {
             try
             {
-                ConfigBase(args);
+                ConfigBase(args, path);
                 ConfigEnvironment(args);
             }
             catch (Exception e)
@@ -38,22 +43,22 @@ namespace Garretor.DispenserApp
             await Task.Run(() => Config(args)).ConfigureAwait(false);
         }
 
-        private void ConfigBase(string[] args)
+        private void ConfigBase(string[] args, string path)
         {
             OnStepMessage("开始基础配置");
 
-            if (!File.Exists("appsettings.json"))
+            if (!File.Exists(Path.Combine(path, "appsettings.json")))
             {
                 throw new Exception("缺少appsettings.json文件,初始化失败");
             }
 
-            if (!File.Exists("NLog.config"))
+            if (!File.Exists(Path.Combine(path, "NLog.config")))
             {
                 throw new Exception("缺少NLog.config文件,初始化失败");
             }
 
             Configuration = new ConfigurationBuilder()
-                .SetBasePath(Directory.GetCurrentDirectory())
+                .SetBasePath(path)
                 .AddJsonFile("appsettings.json", true, true)
                 .Build();
 

@@ -1,0 +1,24 @@
+#!/usr/bin/env bash
+# Builds every part that compiles and runs all tests under Mono (see README).
+set -uo pipefail
+cd "$(dirname "$0")"
+export MONO_IOMAP=all
+projects=(
+  tests/DataBuses.Tests/DataBuses.Tests.csproj
+)
+for p in "${projects[@]}"; do
+  dotnet build "$p" -nologo -clp:ErrorsOnly || exit 1
+done
+packages=$(dotnet nuget locals global-packages -l | sed 's/^global-packages: //')
+runner="$packages/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe"
+passed=0; failed=0
+for dll in tests/*/bin/Debug/net48/*.Tests.dll; do
+  out=$(xvfb-run -a mono "$runner" "$dll" 2>&1); echo "$out"
+  line=$(echo "$out" | grep -E 'Total: [0-9]+' | tail -1)
+  total=$(echo "$line" | sed -E 's/.*Total: ([0-9]+).*/\1/')
+  bad=$(echo "$line" | sed -E 's/.*Errors: ([0-9]+), Failed: ([0-9]+).*/\1+\2/')
+  if [ -z "$line" ]; then failed=$((failed+1)); continue; fi
+  bad=$((bad)); failed=$((failed+bad)); passed=$((passed+total-bad))
+done
+echo "$passed passed, $failed failed"
+[ "$failed" -eq 0 ] && [ "$passed" -gt 0 ]
