@@ -4,7 +4,9 @@ set -uo pipefail
 cd "$(dirname "$0")"
 export MONO_IOMAP=all
 projects=(
+  001_ResourceService/src/ResourceService.vbproj
   tests/DataBuses.Tests/DataBuses.Tests.csproj
+  tests/ResourceService.Tests/ResourceService.Tests.vbproj
 )
 for p in "${projects[@]}"; do
   dotnet build "$p" -nologo -clp:ErrorsOnly || exit 1

@@ -213,7 +213,7 @@ Public Class Language
             ApplyResouce(item2, res)
         Next
     End Sub
-    Friend Shared Sub ApplyResouce(ContextMenuStrip As ContextMenuStrip, res As ComponentResourceManager)
+    Public Shared Sub ApplyResouce(ContextMenuStrip As ContextMenuStrip, res As ComponentResourceManager)
         If ContextMenuStrip.Items.Count <= 0 Then Return
         For Each item As ToolStripItem In ContextMenuStrip.Items
             ApplyResouce(item, res)

@@ -96,12 +96,14 @@ Public Class SaveBase
     Public Const Language_No As Integer = User + 88
     Public Const CloseProgram_No As Integer = Language_No + 1
     Public Const State_No As Integer = CloseProgram_No + 2
+    ''' <summary>Production counts kept by AddOutCom: OK as Int32 at OutCom_No, NG at OutCom_No + 4.</summary>
+    Public Const OutCom_No As Integer = State_No + 2
 
     ''' <summary>
     ''' Total size of the shared block and the data file; a new region must go before this so
     ''' SaveNum grows with it.
     ''' </summary>
-    Public Const SaveNum As Integer = State_No + 2
+    Public Const SaveNum As Integer = OutCom_No + 8
 
     Public Sub New()
         ' The master requires Succeed from Open and a client requires any other result; a mismatch
@@ -109,7 +111,7 @@ Public Class SaveBase
         Dim Result As ReturnType = Open("PLC", SaveNum)
         If PLC.Master Then
             If Result = ReturnType.Succeed Then
-                myFile = New IO.FileStream(Application.StartupPath & "\Data.kts", IO.FileMode.OpenOrCreate, IO.FileAccess.ReadWrite)
+                myFile = New IO.FileStream(IO.Path.Combine(Application.StartupPath, "Data.kts"), IO.FileMode.OpenOrCreate, IO.FileAccess.ReadWrite)
                 ' The file is forced to exactly SaveNum bytes, truncated or extended, before all
                 ' of it is loaded into the block at address 0.
                 If myFile.Length <> SaveNum Then myFile.SetLength(SaveNum)  '改变文件的大小
@@ -137,8 +139,7 @@ Public Class SaveBase
     End Enum
 
     ''' <summary>
-    ''' 16 flags per address: No 0–15 use State_No, 16–31 State_No + 1; State_No + 2 is SaveNum, the
-    ''' end of the block.
+    ''' 16 flags per address: No 0–15 use State_No, 16–31 State_No + 1; State_No + 2 is OutCom_No.
     ''' </summary>
     Default Public Property State(ByVal No As Integer) As Boolean
         Get
@@ -148,6 +149,27 @@ Public Class SaveBase
             Write(State_No + No \ 16, CByte(No Mod 16), value)
         End Set
     End Property
+
+    ''' <summary>The flags of State under the name GALVANO uses: SaveBase.Item(ProgramNum).</summary>
+    Public Property Item(ByVal No As Integer) As Boolean
+        Get
+            Return State(No)
+        End Get
+        Set(ByVal value As Boolean)
+            State(No) = value
+        End Set
+    End Property
+
+    ''' <summary>Adds finished parts to the counts at OutCom_No: OK ones when IsOK, else NG ones; flags ProduceLogUpdata.</summary>
+    Public Sub AddOutCom(IsOK As Boolean, OK As Integer, NG As Integer)
+        Mu.WaitOne()
+        Try
+            If IsOK Then Write(OutCom_No, ReadInt32(OutCom_No) + OK) Else Write(OutCom_No + 4, ReadInt32(OutCom_No + 4) + NG)
+        Finally
+            Mu.ReleaseMutex()
+        End Try
+        ProduceLogUpdata = True
+    End Sub
 
     Public Property ProduceLogUpdata As Boolean
         Get
@@ -214,6 +236,13 @@ Public Class SaveBase
             Marshal.Copy(New IntPtr(SharePoint.ToInt64 + 4), by, 0, by.Length)
             bw.BaseStream.Position = 0
             bw.Write(by, 0, SaveNum)
+            bw.Flush()
         End If
+    End Sub
+
+    ''' <summary>Closes Data.kts (master only) and then the shared memory.</summary>
+    Public Overrides Sub Close()
+        bw?.Dispose()
+        MyBase.Close()
     End Sub
 End Class

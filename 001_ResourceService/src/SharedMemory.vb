@@ -12,6 +12,7 @@ Public Class SharedMemory
     ''' </summary>
     Enum ReturnType As Integer
         Master    '共有メモリの作成側
+        Succeed = Master  '共有メモリの作成側
         Subsidiary  '書き込み、読み込み(初期化済み）
         Fail
     End Enum
@@ -38,9 +39,11 @@ Public Class SharedMemory
     Friend SharePoint As IntPtr
     Private FileHandle_x86 As Integer
     Private FileHandle_x64 As Long
-    Friend Mu As System.Threading.Mutex
+    Friend Mu As ShmLock
+    Private MapFile As IO.FileStream, Map As IO.MemoryMappedFiles.MemoryMappedFile, View As IO.MemoryMappedFiles.MemoryMappedViewAccessor, MasterFd As Integer = -1
 
     Public Function Open(MemoryName As String, DataLength As Integer) As SharedMemory.ReturnType
+        If Environment.OSVersion.Platform = PlatformID.Unix Then Return OpenFile(MemoryName, DataLength)
 
         ' Handle width follows the process bitness. In a 64-bit process, IntPtr.ToInt32 throws
         ' OverflowException for addresses beyond the Int32 range, which is why every accessor also
@@ -70,18 +73,56 @@ Public Class SharedMemory
         ' Master or Subsidiary depends on whether the mutex named MemoryName & "_Mu" already
         ' exists, not on the mapping call. The process that creates the mutex is reported as
         ' Master.
-        If System.Threading.Mutex.TryOpenExisting(MemoryName & "_Mu", Mu) Then
+        Dim Mx As System.Threading.Mutex = Nothing
+        If System.Threading.Mutex.TryOpenExisting(MemoryName & "_Mu", Mx) Then
             ReturnValue = ReturnType.Subsidiary
         Else
-            Mu = New System.Threading.Mutex(False, MemoryName & "_Mu")
+            Mx = New System.Threading.Mutex(False, MemoryName & "_Mu")
             ReturnValue = ReturnType.Master
         End If
+        Mu = New ShmLock(Mx)
 
         Return ReturnValue
 
     End Function
 
-    Public Sub Close()
+    ''' <summary>
+    ''' Open off Windows, where named mappings and named mutexes do not reach other processes: every
+    ''' process maps the same file, MemoryName.shm in the folder named by the environment variable
+    ''' PLC_SHM_DIR (default /dev/shm), so two stations on one machine each set their own folder. The
+    ''' master is the process holding an exclusive flock on that file; the kernel drops it when the
+    ''' process ends.
+    ''' </summary>
+    Private Function OpenFile(MemoryName As String, DataLength As Integer) As ReturnType
+        Dim Dir As String = Environment.GetEnvironmentVariable("PLC_SHM_DIR")
+        If String.IsNullOrEmpty(Dir) Then Dir = If(IO.Directory.Exists("/dev/shm"), "/dev/shm", IO.Path.GetTempPath())
+        IO.Directory.CreateDirectory(Dir)
+        Dim FileName As String = IO.Path.Combine(Dir, MemoryName & ".shm")
+        MapFile = New IO.FileStream(FileName, IO.FileMode.OpenOrCreate, IO.FileAccess.ReadWrite, IO.FileShare.ReadWrite)
+        If MapFile.Length < DataLength + 4 Then MapFile.SetLength(DataLength + 4)
+        Map = IO.MemoryMappedFiles.MemoryMappedFile.CreateFromFile(MapFile, Nothing, DataLength + 4, IO.MemoryMappedFiles.MemoryMappedFileAccess.ReadWrite, Nothing, IO.HandleInheritability.None, True)
+        View = Map.CreateViewAccessor(0, DataLength + 4)
+        SharePoint = New IntPtr(View.SafeMemoryMappedViewHandle.DangerousGetHandle().ToInt64 + View.PointerOffset)
+        Mu = New ShmLock(FileName & ".lock")
+        MasterFd = ShmLock.SysOpen(FileName, ShmLock.O_RDWR, 0)
+        If ShmLock.Flock(MasterFd, ShmLock.LOCK_EX Or ShmLock.LOCK_NB) = 0 Then Return ReturnType.Master
+        ShmLock.SysClose(MasterFd)
+        MasterFd = -1
+        Return ReturnType.Subsidiary
+    End Function
+
+    Public Overridable Sub Close()
+        If View IsNot Nothing Then
+            ' Unmapped while Mu is held, so no other thread of this process is inside an accessor;
+            ' once Mu is disposed, they throw ObjectDisposedException as with a disposed Mutex.
+            Mu.WaitOne()
+            View.Dispose() : Map.Dispose() : MapFile.Dispose()
+            View = Nothing
+            If MasterFd >= 0 Then ShmLock.SysClose(MasterFd)
+            MasterFd = -1
+            Mu.Dispose()
+            Return
+        End If
         ' After Close, Mu is disposed and SharePoint still holds the old address, so no accessor
         ' may be used.
         UnmapViewOfFile(SharePoint)
@@ -761,4 +802,73 @@ Public Class SharedMemory
         End Try
     End Function
 
+End Class
+
+''' <summary>
+''' SharedMemory.Mu: a named Mutex on Windows; off Windows an in-process lock plus a flock on a file
+''' beside the mapping, so WaitOne/ReleaseMutex lock across processes. It nests like a Mutex.
+''' </summary>
+Friend Class ShmLock
+    Implements IDisposable
+    Friend Const O_RDWR As Integer = 2, O_CREAT As Integer = &H40, LOCK_EX As Integer = 2, LOCK_NB As Integer = 4, LOCK_UN As Integer = 8, EINTR As Integer = 4
+    <DllImport("libc", EntryPoint:="open")> Friend Shared Function SysOpen(path As String, flags As Integer, mode As Integer) As Integer
+    End Function
+    <DllImport("libc", EntryPoint:="close")> Friend Shared Function SysClose(fd As Integer) As Integer
+    End Function
+    <DllImport("libc", EntryPoint:="flock", SetLastError:=True)> Friend Shared Function Flock(fd As Integer, operation As Integer) As Integer
+    End Function
+    Private ReadOnly Mx As System.Threading.Mutex
+    Private Fd As Integer = -1
+    Private Depth As Integer
+    Private Closed As Boolean
+
+    Sub New(Mx As System.Threading.Mutex)
+        Me.Mx = Mx
+    End Sub
+
+    Sub New(LockFile As String)
+        Fd = SysOpen(LockFile, O_RDWR Or O_CREAT, &H1B6)
+    End Sub
+
+    Public Function WaitOne() As Boolean
+        If Mx IsNot Nothing Then Return Mx.WaitOne()
+        System.Threading.Monitor.Enter(Me)
+        If Closed Then
+            System.Threading.Monitor.Exit(Me)
+            Throw New ObjectDisposedException("Mu")
+        End If
+        Depth += 1
+        ' A signal (Mono's GC stops threads with one) ends a waiting flock with EINTR: wait again.
+        If Depth = 1 Then
+            While Flock(Fd, LOCK_EX) <> 0 AndAlso Marshal.GetLastWin32Error() = EINTR
+            End While
+        End If
+        Return True
+    End Function
+
+    Public Sub ReleaseMutex()
+        If Mx IsNot Nothing Then
+            Mx.ReleaseMutex()
+        ElseIf Closed OrElse Not System.Threading.Monitor.IsEntered(Me) Then
+            Throw New ObjectDisposedException("Mu")
+        Else
+            Depth -= 1
+            If Depth = 0 Then Flock(Fd, LOCK_UN)
+            System.Threading.Monitor.Exit(Me)
+        End If
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        If Mx IsNot Nothing Then
+            Mx.Dispose()
+            Return
+        End If
+        System.Threading.Monitor.Enter(Me)
+        If Not Closed Then SysClose(Fd)
+        Closed = True
+        Depth = 0
+        While System.Threading.Monitor.IsEntered(Me)
+            System.Threading.Monitor.Exit(Me)
+        End While
+    End Sub
 End Class
