@@ -7,6 +7,7 @@ projects=(
   001_ResourceService/src/ResourceService.vbproj
   tests/DataBuses.Tests/DataBuses.Tests.csproj
   tests/ResourceService.Tests/ResourceService.Tests.vbproj
+  002_GALVANO/src/App.vbproj
 )
 for p in "${projects[@]}"; do
   dotnet build "$p" -nologo -clp:ErrorsOnly || exit 1

@@ -2,7 +2,7 @@ Namespace GALVANO
 Partial Public Class BKForm
     Inherits GALVANO.PLCForm
 
-    Private Sub BKForm_Load(sender As Object, e As EventArgs)
+    Private Sub BKForm_Load(sender As Object, e As EventArgs) Handles Me.Load
 
         Dim lang As Language.LanguageEnum = Language.SysLanguage
 

@@ -23,7 +23,7 @@ Partial Public Class DisControl
     ''' types listed in EditStr. Each type has two menu items, and both are made visible together.
     ''' This loop only ever sets Visible to True.
     ''' </summary>
-    Private Sub ContextMenuStrip1_Opened(sender As Object, e As EventArgs)
+    Private Sub ContextMenuStrip1_Opened(sender As Object, e As EventArgs) Handles ContextMenuStrip1.Opened
         Dim resource As ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(Me.GetType())
         Language.ApplyResouce(Me.ContextMenuStrip1, resource)
         For ii As Integer = 0 To EditStr.Count - 1
@@ -147,15 +147,15 @@ Partial Public Class DisControl
             RoiMove = False
         End If
     End Sub
-    Private Sub 放大_Click(sender As Object, e As EventArgs)
+    Private Sub 放大_Click(sender As Object, e As EventArgs) Handles 放大.Click
         ' Animates over 200 ms to the position returned by LineExtend1 with 10. Look and up
         ' directions are kept. 缩小 passes -10 instead.
         HelixToolkit.Wpf.CameraHelper.AnimateTo(Me.View3D1.Viewport3D.Camera, LineExtend1(Me.View3D1.Viewport3D.Camera.Position, Me.View3D1.Viewport3D.Camera.LookDirection, 10), Me.View3D1.Viewport3D.Camera.LookDirection, Me.View3D1.Viewport3D.Camera.UpDirection, 200)
     End Sub
-    Private Sub 缩小_Click(sender As Object, e As EventArgs)
+    Private Sub 缩小_Click(sender As Object, e As EventArgs) Handles 缩小.Click
         HelixToolkit.Wpf.CameraHelper.AnimateTo(Me.View3D1.Viewport3D.Camera, LineExtend1(Me.View3D1.Viewport3D.Camera.Position, Me.View3D1.Viewport3D.Camera.LookDirection, -10), Me.View3D1.Viewport3D.Camera.LookDirection, Me.View3D1.Viewport3D.Camera.UpDirection, 200)
     End Sub
-    Private Sub 自适应_Click(sender As Object, e As EventArgs)
+    Private Sub 自适应_Click(sender As Object, e As EventArgs) Handles 自适应.Click
         ' Fits all shown content into the viewport, animating over 400 ms.
         Me.View3D1.Viewport3D.ZoomExtents(400)
     End Sub

@@ -10,7 +10,7 @@ Partial Public Class DisControl
     ''' <summary>
     ''' 窗体加载
     ''' </summary>
-    Private Sub DJForm_Load(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub DJForm_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' This stops here inside the Windows Forms designer, so none of the machine, PLC or vision
         ' objects below are touched while the layout is edited.
         If Me.DesignMode Then Exit Sub

@@ -14,7 +14,7 @@ Namespace GALVANO
 Partial Public Class DisControl
     Inherits UserControl
 
-    Private Sub Timer1_Tick(sender As Object, e As EventArgs)
+    Private Sub Timer1_Tick(sender As Object, e As EventArgs) Handles Timer1.Tick
         ' isp gates all editing by user level, and BandT is manual mode for this program number.
         ' Most editing tools below need both.
         Dim isp As Boolean = cB_GetUser() >= UserDJ

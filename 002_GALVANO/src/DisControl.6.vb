@@ -166,7 +166,7 @@ Partial Public Class DisControl
                 ' One parsed step per grid row, taken from the text in column 1.
                 ReDim StrArray(DotTableDataGridView.Rows.Count - 1)
                 For i As Integer = 0 To DotTableDataGridView.Rows.Count - 1
-                    StrArray(i) = DJ_SetStr(DotTableDataGridView.Rows(i).Cells(1).Value, Dis)
+                    StrArray(i) = Dispensing.DJ_SetStr(DotTableDataGridView.Rows(i).Cells(1).Value, Dis)
                 Next
 
 

@@ -32,7 +32,7 @@ Partial Class DisControl
         Me.Panel2 = New System.Windows.Forms.Panel()
         Me.ElementHost1 = New System.Windows.Forms.Integration.ElementHost()
         Me.View3D1 = New Vision.View3D()
-        Me.C_NdividualImage1 = New ZalbetoAvision.C_NdividualImage()
+        Me.C_NdividualImage1 = New QuintinAvision.C_NdividualImage()
         Me.TableLayoutPanel3 = New System.Windows.Forms.TableLayoutPanel()
         Me.DotTableDataGridView = New System.Windows.Forms.DataGridView()
         Me.Num = New System.Windows.Forms.DataGridViewTextBoxColumn()
@@ -323,10 +323,10 @@ Partial Class DisControl
         'C_NdividualImage1
         '
         Me.C_NdividualImage1.BackColor = System.Drawing.Color.Black
-        Me.C_NdividualImage1.ControlVision = ZalbetoAvision.IsVision.No
+        Me.C_NdividualImage1.ControlVision = QuintinAvision.IsVision.No
         Me.C_NdividualImage1.DefaultText = 1
         resources.ApplyResources(Me.C_NdividualImage1, "C_NdividualImage1")
-        Me.C_NdividualImage1.IsApply = ZalbetoAvision.Apply.No
+        Me.C_NdividualImage1.IsApply = QuintinAvision.Apply.No
         Me.C_NdividualImage1.Name = "C_NdividualImage1"
         Me.C_NdividualImage1.TextStr = 1
         '

@@ -85,7 +85,7 @@ Partial Public Class DisControl
     ''' A WPF Visual3D can have only one parent at a time, so this model must be removed from one
     ''' viewport before it is added to another, or WPF throws.
     ''' </summary>
-    Private PanleModel As ModelVisual3D
+    Private PanleModel As New ModelVisual3D
 
     ''' <summary>
     ''' The same single-parent rule applies: remove the needle model from its current viewport
@@ -213,20 +213,20 @@ Partial Public Class DisControl
     ''' </summary>
     Private _Busy As Boolean
 
-    Private ReadOnly DJ_Array As List(Of Dispensing.DJ_Array)
+    Private ReadOnly DJ_Array As New List(Of Dispensing.DJ_Array)
 
-    Private ReadOnly DJ_ArrayEnd As List(Of Dispensing.DJ_ArrayEnd)
+    Private ReadOnly DJ_ArrayEnd As New List(Of Dispensing.DJ_ArrayEnd)
 
-    Private ReadOnly DJ_SubList As List(Of Dispensing.DJ_Sub)
+    Private ReadOnly DJ_SubList As New List(Of Dispensing.DJ_Sub)
 
     ''' <summary>
     ''' Each list is fixed to one contour type by its declaration, so each kind of contour is kept
     ''' in its own list, and code looking in one list does not see the others.
     ''' </summary>
-    Private ReadOnly PointList As List(Of PointContour3D)
-    Private ReadOnly LineList As List(Of LineContour3D)
-    Private ReadOnly PolylineList As List(Of PolylineContour3D)
-    Private ReadOnly CurveList As List(Of CurveContour3D)
+    Private ReadOnly PointList As New List(Of PointContour3D)
+    Private ReadOnly LineList As New List(Of LineContour3D)
+    Private ReadOnly PolylineList As New List(Of PolylineContour3D)
+    Private ReadOnly CurveList As New List(Of CurveContour3D)
 
 End Class
 End Namespace

@@ -12,7 +12,6 @@ Partial Public Class Dispensing
 #End Region
 
 
-    Public Property Mode As TableMode
 
 
     ''' <summary>

@@ -59,7 +59,7 @@ Partial Public Class Dispensing
                             ' vIn is always True, so this Select works as a type switch. The first
                             ' matching case runs, and valves of any other type are skipped.
                             Select Case True
-                                Case vIn = (TypeOf Dis.Valve(i2) Is Garretor.Motion.MotionControlWMXAp.MotionControl.Wmx_Y)
+                                Case vIn = (TypeOf Dis.Valve(i2) Is Wmx_Y)
                                     Select Case Dis.Mode
                                         ' In these four modes the on/off pair is collected in
                                         ' OutList. In every other mode it is set at once through
@@ -70,36 +70,36 @@ Partial Public Class Dispensing
                                             ' These use the unshifted extensions while the move
                                             ' ends were shifted, so Shift changes where the output
                                             ' switches relative to the programmed start and end.
-                                            Dis.OutList.Add(New OutType(CType(Dis.Valve(i2), Garretor.Motion.MotionControlWMXAp.MotionControl.Wmx_Y), 1, Extend_F, PathIntplOutputType.CompletedDist))
-                                            Dis.OutList.Add(New OutType(CType(Dis.Valve(i2), Garretor.Motion.MotionControlWMXAp.MotionControl.Wmx_Y), 0, Extend_R, PathIntplOutputType.RemainingDist))
+                                            Dis.OutList.Add(New OutType(CType(Dis.Valve(i2), Wmx_Y), 1, Extend_F, PathIntplOutputType.CompletedDist))
+                                            Dis.OutList.Add(New OutType(CType(Dis.Valve(i2), Wmx_Y), 0, Extend_R, PathIntplOutputType.RemainingDist))
                                         Case Else
-                                            Dis.Curve_Set_Cur_Trig_Output(PathIntplOutputType.CompletedDist, Extend_F, CType(Dis.Valve(i2), Garretor.Motion.MotionControlWMXAp.MotionControl.Wmx_Y), 1, False)
-                                            Dis.Curve_Set_Cur_Trig_Output(PathIntplOutputType.RemainingDist, Extend_R, CType(Dis.Valve(i2), Garretor.Motion.MotionControlWMXAp.MotionControl.Wmx_Y), 0, False)
+                                            Dis.Curve_Set_Cur_Trig_Output(PathIntplOutputType.CompletedDist, Extend_F, CType(Dis.Valve(i2), Wmx_Y), 1, False)
+                                            Dis.Curve_Set_Cur_Trig_Output(PathIntplOutputType.RemainingDist, Extend_R, CType(Dis.Valve(i2), Wmx_Y), 0, False)
                                     End Select
-                                Case vIn = (TypeOf Dis.Valve(i2) Is Garretor.Motion.MotionControlWMXAp.MotionControl.DistanceValve)
+                                Case vIn = (TypeOf Dis.Valve(i2) Is DistanceValve)
                                     ' Distance valves get the unextended StartPos to EndPos length
                                     ' and the dispensing velocity, not the trigger distances.
                                     d = GetDistance(StartPos, EndPos)
-                                    Dis.DistanceValveExecute(CType(Dis.Valve(i2), Garretor.Motion.MotionControlWMXAp.MotionControl.DistanceValve), Me.Value, Dis.DJINIT.Vel / 100 * Me.Speed, d)
+                                    Dis.DistanceValveExecute(CType(Dis.Valve(i2), DistanceValve), Me.Value, Dis.DJINIT.Vel / 100 * Me.Speed, d)
                             End Select
                         Next
                     Else
                         Dim vIn As Boolean = True
                         Select Case True
                             ' Same dispatch as the loop above, applied only to valve ActuateNum.
-                            Case vIn = (TypeOf Dis.Valve(ActuateNum) Is Garretor.Motion.MotionControlWMXAp.MotionControl.Wmx_Y)
+                            Case vIn = (TypeOf Dis.Valve(ActuateNum) Is Wmx_Y)
                                 Select Case Dis.Mode
                                     Case CType(2, TableMode), CType(3, TableMode), CType(5, TableMode), CType(6, TableMode)
-                                        Dis.OutList.Add(New OutType(CType(Dis.Valve(ActuateNum), Garretor.Motion.MotionControlWMXAp.MotionControl.Wmx_Y), 1, Extend_F, PathIntplOutputType.CompletedDist))
-                                        Dis.OutList.Add(New OutType(CType(Dis.Valve(ActuateNum), Garretor.Motion.MotionControlWMXAp.MotionControl.Wmx_Y), 0, Extend_R, PathIntplOutputType.RemainingDist))
+                                        Dis.OutList.Add(New OutType(CType(Dis.Valve(ActuateNum), Wmx_Y), 1, Extend_F, PathIntplOutputType.CompletedDist))
+                                        Dis.OutList.Add(New OutType(CType(Dis.Valve(ActuateNum), Wmx_Y), 0, Extend_R, PathIntplOutputType.RemainingDist))
                                     Case Else
-                                        Dis.Curve_Set_Cur_Trig_Output(PathIntplOutputType.CompletedDist, Extend_F, CType(Dis.Valve(ActuateNum), Garretor.Motion.MotionControlWMXAp.MotionControl.Wmx_Y), 1, False)
-                                        Dis.Curve_Set_Cur_Trig_Output(PathIntplOutputType.RemainingDist, Extend_R, CType(Dis.Valve(ActuateNum), Garretor.Motion.MotionControlWMXAp.MotionControl.Wmx_Y), 0, False)
+                                        Dis.Curve_Set_Cur_Trig_Output(PathIntplOutputType.CompletedDist, Extend_F, CType(Dis.Valve(ActuateNum), Wmx_Y), 1, False)
+                                        Dis.Curve_Set_Cur_Trig_Output(PathIntplOutputType.RemainingDist, Extend_R, CType(Dis.Valve(ActuateNum), Wmx_Y), 0, False)
                                 End Select
 
-                            Case vIn = (TypeOf Dis.Valve(ActuateNum) Is Garretor.Motion.MotionControlWMXAp.MotionControl.DistanceValve)
+                            Case vIn = (TypeOf Dis.Valve(ActuateNum) Is DistanceValve)
                                 d = GetDistance(StartPos, EndPos)
-                                Dis.DistanceValveExecute(CType(Dis.Valve(ActuateNum), Garretor.Motion.MotionControlWMXAp.MotionControl.DistanceValve), Me.Value, Dis.DJINIT.Vel / 100 * Me.Speed, d)
+                                Dis.DistanceValveExecute(CType(Dis.Valve(ActuateNum), DistanceValve), Me.Value, Dis.DJINIT.Vel / 100 * Me.Speed, d)
                         End Select
 
                     End If

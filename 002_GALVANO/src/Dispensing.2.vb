@@ -26,12 +26,6 @@ Partial Public Class Dispensing
 
 #End Region
 
-    Public Property Go_X As New Generic.List(Of Double)
-    Public Property Go_Y As New Generic.List(Of Double)
-    Public Property Go_Z As New Generic.List(Of Double)
-    Public Property Go_A As New Generic.List(Of Double)
-    Public Property Go_B As New Generic.List(Of Double)
-    Public Property Go_C As New Generic.List(Of Double)
 
     Public Name As String = ""
     Public Obj_UpdateEN As Boolean = True

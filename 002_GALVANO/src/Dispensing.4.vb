@@ -9,7 +9,7 @@ Partial Public Class Dispensing
     Public Shared Function DJ_SetStr(ByVal Str As String, ByRef Dis As Dispensing) As Object
         ' The first field of the split line is the step's key. The remaining fields are not read
         ' here, because each step parses the whole line itself.
-        Dim StrArray As String() = Split(Str, Kexian)
+        Dim StrArray As String() = Str.Split(Kexian)
         If StrArray.Length = 0 Then
 
             Return Nothing

@@ -5,80 +5,80 @@ Imports Garretor.ZalbetoVision
 Namespace GALVANO
 Partial Public Class Dispensing
     ''' <summary>
-    ''' Only the text before the first tab is matched, exactly and case-sensitively. Any unknown
+    ''' Only the text before the first space, tab or ; is matched (a step name or FileKey), exactly and case-sensitively. Any unknown
     ''' word gives 无.
     ''' </summary>
     Public Shared Function DJ_GetType(ByVal Str As String) As DJ_Type
-        Dim Ss As String() = Split(Str, vbTab)
+        Dim Ss As String() = If(Str, "").Split(Kexian)
         If Ss.Length > 0 Then
             Select Case Ss(0)
-                Case "初始化"
+                Case "初始化", DJ_Init.FileKey
                     Return DJ_Type.初始化
-                Case "移动选择"
+                Case "移动选择", DJ_SetMoveSelect.FileKey
                     Return DJ_Type.移动选择
-                Case "移动"
+                Case "移动", DJ_Move.FileKey
                     Return DJ_Type.移动
-                Case "起始点"
+                Case "起始点", DJ_Start.FileKey
                     Return DJ_Type.起始点
-                Case "结束点"
+                Case "结束点", DJ_End.FileKey
                     Return DJ_Type.结束点
-                Case "直线"
+                Case "直线", DJ_Line.FileKey
                     Return DJ_Type.直线
-                Case "多段线"
+                Case "多段线", DJ_Lines.FileKey
                     Return DJ_Type.多段线
-                Case "组合直线"
+                Case "组合直线", DJ_GroupLine.FileKey
                     Return DJ_Type.组合直线
-                Case "点涂"
+                Case "点涂", DJ_Dot.FileKey
                     Return DJ_Type.点涂
-                Case "延时"
+                Case "延时", DJ_Delay.FileKey
                     Return DJ_Type.延时
-                Case "驱动"
+                Case "驱动", DJ_Actuate.FileKey
                     Return DJ_Type.驱动
-                Case "输出"
+                Case "输出", DJ_Out.FileKey
                     Return DJ_Type.输出
-                Case "输入等待"
+                Case "输入等待", DJ_In.FileKey
                     Return DJ_Type.输入等待
-                Case "轴状态等待"
+                Case "轴状态等待", DJ_AxisWait.FileKey
                     Return DJ_Type.轴状态等待
-                Case "三点圆弧"
+                Case "三点圆弧", DJ_Arc_Pass.FileKey
                     Return DJ_Type.三点圆弧
-                Case "圆心圆弧"
+                Case "圆心圆弧", DJ_Arc_Cen.FileKey
                     Return DJ_Type.圆心圆弧
-                Case "曲线"
+                Case "曲线", DJ_Curve.FileKey
                     Return DJ_Type.曲线
-                Case "轴运行"
+                Case "轴运行", DJ_AxisRun.FileKey
                     Return DJ_Type.轴运行
-                Case "轴停止"
+                Case "轴停止", DJ_AxisStop.FileKey
                     Return DJ_Type.轴停止
-                Case "定位拍照"
+                Case "定位拍照", DJ_Vision.FileKey
                     Return DJ_Type.定位拍照
-                Case "定位计算"
+                Case "定位计算", DJ_Calculate.FileKey
                     Return DJ_Type.定位计算
-                Case "视觉检测"
+                Case "视觉检测", DJ_AOI.FileKey
                     Return DJ_Type.视觉检测
-                Case "测高"
+                Case "测高", DJ_Altimetry.FileKey
                     Return DJ_Type.测高
-                Case "动作"
+                Case "动作", DJ_Action.FileKey
                     Return DJ_Type.动作
-                Case "阵列"
+                Case "阵列", DJ_Array.FileKey
                     Return DJ_Type.阵列
-                Case "阵列结束"
+                Case "阵列结束", DJ_ArrayEnd.FileKey
                     Return DJ_Type.阵列结束
-                Case "跳转"
+                Case "跳转", DJ_Goto.FileKey
                     Return DJ_Type.跳转
-                Case "暂停"
+                Case "暂停", DJ_Pause.FileKey
                     Return DJ_Type.暂停
-                Case "计数"
+                Case "计数", DJ_Counter.FileKey
                     Return DJ_Type.计数
-                Case "判断"
+                Case "判断", DJ_Judge.FileKey
                     Return DJ_Type.判断
-                Case "子程序"
+                Case "子程序", DJ_Sub.FileKey
                     Return DJ_Type.子程序
-                Case "子程序结束"
+                Case "子程序结束", DJ_SubEnd.FileKey
                     Return DJ_Type.子程序结束
-                Case "调用子程序"
+                Case "调用子程序", DJ_CallSub.FileKey
                     Return DJ_Type.调用子程序
-                Case "程序结束"
+                Case "程序结束", DJ_ProEnd.FileKey
                     Return DJ_Type.程序结束
                 Case Else
                     Return DJ_Type.无

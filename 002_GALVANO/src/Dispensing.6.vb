@@ -517,17 +517,17 @@ Partial Public Class Dispensing
                                 End Select
                             Case TypeOf Temp_Obj Is DJ_AxisRun
                                 AxisRun = CType(Temp_Obj, DJ_AxisRun)
-                                If Not AxisExt(AxisWait.Num).All(False) Then
+                                If Not AxisExt(AxisRun.Num).All(False) Then
                                     If Not AxisRun.iBusy Then
                                         ' PMove is tried on each pass until it returns True. After
                                         ' that, iBusy keeps it from being issued again. WaitStop
                                         ' decides whether the step also waits for All(False) to
                                         ' drop.
-                                        AxisRun.iBusy = Wmx_Controler.PMove(AxisExt.Item(AxisWait.Num), AxisRun.Speed, AxisRun.Distance, AxisExt.Item(AxisWait.Num).Acc, CType(AxisRun.Mode, Module1.Posi_Mode))
+                                        AxisRun.iBusy = Wmx_Controler.PMove(AxisExt.Item(AxisRun.Num), AxisRun.Speed, AxisRun.Distance, AxisExt.Item(AxisRun.Num).Acc, CType(AxisRun.Mode, Module1.Posi_Mode))
                                     End If
                                 End If
                                 Select Case True
-                                    Case AxisRun.iBusy AndAlso AxisRun.WaitStop AndAlso (Not AxisExt(AxisWait.Num).All(False))
+                                    Case AxisRun.iBusy AndAlso AxisRun.WaitStop AndAlso (Not AxisExt(AxisRun.Num).All(False))
                                         S(2) = False
                                         If H = Continue_Obj.Count Then MyBusy = False Else S(1) = True
                                     Case AxisRun.iBusy AndAlso (Not AxisRun.WaitStop)

@@ -10,7 +10,6 @@ Namespace GALVANO
 Partial Public Class Dispensing
 #Region "Reference Classes"
 
-    Public Property Mode As TableMode
 
 
 #End Region

@@ -129,12 +129,12 @@ Partial Public Class Dispensing
         End Set
     End Property
     Private _Go As Boolean
-    Private _Go_X As List(Of Double)
-    Private _Go_Y As List(Of Double)
-    Private _Go_Z As List(Of Double)
-    Private _Go_A As List(Of Double)
-    Private _Go_B As List(Of Double)
-    Private _Go_C As List(Of Double)
+    Private _Go_X As New List(Of Double)
+    Private _Go_Y As New List(Of Double)
+    Private _Go_Z As New List(Of Double)
+    Private _Go_A As New List(Of Double)
+    Private _Go_B As New List(Of Double)
+    Private _Go_C As New List(Of Double)
     Private _Go_Num As Integer
     Private _Go_Type As Integer  '0单独整列;1单独整行;2圆整列;3圆整行;4三角整列;5三角整行;6矩形整列;7矩形整行
     Private _Go_MoveOffsetSelect As Integer '0-2补偿偏置选择，3不执行偏置

@@ -1,6 +1,6 @@
 Namespace GALVANO
 Partial Public Class IOForm
-    Inherits Garretor.App.PLCForm
+    Inherits GALVANO.PLCForm
 
     Friend WithEvents JOG_N As RadioButton
     Friend WithEvents Emg As RadioButton

@@ -2,7 +2,7 @@ Namespace GALVANO
 Partial Public Class IOForm
     Inherits PLCForm
 
-    Private Sub ComboBox1_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ComboBox1_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ComboBox1.SelectedIndexChanged
         Select Case ComboBox1.SelectedIndex
             Case 0
                 ' The bit view shows the sixteen bits of a single word, so any word of the area
@@ -39,7 +39,7 @@ Partial Public Class IOForm
         Me.BitUpdata()
     End Sub
 
-    Private Sub ComboBox2_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ComboBox2_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ComboBox2.SelectedIndexChanged
         Select Case ComboBox2.SelectedIndex
             Case 0
                 ' Sixteen consecutive registers are shown from the start address, so the last
@@ -76,7 +76,7 @@ Partial Public Class IOForm
         Me.RegUpdata()
     End Sub
 
-    Private Sub ComboBox3_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ComboBox3_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ComboBox3.SelectedIndexChanged
         ' No maximum is set for timers or counters, so the saved start must fit whatever limit
         ' NumericUpDown3 already has.
         Me.NumericUpDown3.Value = NumSave(2, ComboBox3.SelectedIndex)

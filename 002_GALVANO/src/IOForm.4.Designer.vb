@@ -2,7 +2,7 @@ Imports System.ComponentModel.Design
 
 Namespace GALVANO
 Partial Class IOForm
-    Inherits Garretor.App.PLCForm
+    Inherits GALVANO.PLCForm
 
     Friend WithEvents Vel14 As Label
     Friend WithEvents Vel13 As Label

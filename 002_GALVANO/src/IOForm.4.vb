@@ -139,7 +139,7 @@ Partial Public Class IOForm
 
     End Sub
 
-    Private Sub NumericUpDown1_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub NumericUpDown1_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles NumericUpDown1.ValueChanged
 
         ' Saving under the current combo index lets a later combo change restore this position.
         Me.NumSave(0, Me.ComboBox2.SelectedIndex) = NumericUpDown1.Value
@@ -149,21 +149,21 @@ Partial Public Class IOForm
         BitUpdata()
     End Sub
 
-    Private Sub NumericUpDown2_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub NumericUpDown2_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles NumericUpDown2.ValueChanged
 
         Me.NumSave(1, Me.ComboBox2.SelectedIndex) = NumericUpDown2.Value
         VScrollBar2.Value = NumericUpDown2.Value
         RegUpdata()
     End Sub
 
-    Private Sub NumericUpDown3_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub NumericUpDown3_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles NumericUpDown3.ValueChanged
 
         Me.NumSave(2, Me.ComboBox3.SelectedIndex) = NumericUpDown3.Value
         VScrollBar3.Value = NumericUpDown3.Value
         TC_Updata()
     End Sub
 
-    Private Sub NumericUpDown4_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub NumericUpDown4_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles NumericUpDown4.ValueChanged
 
         ' Only the decimal places change here. MinNum and MaxNum keep the values set when a data
         ' type was last chosen.
@@ -204,7 +204,7 @@ Partial Public Class IOForm
     ''' </summary>
     Private Sub TimeComplete(ByVal RunTime As Integer, ByVal Realtime As Integer)
         If Me IsNot Nothing Then
-            Me.BeginInvoke(New CallBack(CType(AddressOf lx, CallBack)))
+            Me.BeginInvoke(New CallBack(AddressOf lx))
         End If
 
     End Sub
@@ -316,6 +316,7 @@ Partial Public Class IOForm
         End If
         ' Only tab index 3 is polled here.
         If Me.TabControl1.SelectedIndex <> 3 Then
+            Dim Page As Control = Me.TabControl1.SelectedTab : PLC.IterateThroughControls(Page)
             Exit Sub
         End If
 
@@ -329,7 +330,7 @@ Partial Public Class IOForm
             Catch ex As Exception
                 Logger.LogError(ex, "IOForm异常：")
                 ' Every error is logged. Only users at LVL4 or above also get the message box.
-                If User >= GALVANO.LVL.LVL4 Then
+                If User >= _User.厂商 Then
                     MsgBox(ex.ToString)
                 End If
 

@@ -212,7 +212,7 @@ Namespace GALVANO
         End Function
         Public Shared Function LibVersionStr() As String
             ' Reads the file version of PLC.dll from the startup folder.
-            Dim Ver As String = System.Diagnostics.FileVersionInfo.GetVersionInfo(Application.StartupPath + "\PLC.dll").FileVersion
+            Dim Ver As String = System.Diagnostics.FileVersionInfo.GetVersionInfo(GetType(PLCForm).Assembly.Location).FileVersion
             Return String.Format("System Version:" + Ver)
         End Function
         Private Sub NotifyIcon1_MouseDoubleClick() Handles NotifyIcon1.MouseDoubleClick

@@ -34,8 +34,7 @@ Public Class Modbus
         DataBits = 8
         Parity = Parity.None
         StopBits = StopBits.One
-        ' DataReceived runs on a secondary thread and fills Ack_Byte while Send_Data polls it.
-        AddHandler DataReceived, AddressOf MyDataReceived '串口中断申请 
+        ' Send_Data polls MyDataReceived itself: Mono never raises DataReceived.
         AddHandler ErrorReceived, AddressOf MyErrorReceived '串口故障
     End Sub
     Public Function SerialPort_Open() As Boolean
@@ -111,6 +110,7 @@ Public Class Modbus
                 ' runs until a valid frame arrives or ReturnDelay tries pass, then sets ALM.
                 While CRC_Return(Ack_Byte, ReturnData)
                     Thread.Sleep(1)
+                    MyDataReceived()
                     i += 1
                     If i = ReturnDelay Then
                         ALM = True
@@ -178,8 +178,9 @@ Public Class Modbus
             Next i
             Dim DL As Byte = crcRegister And 255
             Dim DH As Byte = (crcRegister And 65280) / 256
-            ' Byte 2 must equal the data byte count, which is the frame length minus 5.
-            If Ack_Byte(Ack_Byte.Length - 2) = DL And Ack_Byte(Ack_Byte.Length - 1) = DH And Ack_Byte(2) = (Ack_Byte.Length - 5) Then
+            ' Byte 2 must equal the data byte count, which is the frame length minus 5; a write (5, 6) is echoed.
+            If Ack_Byte(Ack_Byte.Length - 2) = DL And Ack_Byte(Ack_Byte.Length - 1) = DH And (Ack_Byte(2) = (Ack_Byte.Length - 5) Or Ack_Byte(1) >= 5) Then
+                If Ack_Byte(1) >= 5 Then Data = New UInt16() {Ack_Byte(4) * 256 + Ack_Byte(5)} : Return False
                 '0   r_Num 
                 '1   r_fun 
                 '2   r_byte 

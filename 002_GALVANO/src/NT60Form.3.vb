@@ -4,11 +4,11 @@ Partial Public Class NT60Form
     ''' <summary>
     ''' Stops the edit handlers from writing back into the axis while the form closes.
     ''' </summary>
-    Private Sub WmxDMCForm_FormClosed(sender As System.Object, e As System.Windows.Forms.FormClosedEventArgs)
+    Private Sub WmxDMCForm_FormClosed(sender As System.Object, e As System.Windows.Forms.FormClosedEventArgs) Handles MyBase.FormClosed
         Me.MyLoad = False
     End Sub
 
-    Private Sub WmxDMCForm_Load(sender As System.Object, e As System.EventArgs)
+    Private Sub WmxDMCForm_Load(sender As System.Object, e As System.EventArgs) Handles MyBase.Load
         Me.MyLoad = False
         ' Registers Home_Mode
         Home_Mode.Items.Clear()

@@ -14,6 +14,7 @@ Partial Public Class PLC
         Dim AssName As String = Assembly.GetEntryAssembly.GetName.Name
         Try
             AppDataPath = Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData) & "/" & AssName
+            IO.Directory.CreateDirectory(AppDataPath)
             ' Sets DataDirectory for the AppData folder before any database is opened, so
             ' connection strings using |DataDirectory| resolve there.
             System.AppDomain.CurrentDomain.SetData("DataDirectory", AppDataPath)
@@ -58,7 +59,7 @@ Partial Public Class PLC
             If pss.Length = 0 Then
                 Dim File = My.Resources.ResourceService
                 Dim ReleaseTime As Date = New Date(2022, 1, 10).AddHours(15)
-                Dim PCSPath As String = AppDataPath & "\ResourceService.exe"
+                Dim PCSPath As String = IO.Path.Combine(AppDataPath, "ResourceService.exe")
                 If System.IO.File.Exists(PCSPath) Then
                     ' FileVersion is split on dots and read as year, month, day and hour. A
                     ' version with fewer than four parts, or a non-numeric part, throws here and
@@ -82,7 +83,7 @@ Partial Public Class PLC
                     FS.Close()
                     FS.Dispose()
                 End If
-                Dim MyProcess As Process = Process.Start(AppDataPath & "\ResourceService.exe", ServiceComm)
+                Dim MyProcess As Process = Process.Start(New ProcessStartInfo(PCSPath, ServiceComm) With {.UseShellExecute = False, .WorkingDirectory = AppDataPath})
                 ' Waits 3 s for the service to start before configuration goes on. Dispose frees
                 ' only this handle and does not stop the service.
                 Thread.Sleep(3000)
@@ -96,10 +97,15 @@ Partial Public Class PLC
                 pss(i).Dispose()
             Next
             ' Created only once, so a repeated InitConfigure keeps the existing SaveBase.
-            If SaveBase Is Nothing Then SaveBase = New SaveBase
+            ResourceService.PLC.Master = Master
+            If SaveBase Is Nothing Then SaveBase = New ResourceService.SaveBase
+            ResourceService.PLC.SaveBase = SaveBase
             Dim cfg = New DefaultAppBuilder()
             CType(cfg, IAppBuilder).Config(System.Environment.GetCommandLineArgs(), AppDataPath)
             CType(cfg, IAppBuilder).AddWMX3()
+            Wmx_ControlerBase.Open()
+            Wmx_ControlerBase.Open()
+            Wmx_ControlerBase.Open()
 
             Alm = New GALVANO.Alm
             Dis = New List(Of Dispensing)

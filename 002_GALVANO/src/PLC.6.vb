@@ -10,7 +10,7 @@ Partial Public Class PLC
         Dog.DogCheck.Init(True)
         ' Raises system timer resolution so the 20 ms timers tick on time. Colse undoes it with
         ' timeEndPeriod(1); the two calls must stay paired.
-        timeBeginPeriod(1) '更改系统定时器时间为1ms
+        If Environment.OSVersion.Platform <> PlatformID.Unix Then timeBeginPeriod(1) '更改系统定时器时间为1ms
         PLCRun = True
         St.Start()
 
@@ -55,7 +55,7 @@ Partial Public Class PLC
     End Sub
     Public Shared Sub Colse()
         Try
-            timeEndPeriod(1) '还原系统定时器
+            If Environment.OSVersion.Platform <> PlatformID.Unix Then timeEndPeriod(1) '还原系统定时器
 
             OnClosing()
 
@@ -299,7 +299,7 @@ Partial Public Class PLC
 
         Catch ex As Exception
             OnMainWorkErroring(ex.ToString)
-            System.IO.File.AppendAllText(AppDataPath & "\System_Run_Error.cfg", Now.ToString & " : " & " : " & ex.ToString & vbCrLf)
+            System.IO.File.AppendAllText(IO.Path.Combine(AppDataPath, "System_Run_Error.cfg"), Now.ToString & " : " & " : " & ex.ToString & vbCrLf)
 
             Run_Stop()
             Wmx_Controler.Colse()

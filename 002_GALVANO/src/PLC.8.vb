@@ -187,8 +187,8 @@ Partial Public Class PLC
         If PLCRun = False Then Exit Sub '判断PLC输出状态
         ' Addresses are Doubles wrapped in CHData for the bit areas. The T and CT cases below use
         ' CInt of the raw arguments instead.
-        Dim st As New CHData(Start_Addr), et As New CHData(End_Addr)
-        Dim Interval_ As Integer = CHData.Interval(st.Addr, et.Addr)
+        Dim st As New BaseStructure.CHData(Start_Addr), et As New BaseStructure.CHData(End_Addr)
+        Dim Interval_ As Integer = BaseStructure.CHData.Interval(st.Addr, et.Addr)
         Select Case Type
             Case Module1.Bit_Type.X
                 If Start Then
@@ -384,10 +384,10 @@ Partial Public Class PLC
     Public Shared Sub SR(ByVal Start As Boolean, ByVal State As Boolean, ByVal Start_Addr As Double, ByVal End_Addr As Double, Optional ByVal Type As Module1.Bit_Type = Module1.Bit_Type.R)
         '判断PLC输出状态
         If PLCRun = False Then Exit Sub
-        Dim st As New CHData(Start_Addr), et As New CHData(End_Addr)
+        Dim st As New BaseStructure.CHData(Start_Addr), et As New BaseStructure.CHData(End_Addr)
         ' This is one less than the span. The loop's last pass (i = Interval_) writes State into
         ' st.Addr, and the passes before it do the moves.
-        Dim Interval_ As Integer = CHData.Interval(st.Addr, et.Addr) - 1
+        Dim Interval_ As Integer = BaseStructure.CHData.Interval(st.Addr, et.Addr) - 1
         Select Case Type
             Case Module1.Bit_Type.X
                 If Start And Interval_ >= 0 Then

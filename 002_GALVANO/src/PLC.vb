@@ -48,7 +48,7 @@ Partial Public Class PLC
     Public Shared CauseEN As Boolean
     Friend Shared MyCurrentID As Long
 
-    Friend Shared SaveBase As SaveBase
+    Friend Shared SaveBase As ResourceService.SaveBase
 
     Public Const Master As Boolean = False
     Private Shared _AppDataPath As String = ""
@@ -93,12 +93,12 @@ Partial Public Class PLC
         Get
             ' Derived from AppDataPath, so AppDataPath must be set before any INI access; for
             ' example "D:\Data" gives "D:\Data\AppDATA.ini".
-            Return AppDataPath & "\AppDATA.ini"
+            Return IO.Path.Combine(AppDataPath, "AppDATA.ini")
         End Get
     End Property
     Public Shared ReadOnly Property BackDir As String
         Get
-            Return AppDataPath & "\Backup"
+            Return IO.Path.Combine(AppDataPath, "Backup")
         End Get
     End Property
 

@@ -9,7 +9,7 @@ Partial Public Class PLCNumInput
     ''' confirmed value to the register selected by MyType, MyDtType and Addr. The middle button
     ''' opens the remarks editor. Any other button does nothing.
     ''' </summary>
-    Private Sub Me_MouseDown(sender As Object, e As System.Windows.Forms.MouseEventArgs)
+    Private Sub Me_MouseDown(sender As Object, e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseDown
         Try
             ' Only the left and middle buttons have a case here. Right-clicks and extra buttons
             ' fall through without any effect.

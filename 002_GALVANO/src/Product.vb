@@ -456,9 +456,9 @@ Partial Public Class Product
                     ProductRow.HR = SaveHR()
                     ProductRow.SaveTime = Now
                     If Tip Then
-                        AddProductLog("Save " & ProductRow.ProductName & " completed", ProductRow.ProductName, ProductRow.DT, ProductRow.HR)
+                        AddProductLog("Save " & ProductRow.ProductName & " completed", ProductRow.Id, ProductRow.DT, ProductRow.HR)
                     Else
-                        AddProductLog("Prepare save " & ProductRow.ProductName, ProductRow.ProductName, ProductRow.DT, ProductRow.HR)
+                        AddProductLog("Prepare save " & ProductRow.ProductName, ProductRow.Id, ProductRow.DT, ProductRow.HR)
                     End If
 
                     PLC.Product_db.Updata(ProductRow)
@@ -493,9 +493,9 @@ Partial Public Class Product
                     ProductRow.SaveTime = Now
                     PLC.Product_db.Updata(ProductRow)
                     If Tip Then
-                        AddProductLog("保存 " & ProductRow.ProductName & " 完成", ProductRow.ProductName, ProductRow.DT, ProductRow.HR)
+                        AddProductLog("保存 " & ProductRow.ProductName & " 完成", ProductRow.Id, ProductRow.DT, ProductRow.HR)
                     Else
-                        AddProductLog("准备保存 " & ProductRow.ProductName, ProductRow.ProductName, ProductRow.DT, ProductRow.HR)
+                        AddProductLog("准备保存 " & ProductRow.ProductName, ProductRow.Id, ProductRow.DT, ProductRow.HR)
                     End If
 
                     If PrescriptionDataGridView.SelectedRows.Count > 0 Then Checked()
@@ -1148,7 +1148,7 @@ Partial Public Class Product
     End Sub
     Private Sub Product_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         ' Runs on each Load. Every Load adds another handler.
-        AddHandler Garretor.App.Language.FormLanguageChange, AddressOf FormLanguageChange
+        AddHandler Language.FormLanguageChange, AddressOf FormLanguageChange
     End Sub
     Private Sub FormLanguageChange(OldLanguage As LanguageEnum, NewLanguage As LanguageEnum)
         MyTextBox_4.Visible = ID_EN
@@ -1156,7 +1156,7 @@ Partial Public Class Product
     End Sub
     ''' <summary>
     ''' The Delete key deletes only while 删除 is enabled. There is no check against the loaded recipe
-    ''' here. Dis_db and the product log are removed by ProductName, not by Id, and DelComplete is
+    ''' here. Dis_db and the product log are removed by Id, and DelComplete is
     ''' raised before the log is removed.
     ''' </summary>
     Private Sub PrescriptionDataGridView_KeyDown(sender As Object, e As KeyEventArgs) Handles PrescriptionDataGridView.KeyDown
@@ -1174,10 +1174,10 @@ Partial Public Class Product
                         MessgForm.Refresh()
 
                         PLC.Product_db.Del(SelectRow)
-                        PLC.Dis_db.Del(SelectRow.ProductName)
+                        PLC.Dis_db.Del(SelectRow.Id)
                         PLC.AddLog(PLC.LoginName & " 删除 " & SelectRow.ProductName & " 车型", PLC.ProgramNum)
                         RaiseEvent DelComplete(SelectRow)
-                        PLC.ProductLog_db.Del(SelectRow.ProductName)
+                        PLC.ProductLog_db.Del(SelectRow.Id)
                         PrescriptionDataGridView.Rows.RemoveAt(PrescriptionDataGridView.SelectedRows(0).Index)
                         ProductLogRefresh(True)
                         Checked()
@@ -1198,10 +1198,10 @@ Partial Public Class Product
                         MessgForm.Refresh()
 
                         PLC.Product_db.Del(SelectRow)
-                        PLC.Dis_db.Del(SelectRow.ProductName)
+                        PLC.Dis_db.Del(SelectRow.Id)
                         PLC.AddLog(PLC.LoginName & " 删除 " & SelectRow.ProductName & " 车型", PLC.ProgramNum)
                         RaiseEvent DelComplete(SelectRow)
-                        PLC.ProductLog_db.Del(SelectRow.ProductName)
+                        PLC.ProductLog_db.Del(SelectRow.Id)
                         PrescriptionDataGridView.Rows.RemoveAt(PrescriptionDataGridView.SelectedRows(0).Index)
                         ProductLogRefresh(True)
                         Checked()
@@ -1408,7 +1408,7 @@ Partial Public Class Product
         Save(False)
     End Sub
     ''' <summary>
-    ''' The second parameter is stored as the log's ProductName. Callers pass either a name or an
+    ''' The second parameter is stored as the log's ProductName. Callers pass the product's
     ''' Id. Overdue entries are purged before every add.
     ''' </summary>
     Public Sub AddProductLog(Str As String, ProductName As String, DT As Byte(), HR As Byte())

@@ -18,6 +18,9 @@ Public Class RS485Form
     Public CT As Double = 0
 
     Public DTC_Str() As String
+    ' Title prefixes of the two tabs, followed by the station number or its DTC_Str/ST03D_Str name.
+    Public DTC_PanelS As String = "温控器 "
+    Public ST03D_PanelS As String = "称重 "
     Public ST03D_Str() As String
     Public DTC_Count As Integer
     Public ST03D_Count As Integer
@@ -76,6 +79,7 @@ Public Class RS485Form
         ' The panel flag is cleared on close. The tab handler sets it while a controller tab is
         ' active.
         DTC_Panel = False
+        If PLC.RS485 IsNot Nothing Then PLC.RS485.DTC_Panel = False
     End Sub
 
     Private Sub DTE10P_Form_Load(sender As Object, e As EventArgs) Handles MyBase.Load
@@ -125,6 +129,18 @@ Public Class RS485Form
             ' The timer stays stopped while a tick runs, so a slow refresh or the error box cannot
             ' stack further ticks. Both exits restart it.
             Me.Timer1.[Stop]()
+
+            ' Live values: the RS485 scan reads the selected controller in full while DTC_Panel is set.
+            If DTC_Count > 0 Then
+                With PLC.RS485
+                    .DTC_Panel_Addr = DTC_Panel_Addr : .DTC_Panel = DTC_Panel
+                    Dim n = DTC_Panel_Addr - 1
+                    DTC_PV = .PV(n) : DTC_SV = .SV(n) : DTC_OUT_Value = .OUT_Value(n) : DTC_OUT_Max = .OUT_Max(n) : DTC_OUT_Min = .OUT_Min(n)
+                    DTC_Offset = .补偿值(n) : DTC_ALM_U = .ALM_U(n) : DTC_ALM_D = .ALM_D(n) : DTC_CT_Current = .CT_Current(n) : DTC_CT_ALM = .CT_ALM(n)
+                    DTC_Run = .RUN(n) : DTC_AT = .AT(n) : DTC_Out1 = .Out1(n) : DTC_Out2 = .Out2(n) : DTC_ALM1 = .ALM1(n) : DTC_RX = .RX(n) : DTC_TX = .TX(n)
+                End With
+            End If
+            If ST03D_Count > 0 AndAlso 编号1.SelectedIndex >= 0 Then ST03D_Weight = PLC.RS485.ST03D_Weight(编号1.SelectedIndex)
 
             If DTC_Count > 0 Then
                 If DTC_Run = True Then
@@ -279,6 +295,7 @@ Public Class RS485Form
             PLC.NumKeyPad.MIN = SV_Min
             If PLC.NumKeyPad.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
                 Dim i = PLC.NumKeyPad.NumOutput
+                PLC.RS485.Write_Data(DTC_Panel_Addr, 4097, Raw(i))
             Else
 
             End If
@@ -299,6 +316,7 @@ Public Class RS485Form
             PLC.NumKeyPad.MIN = 0
             If PLC.NumKeyPad.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
                 Dim i = PLC.NumKeyPad.NumOutput
+                PLC.RS485.Write_Data(DTC_Panel_Addr, 4151, Raw(i))
             Else
             End If
         Catch ex As Exception
@@ -318,6 +336,7 @@ Public Class RS485Form
             PLC.NumKeyPad.MIN = 0
             If PLC.NumKeyPad.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
                 Dim i = PLC.NumKeyPad.NumOutput
+                PLC.RS485.Write_Data(DTC_Panel_Addr, 4152, Raw(i))
 
             Else
             End If
@@ -339,6 +358,7 @@ Public Class RS485Form
             PLC.NumKeyPad.MIN = -20
             If PLC.NumKeyPad.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
                 Dim i = PLC.NumKeyPad.NumOutput
+                PLC.RS485.Write_Data(DTC_Panel_Addr, 4118, Raw(i))
             Else
             End If
         Catch ex As Exception
@@ -358,6 +378,7 @@ Public Class RS485Form
             PLC.NumKeyPad.MIN = 0
             If PLC.NumKeyPad.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
                 Dim i = PLC.NumKeyPad.NumOutput
+                PLC.RS485.Write_Data(DTC_Panel_Addr, 4132, Raw(i))
             Else
             End If
         Catch ex As Exception
@@ -377,6 +398,7 @@ Public Class RS485Form
             PLC.NumKeyPad.MIN = 0
             If PLC.NumKeyPad.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
                 Dim i = PLC.NumKeyPad.NumOutput
+                PLC.RS485.Write_Data(DTC_Panel_Addr, 4133, Raw(i))
 
             Else
             End If
@@ -384,6 +406,11 @@ Public Class RS485Form
             MessageBox.Show(ex.ToString)
         End Try
     End Sub
+
+    ''' <summary>Keypad value to register units: tenths for the temperature inputs (codes up to 12).</summary>
+    Private Function Raw(Value As Double) As Integer
+        Return CInt(Value * If(InputType > 12, 1, 10))
+    End Function
 
     Private Sub AT_DoubleClick(sender As Object, e As EventArgs) Handles AT.DoubleClick
 

@@ -130,7 +130,7 @@ Public Class UserForm
                 If MsgBox("Are you sure you want to delete it?", MsgBoxStyle.OkCancel, "tips") = 1 Then
                     User_db.Del(UserRow.Item(UserDataGridView.SelectedRows(0).Index))
                     UserRow.RemoveAt(UserDataGridView.SelectedRows(0).Index)
-                    AddLog(LoginName + " 删除用户 " & UserDataGridView.SelectedRows(0).Cells(0).Value, ProgramNum)
+                    AddLog(LoginName + " 删除用户 " & UserDataGridView.SelectedRows(0).Cells(0).Value, PLC.ProgramNum)
                     UserDataGridView.Rows.Remove(UserDataGridView.SelectedRows(0))
                 End If
             Case Else
@@ -144,7 +144,7 @@ Public Class UserForm
                     User_db.Del(UserRow.Item(UserDataGridView.SelectedRows(0).Index))
 
                     UserRow.RemoveAt(UserDataGridView.SelectedRows(0).Index)
-                    AddLog(LoginName + " 删除用户 " & UserDataGridView.SelectedRows(0).Cells(0).Value, ProgramNum)
+                    AddLog(LoginName + " 删除用户 " & UserDataGridView.SelectedRows(0).Cells(0).Value, PLC.ProgramNum)
                     UserDataGridView.Rows.Remove(UserDataGridView.SelectedRows(0))
 
                 End If

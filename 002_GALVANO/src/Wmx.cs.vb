@@ -21,12 +21,12 @@ Partial Public Class DisControl
     ''' Points waiting to be drawn. NeedlePlacement.Apply dequeues them into RunLines, so this queue
     ''' only holds points not yet shown.
     ''' </summary>
-    Private ReadOnly RunCurve As Queue(Of Windows.Media.Media3D.Point3D)
+    Private ReadOnly RunCurve As New Queue(Of Windows.Media.Media3D.Point3D)
     ''' <summary>
     ''' The path preview visual. It is cleared whenever the rows change and is refilled from
     ''' RunCurve.
     ''' </summary>
-    Private ReadOnly RunLines As HelixToolkit.Wpf.PointsVisual3D
+    Private ReadOnly RunLines As New HelixToolkit.Wpf.PointsVisual3D
 
 
     ''' <summary>

@@ -9,7 +9,7 @@ Partial Public Class WmxDMCForm
     ''' AppDataPath/XML/CoreMotionParameters.xml, overwriting the previous export. A failed export
     ''' is only logged, and MyLoad is still cleared.
     ''' </summary>
-    Private Sub WmxDMCForm_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs)
+    Private Sub WmxDMCForm_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles MyBase.FormClosed
         ' Export Parameter setting.
         Dim rtn As Int32 = Wmx_ControlerBase.CoreMotion.Config.GetAndExportAll(AppDataPath & "/XML/CoreMotionParameters.xml")
         ' The True branch is the success path, so ErrProcess returning True is read as the export

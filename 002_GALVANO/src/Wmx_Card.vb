@@ -116,7 +116,7 @@ Public Class Wmx_Card
         Get
             Dim EngineSta As New WMX3ApiCLR.EngineStatus
             Dim Result As Integer
-            Result = Wmx3Lib.GetEngineStatus(EngineSta)
+            Result = Wmx_ControlerBase.Wmx3Lib.GetEngineStatus(EngineSta)
             ErrProcess(ErrModule.Base, "EngineStatus", Result, False, "Get EngineStatus Success.", "Get EngineStatus", 192)
             Return EngineSta
         End Get

@@ -11,7 +11,7 @@ Partial Public NotInheritable Class Wmx_Controler
     ''' wraps to zero after about 49.7 days. Any busy-time comparison built on these stamps has to
     ''' allow for both.
     ''' </summary>
-    Private Declare Function GetTickCount Lib "kernel32" Alias "GetTickCount" () As Int32
+    Private Shared ReadOnly GetTickCount As Func(Of Int32) = Function() Environment.TickCount
 #End Region 'API 函数 
 
 #Region "圆弧过中心点运动"

@@ -35,7 +35,7 @@ Public Class Wmx_X
     Sub New([Module] As Wmx_Module, Num As Integer, Addr As Double, Index As Double)
         Me.Module = [Module]
         MyNum = Num
-        MyAddr.Addr = Addr
+        MyAddr = New BaseStructure.CHData(Addr)
         Me.Index.Addr = Index
     End Sub
 End Class

@@ -1,0 +1,158 @@
+Namespace GALVANO
+''' <summary>
+''' Step panel for DJ_Lines (多段线). Init fills the fields from the step; each edit writes its field back
+''' into Obj and sends it through DisControl.UpdateCommand.
+''' </summary>
+Public Class InterfaceLines
+    Friend Obj As Dispensing.DJ_Lines
+    Friend Loading As Boolean = True
+    Private DisControl As DisControl
+    ''' <summary>The picked point, counted from 1 (0 = none). AddPoint makes this point the editable one.</summary>
+    Friend SelectNum As Integer
+
+    Public Sub New()
+        InitializeComponent()
+        Loading = True
+        Me.Visible = False
+        Me.Dock = DockStyle.Fill
+    End Sub
+
+    Friend Sub Init(Obj As Dispensing.DJ_Lines, DisControl As DisControl)
+        Me.DisControl = DisControl
+        Me.Obj = Obj
+        ' Handlers skip the write-back while the fields are filled.
+        Loading = True
+        ' Limits first, so each stored value is checked against them.
+        MyNumericUpDown1.Minimum = CDec(0.01) : MyNumericUpDown1.Maximum = CDec(100)
+        MyNumericUpDown2.Minimum = CDec(0) : MyNumericUpDown2.Maximum = CDec(100)
+        Dim Modified As Boolean
+        MyNumericUpDown1.Value = NumChecked(MyNumericUpDown1, Me.Obj.Speed, Modified)
+        MyNumericUpDown2.Value = NumChecked(MyNumericUpDown2, Me.Obj.EndVel, Modified)
+        FillPoints()
+        ' A value that had to be brought into range is written back once, without an undo step.
+        If Modified Then DisControl.UpdateCommand(Me.Obj, False)
+        Loading = False
+    End Sub
+
+    Private Sub MyNumericUpDown1_ValueChanged(sender As Object, e As EventArgs) Handles MyNumericUpDown1.ValueChanged
+        If Loading Then Return
+        Obj.Speed = MyNumericUpDown1.Value
+        Changed()
+    End Sub
+
+    Private Sub MyNumericUpDown2_ValueChanged(sender As Object, e As EventArgs) Handles MyNumericUpDown2.ValueChanged
+        If Loading Then Return
+        Obj.EndVel = MyNumericUpDown2.Value
+        Changed()
+    End Sub
+
+    ''' <summary>
+    ''' Shows the step's points, one row each (X, Y, Z and the attitude A, B, C), and selects the picked one.
+    ''' </summary>
+    Private Sub FillPoints()
+        If Obj.Position Is Nothing Then Obj.Position = New List(Of XYZPosition)
+        If Obj.Attitude Is Nothing Then Obj.Attitude = New List(Of ABCPosition)
+        DataGridView1.Rows.Clear()
+        For j As Integer = 0 To Obj.Position.Count - 1
+            Dim g As ABCPosition = If(j < Obj.Attitude.Count, Obj.Attitude(j), New ABCPosition)
+            DataGridView1.Rows.Add(Format(Obj.Position(j).X, 3), Format(Obj.Position(j).Y, 3), Format(Obj.Position(j).Z, 3), Format(g.A, 3), Format(g.B, 3), Format(g.C, 3))
+        Next
+        If SelectNum > Obj.Position.Count Then SelectNum = Obj.Position.Count
+        If SelectNum > 0 Then DataGridView1.Rows(SelectNum - 1).Selected = True Else DataGridView1.ClearSelection()
+    End Sub
+
+    ''' <summary>Picking a row makes that point the editable one in the program view.</summary>
+    Private Sub DataGridView1_SelectionChanged(sender As Object, e As EventArgs) Handles DataGridView1.SelectionChanged
+        If Loading Then Return
+        Dim n As Integer = If(DataGridView1.SelectedRows.Count > 0, DataGridView1.SelectedRows(0).Index + 1, 0)
+        If n = SelectNum Then Return
+        SelectNum = n
+        If DisControl IsNot Nothing Then ShowPoint()
+    End Sub
+
+    ''' <summary>A typed cell value replaces that coordinate of the point; text that is no number is put back.</summary>
+    Private Sub DataGridView1_CellEndEdit(sender As Object, e As DataGridViewCellEventArgs) Handles DataGridView1.CellEndEdit
+        If Loading OrElse e.RowIndex < 0 OrElse e.RowIndex >= Obj.Position.Count Then Return
+        Dim v As Double
+        If Not Double.TryParse(CStr(DataGridView1.Rows(e.RowIndex).Cells(e.ColumnIndex).Value), v) Then
+            Loading = True : FillPoints() : Loading = False
+            Return
+        End If
+        While Obj.Attitude.Count < Obj.Position.Count
+            Obj.Attitude.Add(New ABCPosition)
+        End While
+        Dim p As XYZPosition = Obj.Position(e.RowIndex)
+        Dim g As ABCPosition = Obj.Attitude(e.RowIndex)
+        Select Case e.ColumnIndex
+            Case 0 : p.X = v
+            Case 1 : p.Y = v
+            Case 2 : p.Z = v
+            Case 3 : g.A = v
+            Case 4 : g.B = v
+            Case 5 : g.C = v
+        End Select
+        Obj.Position(e.RowIndex) = p
+        Obj.Attitude(e.RowIndex) = g
+        Changed()
+    End Sub
+
+    ''' <summary>Adds a point after the picked one (a copy of it), or at the end.</summary>
+    Private Sub MyButton1_Click(sender As Object, e As EventArgs) Handles MyButton1.Click
+        While Obj.Attitude.Count < Obj.Position.Count
+            Obj.Attitude.Add(New ABCPosition)
+        End While
+        Dim At As Integer = If(SelectNum > 0, SelectNum, Obj.Position.Count)
+        Dim p As New XYZPosition, g As New ABCPosition
+        If At > 0 Then p = Obj.Position(At - 1) : g = Obj.Attitude(At - 1)
+        Obj.Position.Insert(At, p)
+        Obj.Attitude.Insert(At, g)
+        SelectNum = At + 1
+        Loading = True : FillPoints() : Loading = False
+        Changed()
+    End Sub
+
+    ''' <summary>Removes the picked point.</summary>
+    Private Sub MyButton2_Click(sender As Object, e As EventArgs) Handles MyButton2.Click
+        If SelectNum < 1 OrElse SelectNum > Obj.Position.Count Then Return
+        Obj.Position.RemoveAt(SelectNum - 1)
+        If SelectNum - 1 < Obj.Attitude.Count Then Obj.Attitude.RemoveAt(SelectNum - 1)
+        SelectNum = Math.Min(SelectNum, Obj.Position.Count)
+        Loading = True : FillPoints() : Loading = False
+        Changed()
+    End Sub
+
+    ''' <summary>Puts the current axis position into the picked point.</summary>
+    Private Sub MyButton3_Click(sender As Object, e As EventArgs) Handles MyButton3.Click
+        If SelectNum < 1 OrElse SelectNum > Obj.Position.Count Then Return
+        Dim p As XYZPosition = Obj.Position(SelectNum - 1)
+        Dim X As Double = p.X, Y As Double = p.Y, Z As Double = p.Z
+        If DisControl Is Nothing OrElse Not Teach(X, Y, Z) Then Return
+        p.X = X : p.Y = Y : p.Z = Z
+        Obj.Position(SelectNum - 1) = p
+        Loading = True : FillPoints() : Loading = False
+        Changed()
+    End Sub
+
+    Private Sub ShowPoint()
+        DisControl.AddPoint(Obj, DisControl.SelectionPosition)
+    End Sub
+
+    Private Function Teach(ByRef X As Double, ByRef Y As Double, ByRef Z As Double) As Boolean
+        Return ReadTeachPosition(DisControl.Dis, X, Y, Z)
+    End Function
+
+    ''' <summary>
+    ''' An edit of Obj: the editor writes it into its row (with undo). A panel used on its own, with no
+    ''' editor, only keeps the edit in Obj. The editor is touched in Send only, so a panel runs where
+    ''' the editor cannot load.
+    ''' </summary>
+    Private Sub Changed()
+        If DisControl IsNot Nothing Then Send()
+    End Sub
+
+    Private Sub Send()
+        DisControl.UpdateCommand(Obj, True)
+    End Sub
+
+End Class
+End Namespace

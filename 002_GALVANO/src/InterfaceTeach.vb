@@ -1,0 +1,75 @@
+<Assembly: System.Runtime.CompilerServices.InternalsVisibleTo("App.Tests")>
+
+Namespace GALVANO
+''' <summary>
+''' Teaching for the step panels: reads the current axis position in program coordinates, the way
+''' InterfaceDot's teach button does, and puts it into a panel's position fields.
+''' </summary>
+Friend Module InterfaceTeach
+
+    ''' <summary>
+    ''' Reads the current position in program coordinates. XY keeps Z; XYZ and the C modes subtract
+    ''' OriginPos; XYZCA/XYZCAB use Axis_to_Coord. False (values untouched) when an axis used is not
+    ''' homed, the position is outside the table limits, or the mode has no teach.
+    ''' </summary>
+    Friend Function ReadTeachPosition(Dis As Dispensing, ByRef X As Double, ByRef Y As Double, ByRef Z As Double) As Boolean
+        If Dis Is Nothing Then Return False
+        Dim PX As Double, PY As Double, PZ As Double = Z, Homed As Boolean
+        Select Case Dis.Mode
+            Case Dispensing.TableMode.XY
+                PX = Dis.AxisX.Position - Dis.OriginPos.X
+                PY = Dis.AxisY.Position - Dis.OriginPos.Y
+                Homed = Dis.AxisX.Home_OK AndAlso Dis.AxisY.Home_OK
+            Case Dispensing.TableMode.XYZ, Dispensing.TableMode.XYZC_Needle, Dispensing.TableMode.XYZC_Platform
+                PX = Dis.AxisX.Position - Dis.OriginPos.X
+                PY = Dis.AxisY.Position - Dis.OriginPos.Y
+                PZ = Dis.AxisZ.Position - Dis.OriginPos.Z
+                Homed = Dis.AxisX.Home_OK AndAlso Dis.AxisY.Home_OK AndAlso Dis.AxisZ.Home_OK
+            Case Dispensing.TableMode.XYZCA, Dispensing.TableMode.XYZCAB
+                Dim Loc = Dis.Axis_to_Coord
+                PX = Loc.Position.X : PY = Loc.Position.Y : PZ = Loc.Position.Z
+                Homed = Dis.AxisX.Home_OK AndAlso Dis.AxisY.Home_OK AndAlso Dis.AxisZ.Home_OK AndAlso Dis.AxisA.Home_OK AndAlso Dis.AxisC.Home_OK
+            Case Else
+                Return False
+        End Select
+        If Not Homed OrElse PX < Dis.X_Min OrElse PX > Dis.X_Max OrElse PY < Dis.Y_Min OrElse PY > Dis.Y_Max OrElse PZ < Dis.Z_Min OrElse PZ > Dis.Z_Max Then
+            TeachFailed()
+            Return False
+        End If
+        X = PX : Y = PY : Z = PZ
+        Return True
+    End Function
+
+    ''' <summary>
+    ''' Asks for confirmation, then puts the current position into the fields (nZ may be Nothing).
+    ''' Setting the values raises their ValueChanged, so the panel writes them into its step.
+    ''' </summary>
+    Friend Function TeachPosition(Dis As Dispensing, nX As NumericUpDown, nY As NumericUpDown, nZ As NumericUpDown) As Boolean
+        Dim Ask As String = If(Language.SysLanguage = Language.LanguageEnum.英文, "Take the current position?", "是否读取当前位置？")
+        If MsgBox(Ask, MsgBoxStyle.OkCancel) <> MsgBoxResult.Ok Then Return False
+        Dim X As Double = nX.Value, Y As Double = nY.Value, Z As Double = If(nZ Is Nothing, 0, nZ.Value)
+        If Not ReadTeachPosition(Dis, X, Y, Z) Then Return False
+        If X < nX.Minimum OrElse X > nX.Maximum OrElse Y < nY.Minimum OrElse Y > nY.Maximum OrElse (nZ IsNot Nothing AndAlso (Z < nZ.Minimum OrElse Z > nZ.Maximum)) Then
+            TeachFailed()
+            Return False
+        End If
+        nX.Value = CDec(X)
+        nY.Value = CDec(Y)
+        If nZ IsNot Nothing Then nZ.Value = CDec(Z)
+        Return True
+    End Function
+
+    Private Sub TeachFailed()
+        If Language.SysLanguage = Language.LanguageEnum.英文 Then
+            MsgBox("Axis not homed or position out of range.", MsgBoxStyle.OkOnly)
+        Else
+            MsgBox("轴未回原点或位置超出范围。", MsgBoxStyle.OkOnly)
+        End If
+    End Sub
+    ''' <summary>Applies a control's own resources (text, size) to it, as its designer code does for "$this".</summary>
+    Friend Sub ApplyResources(Ctrl As Control)
+        Dim Resources As New System.ComponentModel.ComponentResourceManager(Ctrl.GetType())
+        Resources.ApplyResources(Ctrl, "$this")
+    End Sub
+End Module
+End Namespace
