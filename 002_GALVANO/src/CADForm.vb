@@ -318,8 +318,8 @@ Public Class CADForm
             Using g As Graphics = Graphics.FromImage(Bitmap)
                 ' The origin cross is placed from the bitmap centre only. Offset does not move it,
                 ' and a positive Origin_Y puts it lower on screen.
-                g.DrawLine(sb, Origin_X.Value * ImageScale.Value - 5 + ImageWidth / 2, Origin_Y.Value * ImageScale.Value + ImageHeight / 2, Origin_X.Value * ImageScale.Value + 5 + ImageWidth / 2, Origin_Y.Value * ImageScale.Value + ImageHeight / 2)
-                g.DrawLine(sb, Origin_X.Value * ImageScale.Value + ImageWidth / 2, Origin_Y.Value * ImageScale.Value - 5 + ImageHeight / 2, Origin_X.Value * ImageScale.Value + ImageWidth / 2, Origin_Y.Value * ImageScale.Value + 5 + ImageHeight / 2)
+                g.DrawLine(sb, CSng(Origin_X.Value * ImageScale.Value - 5 + ImageWidth / 2), CSng(Origin_Y.Value * ImageScale.Value + ImageHeight / 2), CSng(Origin_X.Value * ImageScale.Value + 5 + ImageWidth / 2), CSng(Origin_Y.Value * ImageScale.Value + ImageHeight / 2))
+                g.DrawLine(sb, CSng(Origin_X.Value * ImageScale.Value + ImageWidth / 2), CSng(Origin_Y.Value * ImageScale.Value - 5 + ImageHeight / 2), CSng(Origin_X.Value * ImageScale.Value + ImageWidth / 2), CSng(Origin_Y.Value * ImageScale.Value + 5 + ImageHeight / 2))
             End Using
         End Using
         Return Bitmap

@@ -76,7 +76,7 @@ Partial Public Class DisControl
     ''' All three fields are Public. The two object references start as Nothing and CCM starts as
     ''' False until code assigns them.
     ''' </summary>
-    Public EditStr As List(Of Dispensing.DJ_Type)
+    Public EditStr As New List(Of Dispensing.DJ_Type)([Enum].GetValues(GetType(Dispensing.DJ_Type)).Cast(Of Dispensing.DJ_Type)())
     Public CCM As Boolean
 
     Public Model As ModelContour3D
@@ -109,7 +109,7 @@ Partial Public Class DisControl
     ''' <summary>
     ''' This list starts as Nothing, so a list must be assigned before items are added.
     ''' </summary>
-    Public CopyStr As List(Of UInteger)
+    Public CopyStr As New List(Of UInteger)
 
     Public Auto_Type As Type
 

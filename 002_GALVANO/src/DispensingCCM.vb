@@ -116,11 +116,6 @@ Partial Public Class DispensingCCM
     Public Valve As New List(Of Wmx_Y)
     Public Unit As PlatformUnitCCM
 
-    Enum ValveMode
-        Camera = 0
-        Line = 1
-    End Enum
-
     Public ValveSelect As ValveMode = ValveMode.Camera
     Public Obj As New List(Of Object)
     Public Shared ThicknessBase As DoubleClass
@@ -565,9 +560,5 @@ Partial Public Class DispensingCCM
         End If
     End Function
 
-    Public Class DisTable
-        Inherits DataTable
-
-    End Class
 End Class
 End Namespace

@@ -22,6 +22,11 @@ Public Class InterfaceAltimetry
         Loading = True
         ' The teach buttons, like InterfaceDot's, show only when the program allows single import.
         MyButton1.Visible = DisControl.Dis.ImportEn
+        ' Axes the table mode does not have are hidden.
+        Label3.Visible = AxisShown(DisControl.Dis, "Z") : MyNumericUpDown3.Visible = Label3.Visible : Label103.Visible = Label3.Visible
+        Label4.Visible = AxisShown(DisControl.Dis, "A") : MyNumericUpDown4.Visible = Label4.Visible : Label104.Visible = Label4.Visible
+        Label5.Visible = AxisShown(DisControl.Dis, "B") : MyNumericUpDown5.Visible = Label5.Visible : Label105.Visible = Label5.Visible
+        Label6.Visible = AxisShown(DisControl.Dis, "C") : MyNumericUpDown6.Visible = Label6.Visible : Label106.Visible = Label6.Visible
         ' Limits first, so each stored value is checked against them.
         MyNumericUpDown1.Minimum = CDec(DisControl.Dis.X_Min) : MyNumericUpDown1.Maximum = CDec(DisControl.Dis.X_Max)
         MyNumericUpDown2.Minimum = CDec(DisControl.Dis.Y_Min) : MyNumericUpDown2.Maximum = CDec(DisControl.Dis.Y_Max)

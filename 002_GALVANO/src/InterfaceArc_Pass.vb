@@ -23,6 +23,12 @@ Public Class InterfaceArc_Pass
         ' The teach buttons, like InterfaceDot's, show only when the program allows single import.
         MyButton1.Visible = DisControl.Dis.ImportEn
         MyButton2.Visible = DisControl.Dis.ImportEn
+        ' Axes the table mode does not have are hidden.
+        Label3.Visible = AxisShown(DisControl.Dis, "Z") : MyNumericUpDown3.Visible = Label3.Visible : Label103.Visible = Label3.Visible
+        Label6.Visible = AxisShown(DisControl.Dis, "Z") : MyNumericUpDown6.Visible = Label6.Visible : Label106.Visible = Label6.Visible
+        Label7.Visible = AxisShown(DisControl.Dis, "A") : MyNumericUpDown7.Visible = Label7.Visible : Label107.Visible = Label7.Visible
+        Label8.Visible = AxisShown(DisControl.Dis, "B") : MyNumericUpDown8.Visible = Label8.Visible : Label108.Visible = Label8.Visible
+        Label9.Visible = AxisShown(DisControl.Dis, "C") : MyNumericUpDown9.Visible = Label9.Visible : Label109.Visible = Label9.Visible
         ' Limits first, so each stored value is checked against them.
         MyNumericUpDown1.Minimum = CDec(DisControl.Dis.X_Min) : MyNumericUpDown1.Maximum = CDec(DisControl.Dis.X_Max)
         MyNumericUpDown2.Minimum = CDec(DisControl.Dis.Y_Min) : MyNumericUpDown2.Maximum = CDec(DisControl.Dis.Y_Max)

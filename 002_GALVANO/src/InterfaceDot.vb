@@ -24,7 +24,7 @@ Public Class InterfaceDot
     ''' Obj is edited in place by the handlers, so the caller's DJ_Dot sees every change.
     ''' </summary>
     Friend Obj As DJ_Dot
-    Friend Loading As Boolean
+    Friend Loading As Boolean = True
 
     Dim DisControl As DisControl
 

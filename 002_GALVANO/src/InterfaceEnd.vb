@@ -6,7 +6,7 @@ Namespace GALVANO
 Public Class InterfaceEnd
 
     Friend Obj As DJ_End
-    Friend Loading As Boolean
+    Friend Loading As Boolean = True
     Private DisControl As DisControl
     Public Sub New()
         ' 此调用是设计器所必需的。

@@ -66,6 +66,20 @@ Friend Module InterfaceTeach
             MsgBox("轴未回原点或位置超出范围。", MsgBoxStyle.OkOnly)
         End If
     End Sub
+    ''' <summary>
+    ''' Whether the table mode has the axis: Z all but XY; C the C and five-axis modes; A the five-axis
+    ''' modes; B only XYZCAB.
+    ''' </summary>
+    Friend Function AxisShown(Dis As Dispensing, Axis As String) As Boolean
+        Select Case Axis
+            Case "Z" : Return Dis.Mode <> Dispensing.TableMode.XY
+            Case "C" : Return Dis.Mode = Dispensing.TableMode.XYZC_Needle OrElse Dis.Mode = Dispensing.TableMode.XYZC_Platform OrElse Dis.Mode = Dispensing.TableMode.XYZCA OrElse Dis.Mode = Dispensing.TableMode.XYZCAB
+            Case "A" : Return Dis.Mode = Dispensing.TableMode.XYZCA OrElse Dis.Mode = Dispensing.TableMode.XYZCAB
+            Case "B" : Return Dis.Mode = Dispensing.TableMode.XYZCAB
+        End Select
+        Return True
+    End Function
+
     ''' <summary>Applies a control's own resources (text, size) to it, as its designer code does for "$this".</summary>
     Friend Sub ApplyResources(Ctrl As Control)
         Dim Resources As New System.ComponentModel.ComponentResourceManager(Ctrl.GetType())

@@ -204,7 +204,7 @@ Namespace GALVANO
         Public Shared Function VersionStr() As String
             Dim Str As String = ""
             ' Returns an empty string when the entry assembly has no informational version.
-            Dim Ver As AssemblyInformationalVersionAttribute = System.Reflection.Assembly.GetEntryAssembly().GetCustomAttribute(Of AssemblyInformationalVersionAttribute)
+            Dim Ver As AssemblyInformationalVersionAttribute = If(System.Reflection.Assembly.GetEntryAssembly(), System.Reflection.Assembly.GetExecutingAssembly()).GetCustomAttribute(Of AssemblyInformationalVersionAttribute)
             If Not Ver Is Nothing Then
                 Str = String.Format("Version:" + Ver.InformationalVersion)
             End If

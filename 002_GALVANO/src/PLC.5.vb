@@ -11,7 +11,7 @@ Partial Public Class PLC
     ''' and leaves ConfigureDone False.
     ''' </summary>
     Public Shared Sub InitConfigure(Optional ServiceComm As String = "")
-        Dim AssName As String = Assembly.GetEntryAssembly.GetName.Name
+        Dim AssName As String = If(Assembly.GetEntryAssembly, Assembly.GetExecutingAssembly).GetName.Name
         Try
             AppDataPath = Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData) & "/" & AssName
             IO.Directory.CreateDirectory(AppDataPath)

@@ -16,12 +16,12 @@ Public Module Startup
     ''' <summary>
     ''' Steps 1-3: creates MainForm, configures (ResourceService started from AppDataPath with
     ''' ServiceComm, GALVANO attached to its memory as client) and creates what the scan uses.
-    ''' Ends the program when the configuration failed (InitConfigure has told the user).
+    ''' Nothing when the configuration failed (InitConfigure has told the user).
     ''' </summary>
     Public Function Start(ServiceComm As String) As MainForm
         ' appsettings.json and NLog.config beside the program are the defaults of AppDataPath, where
         ' the app builder and ResourceService read them.
-        Dim AppData As String = IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData), Reflection.Assembly.GetEntryAssembly.GetName.Name)
+        Dim AppData As String = IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData), If(Reflection.Assembly.GetEntryAssembly, Reflection.Assembly.GetExecutingAssembly).GetName.Name)
         IO.Directory.CreateDirectory(AppData)
         For Each F As String In {"appsettings.json", "NLog.config"}
             If Not IO.File.Exists(IO.Path.Combine(AppData, F)) AndAlso IO.File.Exists(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, F)) Then
@@ -33,7 +33,7 @@ Public Module Startup
         If Environment.OSVersion.Platform = PlatformID.Unix Then Environment.SetEnvironmentVariable("MONO_PATH", AppDomain.CurrentDomain.BaseDirectory)
         Dim Form As New MainForm
         PLC.InitConfigure(ServiceComm)
-        If Not PLC.ConfigureDone Then Environment.Exit(1)
+        If Not PLC.ConfigureDone Then Return Nothing
         ' ResourceService's PLC_Timer (RS485, ST03D, ST06D, DisControl) re-arms while its PLC.Runing
         ' is set: in this process that follows GALVANO's PLC.
         ResourceService.PLC.Runing = True

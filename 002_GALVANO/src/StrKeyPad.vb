@@ -3,7 +3,6 @@ Namespace GALVANO
 ''' Modal text entry: shows SourceValue; on OK StrOutput holds the typed text.
 ''' </summary>
 Public Class StrKeyPad
-    Public Property InputControl As Control
     Public Property SourceValue As String = ""
     Public Property StrOutput As String = ""
     Protected Overrides Sub OnLoad(e As EventArgs)

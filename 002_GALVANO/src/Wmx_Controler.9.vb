@@ -8,6 +8,12 @@ Partial Public NotInheritable Class Wmx_Controler
     ''' axis is idle again. An axis with servo off or an alarm drops the request.
     ''' </summary>
     Public Shared Sub Homeing(ByVal Axis As Wmx_Axis)
+        SyncLock HomeStarted
+            HomeingScan(Axis)
+        End SyncLock
+    End Sub
+
+    Private Shared Sub HomeingScan(ByVal Axis As Wmx_Axis)
         If Not Axis.Homeing Then
             HomeStarted.Remove(Axis)
             Exit Sub

@@ -9,19 +9,32 @@ namespace WMX3ApiCLR
 {
     public class AdvMotion
     {
-        // Alias members (same value) are the other spellings the program's files use.
+        // Alias members (same value) are the other spellings the program's files use (the older dispensing
+        // versions name the trigger point after the segment's start or end).
         public enum PathIntplLookaheadSegmentType
         {
             Linear = 0, Sleep = 1, SetOutputBit = 2, ThroughAndEndCircular = 3, ThroughAndEnd3DCircular = 4,
-            SegTypeLinear = Linear, SegTypeSleep = Sleep, IO_SLEEP = Sleep
+            SegTypeLinear = Linear, SegTypeSleep = Sleep, IO_SLEEP = Sleep,
+            PathIntplLookaheadSegment_Linear = Linear, PathIntplLookaheadSegment_Sleep = Sleep, PathIntplLookaheadSegment_SetOutputBit = SetOutputBit,
+            WMX3Api_PathIntplSegmentLinear = Linear, WMX3Api_PathIntplSegmentSleep = Sleep, WMX3Api_PathIntplSegmentSetOutputBit = SetOutputBit
         }
-        public enum PathIntplLookaheadState { Idle = 0, Executing = 1, Stopping = 2, Stopped = 3 }
+        public enum PathIntplLookaheadState
+        {
+            Idle = 0, Executing = 1, Stopping = 2, Stopped = 3,
+            PathIntplLookaheadState_Running = Executing, WMX3Api_PathIntplLookaheadStateRunning = Executing
+        }
         public enum PathIntplOutputType
         {
             Immediate = 0, CompletedDistance = 1, RemainingDistance = 2, CompletedTime = 3, RemainingTime = 4,
-            OutBit = Immediate, CompletedDist = CompletedDistance, RemainingDist = RemainingDistance
+            OutBit = Immediate, CompletedDist = CompletedDistance, RemainingDist = RemainingDistance,
+            PathIntplOutputType_AtSegmentStart = CompletedDistance, PathIntplOutputType_BeforeSegmentEnd = RemainingDistance,
+            PathIntplOutputType_AfterSegmentEnd = CompletedDistance, PathIntplOutputType_BeforeSegmentEndTime = RemainingTime,
+            PathIntplOutputType_AfterSegmentEndTime = CompletedTime,
+            WMX3Api_PathIntplOuputCurPosToEndExec = CompletedDistance, WMX3Api_PathIntplOuputCurPosOffsetToEndExec = RemainingDistance,
+            WMX3Api_PathIntplOuputTimeBased = CompletedTime, WMX3Api_PathIntplOuputTimeBasedToEndExec = CompletedTime,
+            WMX3Api_PathIntplOuputTimeBasedOffsetToEndExec = RemainingTime
         }
-        public enum PathIntplOutputSource { IOOutput = 0, Immediately = IOOutput }
+        public enum PathIntplOutputSource { IOOutput = 0, Immediately = IOOutput, PathIntplOutputSource_Distance = IOOutput, WMX3Api_PathIntplOutputSourceTime = IOOutput }
 
         public class PathIntplLookaheadConfiguration
         {

@@ -12,6 +12,7 @@ Namespace My
         Protected Overrides Sub OnCreateMainForm()
             ' The command line is ResourceService's ServiceComm (this station's link slice).
             Dim Form As GALVANO.MainForm = GALVANO.Startup.Start(String.Join(" ", Me.CommandLineArgs))
+            If Form Is Nothing Then Environment.Exit(1)
             AddHandler Form.Load, Sub() GALVANO.Startup.Go(Form)
             Me.MainForm = Form
         End Sub
