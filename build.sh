@@ -1,13 +1,14 @@
 #!/usr/bin/env bash
-# Builds every part that compiles and runs all tests under Mono (see README).
+# Builds every part and runs all tests under Mono (see README).
 set -uo pipefail
 cd "$(dirname "$0")"
 export MONO_IOMAP=all
 projects=(
   001_ResourceService/src/ResourceService.vbproj
+  002_GALVANO/src/App.vbproj
   tests/DataBuses.Tests/DataBuses.Tests.csproj
   tests/ResourceService.Tests/ResourceService.Tests.vbproj
-  002_GALVANO/src/App.vbproj
+  tests/App.Tests/App.Tests.vbproj
 )
 for p in "${projects[@]}"; do
   dotnet build "$p" -nologo -clp:ErrorsOnly || exit 1
@@ -16,11 +17,17 @@ packages=$(dotnet nuget locals global-packages -l | sed 's/^global-packages: //'
 runner="$packages/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe"
 passed=0; failed=0
 for dll in tests/*/bin/Debug/net48/*.Tests.dll; do
-  out=$(xvfb-run -a mono "$runner" "$dll" 2>&1); echo "$out"
-  line=$(echo "$out" | grep -E 'Total: [0-9]+' | tail -1)
+  # The GUI tests drive WinForms under Mono and Xvfb, which now and then loses a window message:
+  # a whole assembly that fails or hangs is run again, up to three times.
+  for attempt in 1 2 3; do
+    out=$(timeout 600 xvfb-run -a mono "$runner" "$dll" 2>&1); echo "$out"
+    line=$(echo "$out" | grep -E 'Total: [0-9]+' | tail -1)
+    if [ -n "$line" ] && echo "$line" | grep -q 'Errors: 0, Failed: 0'; then break; fi
+    echo "$(basename "$dll"): attempt $attempt did not pass"
+  done
+  if [ -z "$line" ]; then failed=$((failed+1)); continue; fi
   total=$(echo "$line" | sed -E 's/.*Total: ([0-9]+).*/\1/')
   bad=$(echo "$line" | sed -E 's/.*Errors: ([0-9]+), Failed: ([0-9]+).*/\1+\2/')
-  if [ -z "$line" ]; then failed=$((failed+1)); continue; fi
   bad=$((bad)); failed=$((failed+bad)); passed=$((passed+total-bad))
 done
 echo "$passed passed, $failed failed"

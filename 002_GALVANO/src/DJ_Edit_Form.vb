@@ -949,7 +949,7 @@ Partial Public Class DJ_Edit_Form
                                 Me.MyNumericUpDown1.Value = Dis.AxisX.Position - Dis.OriginPos.X - Dis.MoveOffset(MyComboBox1.SelectedIndex)
                                 Me.MyNumericUpDown2.Value = Dis.AxisY.Position - Dis.OriginPos.Y - Dis.MoveOffset.Y(MyComboBox1.SelectedIndex)
                                 Me.MyNumericUpDown3.Value = Dis.AxisZ.Position - Dis.OriginPos.Z - Dis.MoveOffset.Z(MyComboBox1.SelectedIndex)
-                                Me.MyNumericUpDown14.Value = Dis.AxisA.Position - Dis.OriginPos.A - Dis.MoveOffset.A(MyComboBox1.SelectedIndex)
+                                Me.MyNumericUpDown14.Value = Dis.AxisA.Position - Dis.MoveOffset.A(MyComboBox1.SelectedIndex)
                             Else
                                 If (SysLanguage = LanguageEnum.英文) Then
                                     MsgBox("Beyond the current position or the motor not home", MsgBoxStyle.OkOnly, "error")
@@ -965,7 +965,7 @@ Partial Public Class DJ_Edit_Form
                                 Me.MyNumericUpDown1.Value = Dis.AxisX.Position - Dis.OriginPos.X - Dis.MoveOffset(MyComboBox1.SelectedIndex)
                                 Me.MyNumericUpDown2.Value = Dis.AxisY.Position - Dis.OriginPos.Y - Dis.MoveOffset.Y(MyComboBox1.SelectedIndex)
                                 Me.MyNumericUpDown3.Value = Dis.AxisZ.Position - Dis.OriginPos.Z - Dis.MoveOffset.Z(MyComboBox1.SelectedIndex)
-                                Me.MyNumericUpDown14.Value = Dis.AxisA.Position - Dis.OriginPos.A - Dis.MoveOffset.A(MyComboBox1.SelectedIndex)
+                                Me.MyNumericUpDown14.Value = Dis.AxisA.Position - Dis.MoveOffset.A(MyComboBox1.SelectedIndex)
                             Else
                                 If (SysLanguage = LanguageEnum.英文) Then
                                     MsgBox("Beyond the current position or the motor not home", MsgBoxStyle.OkOnly, "error")
@@ -985,7 +985,7 @@ Partial Public Class DJ_Edit_Form
                                 Me.MyNumericUpDown1.Value = Dis.AxisX.Position - Dis.OriginPos.X - Dis.MoveOffset(MyComboBox1.SelectedIndex)
                                 Me.MyNumericUpDown2.Value = Dis.AxisY.Position - Dis.OriginPos.Y - Dis.MoveOffset.Y(MyComboBox1.SelectedIndex)
                                 Me.MyNumericUpDown3.Value = Dis.AxisZ.Position - Dis.OriginPos.Z - Dis.MoveOffset.Z(MyComboBox1.SelectedIndex)
-                                Me.MyNumericUpDown14.Value = Dis.AxisA.Position - Dis.OriginPos.A - Dis.MoveOffset.A(MyComboBox1.SelectedIndex)
+                                Me.MyNumericUpDown14.Value = Dis.AxisA.Position - Dis.MoveOffset.A(MyComboBox1.SelectedIndex)
                             Else
                                 If (SysLanguage = LanguageEnum.英文) Then
                                     MsgBox("Beyond the current position or the motor not home", MsgBoxStyle.OkOnly, "error")

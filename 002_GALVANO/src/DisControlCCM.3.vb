@@ -235,7 +235,7 @@ Partial Public Class DisControlCCM
       ToolStripComboBox1.SelectedIndex = 0
       Dis.ReadXml(False)
       ' Calling Init again adds a second handler, and ManualChange then runs twice per update.
-      AddHandler PLC.Manual.DataUpdate, AddressOf ManualChange
+      ' BitOtherClass has no DataUpdate event in this version: AddHandler PLC.Manual.DataUpdate, AddressOf ManualChange
    End Sub
 
    Public ReadOnly Property SelectionPosition As Integer

@@ -36,7 +36,7 @@ Partial Public Class DisControlCCM
                 Pos.Side = Start.Side
                 ' A start point is resolved with GetPosType.NotBc, while pass, end and corner
                 ' points use GetPosType.Dis.
-                Dis.Unit.GetPos(Pos, PlatformUnitCCM.GetPosType.NotBc)
+                Pos = Dis.Unit.GetPos(Pos, PlatformUnitCCM.GetPosType.NotBc)
                 ' The product thickness shown is the gap looked up by the point's side and gap
                 ' position number.
                 NeedleDisplay1.ProductObj.Thickness = Dis.Unit.Gap(Start.Side, Start.GapPosNum)
@@ -53,7 +53,7 @@ Partial Public Class DisControlCCM
                 Pos.Pos.A = Init.TiltAngle
                 Pos.GapPosNum = Pass.GapPosNum
                 Pos.Side = Pass.Side
-                Dis.Unit.GetPos(Pos, PlatformUnitCCM.GetPosType.Dis)
+                Pos = Dis.Unit.GetPos(Pos, PlatformUnitCCM.GetPosType.Dis)
                 NeedleDisplay1.ProductObj.Thickness = Dis.Unit.Gap(Pass.Side, Pass.GapPosNum)
                 NeedleDisplay1.TiltAngle = Init.TiltAngle
                 NeedleDisplayDraw()
@@ -68,7 +68,7 @@ Partial Public Class DisControlCCM
                 APos.Pos.A = Init.TiltAngle
                 APos.GapPosNum = [End].GapPosNum
                 APos.Side = [End].Side
-                Dis.Unit.GetPos(APos, PlatformUnitCCM.GetPosType.Dis)
+                APos = Dis.Unit.GetPos(APos, PlatformUnitCCM.GetPosType.Dis)
                 NeedleDisplay1.ProductObj.Thickness = Dis.Unit.Gap([End].Side, [End].GapPosNum)
                 NeedleDisplay1.TiltAngle = Init.TiltAngle
                 NeedleDisplayDraw()
@@ -83,7 +83,7 @@ Partial Public Class DisControlCCM
                 CPos.Pos.A = Init.TiltAngle
                 CPos.GapPosNum = Corner.GapPosNum
                 CPos.Side = Corner.Side
-                Dis.Unit.GetPos(CPos, PlatformUnitCCM.GetPosType.Dis)
+                CPos = Dis.Unit.GetPos(CPos, PlatformUnitCCM.GetPosType.Dis)
                 NeedleDisplay1.ProductObj.Thickness = Dis.Unit.Gap(Corner.Side, Corner.GapPosNum)
                 NeedleDisplay1.TiltAngle = Init.TiltAngle
                 NeedleDisplayDraw()

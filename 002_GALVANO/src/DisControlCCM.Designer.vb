@@ -7,7 +7,7 @@ Partial Class DisControlCCM
         Me.components = New System.ComponentModel.Container()
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(DisControlCCM))
         Me.SplitContainerEx1 = New GALVANO.SplitContainerEx()
-        Me.C_NdividualImage1 = New ZalbetoAvision.C_NdividualImage()
+        Me.C_NdividualImage1 = New QuintinAvision.C_NdividualImage()
         Me.NeedleDisplay1 = New NeedleDisplay()
         Me.StatusStrip1 = New System.Windows.Forms.StatusStrip()
         Me.Status = New System.Windows.Forms.ToolStripStatusLabel()
@@ -99,7 +99,7 @@ Partial Class DisControlCCM
         '
         'C_NdividualImage1
         '
-        Me.C_NdividualImage1.ControlVision = ZalbetoAvision.IsVision.NewCamera
+        Me.C_NdividualImage1.ControlVision = QuintinAvision.IsVision.NewCamera
         Me.C_NdividualImage1.DefaultText = 1
         Me.C_NdividualImage1.Dock = System.Windows.Forms.DockStyle.Fill
         Me.C_NdividualImage1.Location = New System.Drawing.Point(0, 0)

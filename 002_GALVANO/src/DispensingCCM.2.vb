@@ -294,7 +294,7 @@ Partial Public Class DispensingCCM
         Default Public ReadOnly Property ActualVel(Dis As DispensingCCM) As Double
             Get
                 Select Case Dis.ValveSelect
-                    Case ValveMode.CCM
+                    Case ValveMode.Camera
                         Return CameraVel
                     Case Else
                         Return DisVel * Dis.VelOffset

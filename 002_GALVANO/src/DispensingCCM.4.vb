@@ -108,7 +108,7 @@ Partial Public Class DispensingCCM
         Friend Sub Run(ByVal i As Integer, ByVal Dis As DispensingCCM)
 
             Dim DJPos As New DispensingCCM.DisPos
-            Dim DotPos As New WMX3Net.CoreMotion.BaseStructure.XYZCAPosition
+            Dim DotPos As New BaseStructure.XYZCAPosition
 
             DJPos.Pos.X = X
             DJPos.Pos.Y = Y
@@ -133,9 +133,9 @@ Partial Public Class DispensingCCM
             ' BaseDis and the selected valve's offsets are added only after the inverse
             ' calculation. The slow-descent Z below repeats this sum so that both segments share
             ' one reference.
-            Dis.EndDot.Pos.X = DotPos.X + Dis.BaseDis.X + Dis.Item(Dis.ValveSelect).X
-            Dis.EndDot.Pos.Y = DotPos.Y + Dis.BaseDis.Y + Dis.Item(Dis.ValveSelect).Y
-            Dis.EndDot.Pos.Z = DotPos.Z + Dis.BaseDis.Z + Dis.Item(Dis.ValveSelect).Z
+            Dis.EndDot.Pos.X = DotPos.X + Dis.BaseDis.X + Dis.ValveOffset(Dis.ValveSelect).X
+            Dis.EndDot.Pos.Y = DotPos.Y + Dis.BaseDis.Y + Dis.ValveOffset(Dis.ValveSelect).Y
+            Dis.EndDot.Pos.Z = DotPos.Z + Dis.BaseDis.Z + Dis.ValveOffset(Dis.ValveSelect).Z
             Dis.EndDot.Pos.A = DotPos.A
             ' The machine C compensation and the dispensing C offset are added on top of the
             ' computed C angle.
@@ -143,7 +143,7 @@ Partial Public Class DispensingCCM
 
             ' The point's speed is scaled by Dis.Init.Item(Dis)/1000. For example, Vel 30 with a
             ' factor of 100 gives 3.
-            Dis.EndDot.Vel = Dis.Init.Item(Dis) * Vel / 1000
+            Dis.EndDot.Vel = Dis.Init.ActualVel(Dis) * Vel / 1000
             Dis.EndDot.EndVel = 0
 
             Dis.EndDot.GapPosNum = GapPosNum
@@ -183,7 +183,7 @@ Partial Public Class DispensingCCM
             ' This lowers Z by Slow_L below the dispensing height. Slow_Vel is passed unscaled as
             ' both speed and end speed, so the segment runs at a constant speed.
             If Slow_L > 0 Then
-                Dis.EndDot.Pos.Z = DotPos.Z - Slow_L + Dis.BaseDis.Z + Dis.Item(Dis.ValveSelect).Z
+                Dis.EndDot.Pos.Z = DotPos.Z - Slow_L + Dis.BaseDis.Z + Dis.ValveOffset(Dis.ValveSelect).Z
                 Dis.EndDot.Vel = Slow_Vel
                 Dis.EndDot.EndVel = Slow_Vel
                 Dis.Conti_Lines(Dis.EndDot.Pos, Dis.EndDot.Vel, Dis.EndDot.EndVel)

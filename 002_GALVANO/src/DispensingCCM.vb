@@ -2,7 +2,7 @@ Imports System.ComponentModel
 Imports kintaidotnetxl
 Imports Module1
 Imports PLC
-Imports Math
+Imports System.Math
 Imports System.IO
 Imports Garretor.Distributed.ID.SnowFlake
 Imports System.Threading.Tasks

@@ -8,17 +8,17 @@ Partial Public Class IOForm
     ''' </summary>
     Private Sub IOForm_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         For i As Integer = 0 To 15
-            BitLamp(i) = New PLCLamp1 With {.Dock = DockStyle.Fill}
+            BitLamp(i) = New PLCLamp1 With {.Dock = DockStyle.Fill, .Margin = New Padding(2)}
             Bit_Remarks(i) = NewRemarks()
             TableLayoutPanel1.Controls.Add(BitLamp(i), 0, i + 1)
             TableLayoutPanel1.Controls.Add(Bit_Remarks(i), 2, i + 1)
-            DT_(i) = New Label With {.Dock = DockStyle.Fill, .TextAlign = ContentAlignment.MiddleLeft}
+            DT_(i) = New Label With {.Dock = DockStyle.Fill, .TextAlign = ContentAlignment.MiddleLeft, .ForeColor = Color.White}
             DT_Lamp(i) = New PLCNumInput With {.Dock = DockStyle.Fill}
             DT_Remarks(i) = NewRemarks()
             TableLayoutPanel9.Controls.Add(DT_(i), 0, i + 1)
             TableLayoutPanel9.Controls.Add(DT_Lamp(i), 1, i + 1)
             TableLayoutPanel9.Controls.Add(DT_Remarks(i), 3, i + 1)
-            TC_(i) = New PLCLamp1 With {.Dock = DockStyle.Fill}
+            TC_(i) = New PLCLamp1 With {.Dock = DockStyle.Fill, .Margin = New Padding(2)}
             TCS_Lamp(i) = New PLCNumInput With {.Dock = DockStyle.Fill}
             TCE_Lamp(i) = New PLCNumInput With {.Dock = DockStyle.Fill}
             TC_Remarks(i) = NewRemarks()
@@ -35,7 +35,7 @@ Partial Public Class IOForm
     End Sub
 
     Private Shared Function NewRemarks() As Label
-        Return New Label With {.Dock = DockStyle.Fill, .TextAlign = ContentAlignment.MiddleLeft, .AutoEllipsis = True}
+        Return New Label With {.Dock = DockStyle.Fill, .TextAlign = ContentAlignment.MiddleLeft, .AutoEllipsis = True, .ForeColor = Color.White}
     End Function
 
     Private Sub IOForm_FormClosed(sender As Object, e As FormClosedEventArgs) Handles MyBase.FormClosed

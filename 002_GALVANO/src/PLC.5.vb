@@ -104,8 +104,6 @@ Partial Public Class PLC
             CType(cfg, IAppBuilder).Config(System.Environment.GetCommandLineArgs(), AppDataPath)
             CType(cfg, IAppBuilder).AddWMX3()
             Wmx_ControlerBase.Open()
-            Wmx_ControlerBase.Open()
-            Wmx_ControlerBase.Open()
 
             Alm = New GALVANO.Alm
             Dis = New List(Of Dispensing)

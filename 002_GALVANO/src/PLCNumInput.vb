@@ -85,7 +85,7 @@ Partial Public Class PLCNumInput
             ' Each listed mode resets DecimalPlaces to 0, so set DecimalPlaces after ShowMode.
             ' Other modes keep the current places.
             Select Case value
-                Case ShowModeEnum.十进制
+                Case ShowModeEnum.二进制
                     MyDecimalPlaces = 0
                 Case ShowModeEnum.十六进制
                     MyDecimalPlaces = 0

@@ -199,6 +199,7 @@ Public Class WmxSystem
    ''' </summary>
    Shared Function VersionStr() As String
       Dim r As String = ""
+      If Assembly.GetEntryAssembly Is Nothing Then Return r
       Dim attribute As AssemblyInformationalVersionAttribute = Assembly.GetEntryAssembly.GetCustomAttribute(Of AssemblyInformationalVersionAttribute)()
       If attribute.InformationalVersion IsNot Nothing Then
          Select Case Language.SysLanguage

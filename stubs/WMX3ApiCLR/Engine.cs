@@ -118,7 +118,17 @@ namespace WMX3ApiCLR.Simulation
         {
             if (!Started) return;
             long due = (long)(clock.Elapsed.TotalSeconds / Dt);
-            while (cycle < due) { Step(); cycle++; }
+            while (cycle < due)
+            {
+                if (Moves.Count == 0)
+                {
+                    // Nothing moves: the cycles that are due change nothing but the speeds (all 0).
+                    foreach (var a in Axes) { a.Vel = 0; a.PrevPos = a.Pos; }
+                    cycle = due;
+                    break;
+                }
+                Step(); cycle++;
+            }
         }
 
         static void Step()

@@ -2,7 +2,7 @@ Imports GALVANO
 Imports WMX3ApiCLR.Simulation
 Imports Xunit
 
-<Collection("Dispensing")>
+<Collection("Motion")>
 Public Class MotionAxisTests
     Sub New()
         MotionRig.Start()

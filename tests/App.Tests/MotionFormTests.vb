@@ -4,7 +4,7 @@ Imports GALVANO
 Imports WMX3ApiCLR.Simulation
 Imports Xunit
 
-<Collection("Dispensing")>
+<Collection("Motion")>
 Public Class MotionFormTests
     Sub New()
         MotionRig.Start()

@@ -4,8 +4,8 @@ Imports GALVANO
 Imports WMX3ApiCLR.Simulation
 Imports Xunit
 
-''' <summary>IOForm's bit and register pages, beside the keypad tests (one keypad serves all).</summary>
-<Collection("Data")>
+''' <summary>IOForm's bit and register pages.</summary>
+<Collection("Motion")>
 Public Class MotionIoFormTests
     Sub New()
         MotionRig.Start()

@@ -67,3 +67,11 @@ Public Module MotionRig
         Return A
     End Function
 End Module
+
+''' <summary>
+''' The motion tests run alone: PLCRun, the E-stop, the output words and the keypad are shared by every test
+''' of the process.
+''' </summary>
+<Xunit.CollectionDefinition("Motion", DisableParallelization:=True)>
+Public Class MotionCollection
+End Class

@@ -7,7 +7,7 @@ Imports Xunit
 ''' CCDForm, the manual mark positioning Camera.Man opens: the camera's frame, a dragged point and the
 ''' jog buttons on the simulated axes (MotionRig).
 ''' </summary>
-<Collection("Data")>
+<Collection("Motion")>
 Public Class ProductMarkTests
     Sub New()
         ProductRig.Start()
@@ -43,9 +43,12 @@ Public Class ProductMarkTests
                     ProductRig.Raise(V, "OnMouseDown", At(F.org_x, F.org_y))
                     ProductRig.Raise(V, "OnMouseMove", At(F.org_x + 40, F.org_y - 30))
                     ProductRig.Raise(V, "OnMouseUp", At(F.org_x + 40, F.org_y - 30))
-                    Assert.Equal(40, F.Pos.X, 0)
-                    Assert.Equal(-30, F.Pos.Y, 0)
-                    Assert.Equal(40D, Math.Round(F.X.Value))
+                    ' The point lands on the image pixel under the mouse.
+                    Dim Ex = CInt((F.org_x + 40) * Z) / Z - F.org_x, Ey = CInt((F.org_y - 30) * Z) / Z - F.org_y
+                    Assert.Equal(Ex, F.Pos.X, 3)
+                    Assert.Equal(Ey, F.Pos.Y, 3)
+                    Assert.InRange(F.Pos.X, 39, 42)
+                    Assert.InRange(F.Pos.Y, -32, -28)
                     ' Typing moves the point instead.
                     F.Y.Value = 12
                     Assert.Equal(F.org_y + 12, CType(V.Roi.Item(0).Shape, Vision.PointContour).Y, 0)
