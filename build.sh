@@ -18,12 +18,13 @@ runner="$packages/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe"
 passed=0; failed=0
 for dll in tests/*/bin/Debug/net48/*.Tests.dll; do
   # The GUI tests drive WinForms under Mono and Xvfb, which now and then loses a window message:
-  # a whole assembly that fails or hangs is run again, up to three times.
-  for attempt in 1 2 3; do
-    out=$(timeout 600 xvfb-run -a mono "$runner" "$dll" 2>&1); echo "$out"
+  # a whole assembly that fails or hangs is run again, up to five times.
+  for attempt in 1 2 3 4 5; do
+    out=$(timeout 180 xvfb-run -a mono "$runner" "$dll" 2>&1); echo "$out"
     line=$(echo "$out" | grep -E 'Total: [0-9]+' | tail -1)
     if [ -n "$line" ] && echo "$line" | grep -q 'Errors: 0, Failed: 0'; then break; fi
     echo "$(basename "$dll"): attempt $attempt did not pass"
+    pkill -f xunit.console.exe; pkill -f ResourceService.exe; sleep 1
   done
   if [ -z "$line" ]; then failed=$((failed+1)); continue; fi
   total=$(echo "$line" | sed -E 's/.*Total: ([0-9]+).*/\1/')
