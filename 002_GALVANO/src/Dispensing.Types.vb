@@ -198,14 +198,4 @@ Public Class MachineSetValue
     End Enum
 End Class
 
-''' <summary>
-''' Stand-in for the program's hidden string table (used by the DJ_Altimetry, DJ_Action, DJ_Array and
-''' DJ_ArrayEnd texts): Decode(n) gives the placeholder "S" &amp; n, the same each time; the real texts
-''' are not decoded.
-''' </summary>
-Public NotInheritable Class EncodedStrings
-    Public Shared Function Decode(ByVal n As Integer) As String
-        Return "S" & n
-    End Function
-End Class
 End Namespace
