@@ -15,21 +15,40 @@ for p in "${projects[@]}"; do
 done
 packages=$(dotnet nuget locals global-packages -l | sed 's/^global-packages: //')
 runner="$packages/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe"
+# One X server for every GUI test; each test class runs in a process of its own.
+for n in $(seq 90 199); do [ -e /tmp/.X$n-lock ] || break; done
+Xvfb :$n -screen 0 1280x1024x24 -nolisten tcp >/dev/null 2>&1 & xvfb=$!
+trap 'kill $xvfb 2>/dev/null' EXIT
+for i in $(seq 50); do [ -e /tmp/.X11-unix/X$n ] && break; sleep 0.2; done
+export DISPLAY=:$n
+# The full names of the classes that hold tests, from the sources of a test project.
+test_classes() {
+  local root; root=$(sed -n 's:.*<RootNamespace>\(.*\)</RootNamespace>.*:\1:p' "$1"/*.*proj)
+  for f in "$1"/*.vb "$1"/*.cs; do
+    [ -e "$f" ] && awk -v root="$root" '
+      /^[ \t]*[Nn]amespace /{ns=$2; sub(/[;{].*/,"",ns)}
+      /(Public|public)( NotInheritable| sealed)? [Cc]lass /{for(i=1;i<=NF;i++) if($i ~ /^[Cc]lass$/){c=$(i+1); sub(/[^A-Za-z0-9_].*/,"",c)}}
+      /<(Fact|Theory)|\[(Fact|Theory)/{if(c!="" && !(c in s)){s[c]=1; n=root; if(ns!="") n=(n==""?ns:n"."ns); print (n==""?c:n"."c)}}' "$f"
+  done
+}
 passed=0; failed=0
 for dll in tests/*/bin/Debug/net48/*.Tests.dll; do
-  # The GUI tests drive WinForms under Mono and Xvfb, which now and then loses a window message:
-  # a whole assembly that fails or hangs is run again, up to five times.
-  for attempt in 1 2 3 4 5; do
-    out=$(timeout 180 xvfb-run -a mono "$runner" "$dll" 2>&1); echo "$out"
-    line=$(echo "$out" | grep -E 'Total: [0-9]+' | tail -1)
-    if [ -n "$line" ] && echo "$line" | grep -q 'Errors: 0, Failed: 0'; then break; fi
-    echo "$(basename "$dll"): attempt $attempt did not pass"
-    pkill -f xunit.console.exe; pkill -f ResourceService.exe; sleep 1
+  for class in $(test_classes "$(dirname "$dll")/../../.."); do
+    # WinForms under Mono and Xvfb now and then loses a window message: a class that fails or
+    # hangs is run again, up to five times.
+    for attempt in 1 2 3 4 5; do
+      out=$(timeout 120 mono "$runner" "$dll" -class "$class" 2>&1)
+      line=$(echo "$out" | grep -E 'Total: [0-9]+' | tail -1)
+      if [ -n "$line" ] && echo "$line" | grep -q 'Errors: 0, Failed: 0'; then break; fi
+      echo "$out"; echo "$class: attempt $attempt did not pass"
+      pkill -f ResourceService.exe; sleep 1
+    done
+    echo "$class: $line"
+    if [ -z "$line" ]; then failed=$((failed+1)); continue; fi
+    total=$(echo "$line" | sed -E 's/.*Total: ([0-9]+).*/\1/')
+    bad=$(echo "$line" | sed -E 's/.*Errors: ([0-9]+), Failed: ([0-9]+).*/\1+\2/')
+    bad=$((bad)); failed=$((failed+bad)); passed=$((passed+total-bad))
   done
-  if [ -z "$line" ]; then failed=$((failed+1)); continue; fi
-  total=$(echo "$line" | sed -E 's/.*Total: ([0-9]+).*/\1/')
-  bad=$(echo "$line" | sed -E 's/.*Errors: ([0-9]+), Failed: ([0-9]+).*/\1+\2/')
-  bad=$((bad)); failed=$((failed+bad)); passed=$((passed+total-bad))
 done
 echo "$passed passed, $failed failed"
 [ "$failed" -eq 0 ] && [ "$passed" -gt 0 ]

@@ -17,7 +17,8 @@ Public Module MotionRig
             If Not Wmx_ControlerBase.Enable Then
                 Wmx_ControlerBase.ShowErrors = False
                 Call New Garretor.DispenserApp.DefaultAppBuilder().AddWMX3()
-                Assert(Wmx_ControlerBase.Open(), "Open")
+                ' On the UI thread, as InitConfigure opens it: Open fills the shared TreeView1.
+                ControlsRig.OnUi(Sub() Assert(Wmx_ControlerBase.Open(), "Open"))
             End If
         End SyncLock
         ControlsRig.SetRun(True)
