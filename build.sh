@@ -15,9 +15,10 @@ for p in "${projects[@]}"; do
 done
 packages=$(dotnet nuget locals global-packages -l | sed 's/^global-packages: //')
 runner="$packages/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe"
-# One X server for every GUI test; each test class runs in a process of its own.
+# One X server for every GUI test (-noreset: it stays up between the test processes); each test class
+# runs in a process of its own.
 for n in $(seq 90 199); do [ -e /tmp/.X$n-lock ] || break; done
-Xvfb :$n -screen 0 1280x1024x24 -nolisten tcp >/dev/null 2>&1 & xvfb=$!
+Xvfb :$n -screen 0 1280x1024x24 -nolisten tcp -noreset >/dev/null 2>&1 & xvfb=$!
 trap 'kill $xvfb 2>/dev/null' EXIT
 for i in $(seq 50); do [ -e /tmp/.X11-unix/X$n ] && break; sleep 0.2; done
 export DISPLAY=:$n
