@@ -135,10 +135,12 @@ Public Class StartDomain
     Public ReadOnly Dir As String = Path.Combine(Path.GetTempPath(), "start-tests-" & Guid.NewGuid().ToString("N"))
     Private ReadOnly Domain As AppDomain
     Private Closed As Boolean
+    Private ReadOnly Saved As String()
 
     Sub New()
-        ' The data tests' block is set up first; from then on the variables below are this start's.
+        ' The data tests' block is set up first; until Dispose the variables below are this start's.
         DataRig.Start()
+        Saved = {Environment.GetEnvironmentVariable("PLC_SHM_DIR"), Environment.GetEnvironmentVariable("XDG_CONFIG_HOME")}
         Directory.CreateDirectory(Path.Combine(Dir, "shm"))
         Environment.SetEnvironmentVariable("PLC_SHM_DIR", Path.Combine(Dir, "shm"))
         Environment.SetEnvironmentVariable("XDG_CONFIG_HOME", Path.Combine(Dir, "config"))
@@ -204,6 +206,9 @@ Public Class StartDomain
         Finally
             If Not DataRig.WaitFor(Function() Not ServiceRunning(), 10) Then StopService()
             AppDomain.Unload(Domain)
+            ' The other tests of the process go on with the data tests' block.
+            Environment.SetEnvironmentVariable("PLC_SHM_DIR", Saved(0))
+            Environment.SetEnvironmentVariable("XDG_CONFIG_HOME", Saved(1))
             Try
                 Directory.Delete(Dir, True)
             Catch ex As IOException
