@@ -371,22 +371,7 @@ Partial Public Class DisControl
         Next
 
         ' On completion no row is highlighted, and every row returns to its type colour.
-        For B = 0 To DotTableDataGridView.Rows.Count - 1
-            Select Case Dispensing.DJ_GetType(DotTableDataGridView.Rows(B).Cells(1).Value)
-                Case Dispensing.DJ_Type.移动
-                    DotTableDataGridView.Rows(B).DefaultCellStyle.BackColor = Color.SkyBlue
-                Case Dispensing.DJ_Type.起始点, Dispensing.DJ_Type.结束点, Dispensing.DJ_Type.直线, Dispensing.DJ_Type.多段线, Dispensing.DJ_Type.组合直线, Dispensing.DJ_Type.点涂, Dispensing.DJ_Type.三点圆弧, Dispensing.DJ_Type.圆心圆弧, Dispensing.DJ_Type.曲线
-                    DotTableDataGridView.Rows(B).DefaultCellStyle.BackColor = Color.Wheat
-                Case Dispensing.DJ_Type.驱动
-                    DotTableDataGridView.Rows(B).DefaultCellStyle.BackColor = Color.YellowGreen
-                Case Dispensing.DJ_Type.移动选择
-                    DotTableDataGridView.Rows(B).DefaultCellStyle.BackColor = Color.Pink
-                Case Dispensing.DJ_Type.定位拍照, Dispensing.DJ_Type.定位计算, Dispensing.DJ_Type.测高
-                    DotTableDataGridView.Rows(B).DefaultCellStyle.BackColor = Color.Khaki
-                Case Else
-                    DotTableDataGridView.Rows(B).DefaultCellStyle.BackColor = Color.LightGray
-            End Select
-        Next
+        RunCompleteColours()
     End Sub
 
     Private Sub MarkChangeEx()

@@ -52,7 +52,7 @@ Partial Public Class DisControl
         If Dis IsNot Nothing Then Dis.TableRowsCount = DotTableDataGridView.Rows.Count
     End Sub
 
-    ''' <summary>Row colours by step type, as RunCompleteEx sets them.</summary>
+    ''' <summary>Row colours by step type: after a run (RunCompleteEx) and after each load of the table.</summary>
     Private Sub RunCompleteColours()
         For B = 0 To DotTableDataGridView.Rows.Count - 1
             Select Case Dispensing.DJ_GetType(DotTableDataGridView.Rows(B).Cells(1).Value)

@@ -55,18 +55,12 @@ Public Class InterfaceCurve
     End Sub
 
     ''' <summary>
-    ''' Shows the step's points, one row each (X, Y, Z and the attitude A, B, C), and selects the picked one.
+    ''' Shows the step's points, one row each, and selects the picked one.
     ''' </summary>
     Private Sub FillPoints()
         If Obj.Position Is Nothing Then Obj.Position = New List(Of XYZPosition)
         If Obj.Attitude Is Nothing Then Obj.Attitude = New List(Of ABCPosition)
-        DataGridView1.Rows.Clear()
-        For j As Integer = 0 To Obj.Position.Count - 1
-            Dim g As ABCPosition = If(j < Obj.Attitude.Count, Obj.Attitude(j), New ABCPosition)
-            DataGridView1.Rows.Add(Format(Obj.Position(j).X, 3), Format(Obj.Position(j).Y, 3), Format(Obj.Position(j).Z, 3), Format(g.A, 3), Format(g.B, 3), Format(g.C, 3))
-        Next
-        If SelectNum > Obj.Position.Count Then SelectNum = Obj.Position.Count
-        If SelectNum > 0 Then DataGridView1.Rows(SelectNum - 1).Selected = True Else DataGridView1.ClearSelection()
+        ShowPoints(DataGridView1, Obj.Position, Obj.Attitude, SelectNum)
     End Sub
 
     ''' <summary>Picking a row makes that point the editable one in the program view.</summary>
@@ -81,62 +75,30 @@ Public Class InterfaceCurve
     ''' <summary>A typed cell value replaces that coordinate of the point; text that is no number is put back.</summary>
     Private Sub DataGridView1_CellEndEdit(sender As Object, e As DataGridViewCellEventArgs) Handles DataGridView1.CellEndEdit
         If Loading OrElse e.RowIndex < 0 OrElse e.RowIndex >= Obj.Position.Count Then Return
-        Dim v As Double
-        If Not Double.TryParse(CStr(DataGridView1.Rows(e.RowIndex).Cells(e.ColumnIndex).Value), v) Then
+        If Not SetPointCell(Obj.Position, Obj.Attitude, e.RowIndex, e.ColumnIndex, CStr(DataGridView1.Rows(e.RowIndex).Cells(e.ColumnIndex).Value)) Then
             Loading = True : FillPoints() : Loading = False
             Return
         End If
-        While Obj.Attitude.Count < Obj.Position.Count
-            Obj.Attitude.Add(New ABCPosition)
-        End While
-        Dim p As XYZPosition = Obj.Position(e.RowIndex)
-        Dim g As ABCPosition = Obj.Attitude(e.RowIndex)
-        Select Case e.ColumnIndex
-            Case 0 : p.X = v
-            Case 1 : p.Y = v
-            Case 2 : p.Z = v
-            Case 3 : g.A = v
-            Case 4 : g.B = v
-            Case 5 : g.C = v
-        End Select
-        Obj.Position(e.RowIndex) = p
-        Obj.Attitude(e.RowIndex) = g
         Changed()
     End Sub
 
     ''' <summary>Adds a point after the picked one (a copy of it), or at the end.</summary>
     Private Sub MyButton1_Click(sender As Object, e As EventArgs) Handles MyButton1.Click
-        While Obj.Attitude.Count < Obj.Position.Count
-            Obj.Attitude.Add(New ABCPosition)
-        End While
-        Dim At As Integer = If(SelectNum > 0, SelectNum, Obj.Position.Count)
-        Dim p As New XYZPosition, g As New ABCPosition
-        If At > 0 Then p = Obj.Position(At - 1) : g = Obj.Attitude(At - 1)
-        Obj.Position.Insert(At, p)
-        Obj.Attitude.Insert(At, g)
-        SelectNum = At + 1
+        InsertPoint(Obj.Position, Obj.Attitude, SelectNum)
         Loading = True : FillPoints() : Loading = False
         Changed()
     End Sub
 
     ''' <summary>Removes the picked point.</summary>
     Private Sub MyButton2_Click(sender As Object, e As EventArgs) Handles MyButton2.Click
-        If SelectNum < 1 OrElse SelectNum > Obj.Position.Count Then Return
-        Obj.Position.RemoveAt(SelectNum - 1)
-        If SelectNum - 1 < Obj.Attitude.Count Then Obj.Attitude.RemoveAt(SelectNum - 1)
-        SelectNum = Math.Min(SelectNum, Obj.Position.Count)
+        If Not RemovePoint(Obj.Position, Obj.Attitude, SelectNum) Then Return
         Loading = True : FillPoints() : Loading = False
         Changed()
     End Sub
 
     ''' <summary>Puts the current axis position into the picked point.</summary>
     Private Sub MyButton3_Click(sender As Object, e As EventArgs) Handles MyButton3.Click
-        If SelectNum < 1 OrElse SelectNum > Obj.Position.Count Then Return
-        Dim p As XYZPosition = Obj.Position(SelectNum - 1)
-        Dim X As Double = p.X, Y As Double = p.Y, Z As Double = p.Z
-        If DisControl Is Nothing OrElse Not Teach(X, Y, Z) Then Return
-        p.X = X : p.Y = Y : p.Z = Z
-        Obj.Position(SelectNum - 1) = p
+        If DisControl Is Nothing OrElse Not Teach() Then Return
         Loading = True : FillPoints() : Loading = False
         Changed()
     End Sub
@@ -145,8 +107,8 @@ Public Class InterfaceCurve
         DisControl.AddPoint(Obj, DisControl.SelectionPosition)
     End Sub
 
-    Private Function Teach(ByRef X As Double, ByRef Y As Double, ByRef Z As Double) As Boolean
-        Return ReadTeachPosition(DisControl.Dis, X, Y, Z)
+    Private Function Teach() As Boolean
+        Return TeachPoint(DisControl.Dis, Obj.Position, SelectNum)
     End Function
 
     ''' <summary>

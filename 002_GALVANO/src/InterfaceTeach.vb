@@ -80,6 +80,75 @@ Friend Module InterfaceTeach
         Return True
     End Function
 
+    ''' <summary>
+    ''' The points of a many-point step (DJ_Lines, DJ_Curve) in its grid, one row each (X, Y, Z and the
+    ''' attitude A, B, C), with the picked one (SelectNum, from 1; 0 = none) selected.
+    ''' </summary>
+    Friend Sub ShowPoints(Grid As DataGridView, Position As List(Of XYZPosition), Attitude As List(Of ABCPosition), ByRef SelectNum As Integer)
+        Grid.Rows.Clear()
+        For j As Integer = 0 To Position.Count - 1
+            Dim g As ABCPosition = If(j < Attitude.Count, Attitude(j), New ABCPosition)
+            Grid.Rows.Add(Format(Position(j).X, 3), Format(Position(j).Y, 3), Format(Position(j).Z, 3), Format(g.A, 3), Format(g.B, 3), Format(g.C, 3))
+        Next
+        If SelectNum > Position.Count Then SelectNum = Position.Count
+        If SelectNum > 0 Then Grid.Rows(SelectNum - 1).Selected = True Else Grid.ClearSelection()
+    End Sub
+
+    ''' <summary>Puts a typed cell value into that coordinate of the point; False for text that is no number.</summary>
+    Friend Function SetPointCell(Position As List(Of XYZPosition), Attitude As List(Of ABCPosition), Row As Integer, Column As Integer, Text As String) As Boolean
+        Dim v As Double
+        If Not Double.TryParse(Text, v) Then Return False
+        While Attitude.Count < Position.Count
+            Attitude.Add(New ABCPosition)
+        End While
+        Dim p As XYZPosition = Position(Row)
+        Dim g As ABCPosition = Attitude(Row)
+        Select Case Column
+            Case 0 : p.X = v
+            Case 1 : p.Y = v
+            Case 2 : p.Z = v
+            Case 3 : g.A = v
+            Case 4 : g.B = v
+            Case 5 : g.C = v
+        End Select
+        Position(Row) = p
+        Attitude(Row) = g
+        Return True
+    End Function
+
+    ''' <summary>Adds a point after the picked one (a copy of it), or at the end, and picks it.</summary>
+    Friend Sub InsertPoint(Position As List(Of XYZPosition), Attitude As List(Of ABCPosition), ByRef SelectNum As Integer)
+        While Attitude.Count < Position.Count
+            Attitude.Add(New ABCPosition)
+        End While
+        Dim At As Integer = If(SelectNum > 0, SelectNum, Position.Count)
+        Dim p As New XYZPosition, g As New ABCPosition
+        If At > 0 Then p = Position(At - 1) : g = Attitude(At - 1)
+        Position.Insert(At, p)
+        Attitude.Insert(At, g)
+        SelectNum = At + 1
+    End Sub
+
+    ''' <summary>Removes the picked point; False when none is picked.</summary>
+    Friend Function RemovePoint(Position As List(Of XYZPosition), Attitude As List(Of ABCPosition), ByRef SelectNum As Integer) As Boolean
+        If SelectNum < 1 OrElse SelectNum > Position.Count Then Return False
+        Position.RemoveAt(SelectNum - 1)
+        If SelectNum - 1 < Attitude.Count Then Attitude.RemoveAt(SelectNum - 1)
+        SelectNum = Math.Min(SelectNum, Position.Count)
+        Return True
+    End Function
+
+    ''' <summary>Puts the current axis position into the picked point; False when none is picked or teaching fails.</summary>
+    Friend Function TeachPoint(Dis As Dispensing, Position As List(Of XYZPosition), SelectNum As Integer) As Boolean
+        If SelectNum < 1 OrElse SelectNum > Position.Count Then Return False
+        Dim p As XYZPosition = Position(SelectNum - 1)
+        Dim X As Double = p.X, Y As Double = p.Y, Z As Double = p.Z
+        If Not ReadTeachPosition(Dis, X, Y, Z) Then Return False
+        p.X = X : p.Y = Y : p.Z = Z
+        Position(SelectNum - 1) = p
+        Return True
+    End Function
+
     ''' <summary>Applies a control's own resources (text, size) to it, as its designer code does for "$this".</summary>
     Friend Sub ApplyResources(Ctrl As Control)
         Dim Resources As New System.ComponentModel.ComponentResourceManager(Ctrl.GetType())
