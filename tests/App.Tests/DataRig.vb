@@ -63,7 +63,7 @@ Public Module DataRig
         End SyncLock
     End Sub
 
-    Function WaitFor(Condition As Func(Of Boolean), Optional Seconds As Integer = 10) As Boolean
+    Function WaitFor(Condition As Func(Of Boolean), Optional Seconds As Double = 10) As Boolean
         Dim Sw = Stopwatch.StartNew()
         While Sw.Elapsed.TotalSeconds < Seconds
             If Condition() Then Return True

@@ -65,14 +65,6 @@ Public Module ProductRig
         C.GetType().GetMethod(Method, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public, Nothing, {e.GetType()}, Nothing).Invoke(C, {e})
     End Sub
 
-    Sub Pump(Ms As Integer)
-        Dim Sw = Stopwatch.StartNew()
-        While Sw.ElapsedMilliseconds < Ms
-            Application.DoEvents()
-            Threading.Thread.Sleep(5)
-        End While
-    End Sub
-
     ''' <summary>
     ''' Runs Work while a timer hands each newly shown form to Answer. A form Answer does not take
     ''' (returns False) is closed and its title and texts are returned.

@@ -104,14 +104,14 @@ Public Class SerialDeviceTests
             Assert.True(N.SerialPort_Open())
             Dim A = N.Axis(1)
             A.Servo_On = True
-            Assert.True(SerialDevices.WaitFor(Function() A.Servo_On AndAlso A.BusVoltage = 24))
+            Assert.True(DataRig.WaitFor(Function() A.Servo_On AndAlso A.BusVoltage = 24, 5))
             A.JOG_P = True
-            Assert.True(SerialDevices.WaitFor(Function() A.Position > 1))
+            Assert.True(DataRig.WaitFor(Function() A.Position > 1, 5))
             Assert.Equal(A.JogSlow, A.Current_Speed, 3)
             A.JOG_P = False
-            Assert.True(SerialDevices.WaitFor(Function() A.INP AndAlso Not A.BUSY))
+            Assert.True(DataRig.WaitFor(Function() A.INP AndAlso Not A.BUSY, 5))
             A.Homeing = True
-            Assert.True(SerialDevices.WaitFor(Function() A.Home_OK))
+            Assert.True(DataRig.WaitFor(Function() A.Home_OK, 5))
             Assert.Equal(0.0, A.Position)
             N.SerialPort_Close()
         End Using

@@ -33,7 +33,7 @@ Public Class SerialEncoderTests
         Using E As New Encoder_EPV(1, 310)
             E.ModbusOpen(Dev.Port("enc"))
             E.EncodeValue(0).Circle = 0
-            Assert.True(SerialDevices.WaitFor(Function() E.EncodeValue(0).Circle >= 2, 5))
+            Assert.True(DataRig.WaitFor(Function() E.EncodeValue(0).Circle >= 2, 5))
             Assert.True(E.WriteEncoderZero(0))
             Assert.InRange(Math.Abs(E.EncodeValue(0).ToPls()), 0, 700)
             E.Time.Stop()

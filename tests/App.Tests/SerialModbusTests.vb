@@ -82,7 +82,7 @@ Public Class SerialModbusTests
         Dim A = Dev.Port("raw"), B = Dev.Port("raw.dev")
         Dim S = Process.Start("socat", "pty,raw,echo=0,link=" & A & " pty,raw,echo=0,link=" & B)
         Try
-            Assert.True(SerialDevices.WaitFor(Function() File.Exists(B)))
+            Assert.True(DataRig.WaitFor(Function() File.Exists(B), 5))
             Using R As New RS485(A, 1, 0) With {.ReturnDelay = 20}, F As New FileStream(B, FileMode.Open, FileAccess.Read)
                 Assert.True(R.SerialPort_Open())
                 Dim Buf(15) As Byte, n = 0

@@ -57,15 +57,6 @@ Public Class SerialDevices
         If GALVANO.PLC.DT(1).Offset = 0 Then GetType(GALVANO.PLC).GetMethod("InitRegisters", BindingFlags.Static Or BindingFlags.NonPublic).Invoke(Nothing, Nothing)
     End Sub
 
-    Shared Function WaitFor(Condition As Func(Of Boolean), Optional Seconds As Double = 5) As Boolean
-        Dim Sw = Stopwatch.StartNew()
-        While Sw.Elapsed.TotalSeconds < Seconds
-            If Condition() Then Return True
-            Thread.Sleep(20)
-        End While
-        Return Condition()
-    End Function
-
     Public Sub Dispose() Implements IDisposable.Dispose
         Devices.StandardInput.Close()
         Devices.WaitForExit(5000)

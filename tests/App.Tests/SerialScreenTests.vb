@@ -30,10 +30,10 @@ Public Class SerialScreenTests
         Return F.Controls.Find(Name, True)(0)
     End Function
     Private Shared Function Until(Condition As Func(Of Boolean), Optional Seconds As Double = 5) As Boolean
-        Return SerialDevices.WaitFor(Function()
-                                         Application.DoEvents()
-                                         Return Condition()
-                                     End Function, Seconds)
+        Return DataRig.WaitFor(Function()
+                                   Application.DoEvents()
+                                   Return Condition()
+                               End Function, Seconds)
     End Function
 
     ''' <summary>The RS485 line as PLC.Run has it: PLC.RS485 opened, its scan on a PLC_Timer.</summary>
@@ -86,8 +86,8 @@ Public Class SerialScreenTests
         Try
             R.ST03D_Scale(1) = 0.5
             R.ST03D_ZERO(1) = 10
-            Assert.True(SerialDevices.WaitFor(Function() R.ST03D_Weight(0) = 1234 AndAlso R.ST03D_Weight(1) = 627))
-            Assert.True(SerialDevices.WaitFor(Function() R.PV(1) = 253 AndAlso R.CT_Current(0) = 12))
+            Assert.True(DataRig.WaitFor(Function() R.ST03D_Weight(0) = 1234 AndAlso R.ST03D_Weight(1) = 627, 5))
+            Assert.True(DataRig.WaitFor(Function() R.PV(1) = 253 AndAlso R.CT_Current(0) = 12, 5))
         Finally
             StopRS485()
         End Try
