@@ -414,6 +414,7 @@ Public Class Wmx_Axis
                 End If
             End If
         Next
+        WriteLimits()
     End Sub
 #End Region
 End Class

@@ -407,6 +407,7 @@ Partial Public NotInheritable Class Wmx_Controler
                 CircularPoint_L.CenterPos(1) = CenPosY
                 CircularPoint_L.EndPos(0) = TargetPosX
                 CircularPoint_L.EndPos(1) = TargetPosY
+                CircularPoint_L.Clockwise = If(Arc_Dir = Module1.Arc_Dir.CW, 1, 0)
                 ' Pos call: centre and end are machine coordinates.
                 ErrCode = CoreMotion.Motion.StartCircularIntplPos(CircularPoint_L)
                 ErrProcess(ErrModule.CoreMotion, "Coremotion 启动圆弧插补运动失败:", ErrCode, False)
@@ -424,6 +425,7 @@ Partial Public NotInheritable Class Wmx_Controler
                 CircularPoint_L.CenterPos(1) = CenPosY
                 CircularPoint_L.EndPos(0) = TargetPosX
                 CircularPoint_L.EndPos(1) = TargetPosY
+                CircularPoint_L.Clockwise = If(Arc_Dir = Module1.Arc_Dir.CW, 1, 0)
                 ' Mov call: centre and end are relative to the current X and Y positions.
                 ErrCode = CoreMotion.Motion.StartCircularIntplMov(CircularPoint_L)
                 ErrProcess(ErrModule.CoreMotion, "Coremotion 启动圆弧插补运动失败:", ErrCode, False)
@@ -490,6 +492,7 @@ Partial Public NotInheritable Class Wmx_Controler
                 ' ZEndPos follows the call mode: absolute for Pos, an offset from the current Z
                 ' for Mov.
                 CircularPoint_L.ZEndPos = TargetPosZ
+                CircularPoint_L.Clockwise = If(Arc_Dir = Module1.Arc_Dir.CW, 1, 0)
                 ErrCode = CoreMotion.Motion.StartHelicalIntplPos(CircularPoint_L)
                 ErrProcess(ErrModule.CoreMotion, "Coremotion 启动螺旋式圆弧插补运动失败:", ErrCode, False)
             Case Module1.Posi_Mode.相对 ' 相对模式
@@ -507,6 +510,7 @@ Partial Public NotInheritable Class Wmx_Controler
                 CircularPoint_L.CenterPos(1) = CenPosY
                 CircularPoint_L.ArcLengthDegree = ArcLengthDegree
                 CircularPoint_L.ZEndPos = TargetPosZ
+                CircularPoint_L.Clockwise = If(Arc_Dir = Module1.Arc_Dir.CW, 1, 0)
                 ' Mov call: the centre and Z end are relative to the current positions.
                 ErrCode = CoreMotion.Motion.StartHelicalIntplMov(CircularPoint_L)
                 ErrProcess(ErrModule.CoreMotion, "Coremotion 启动螺旋式圆弧插补运动失败:", ErrCode, False)

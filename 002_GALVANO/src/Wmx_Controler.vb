@@ -237,7 +237,7 @@ Partial Public NotInheritable Class Wmx_Controler
     ''' <param name="Vel"></param>
     ''' <param name="TargetPos"></param>
     ''' <param name="Acc"></param>
-    ''' <param name="Posi_Mode">0 增量 | 1 绝对</param>
+    ''' <param name="Posi_Mode">0 绝对 | 1 相对 (增量)</param>
     ''' <returns></returns>
     ''' <remarks></remarks>
     Public Overloads Shared Function PMove(ByVal Axis As Wmx_Axis, ByVal Vel As Double, ByVal TargetPos As Double, ByVal Acc As Double, Optional ByVal Posi_Mode As Module1.Posi_Mode = Module1.Posi_Mode.绝对) As Boolean

@@ -160,8 +160,8 @@ namespace WMX3ApiCLR
         public class HelicalIntplCommand
         {
             public int[] Axis = new int[2]; public int ZAxis; public double[] CenterPos = new double[2];
-            /// <summary>Signed sweep in degrees: positive is counter-clockwise.</summary>
-            public double ArcLengthDegree; public double ZEndPos; public Profile Profile = new Profile();
+            /// <summary>Signed sweep in degrees: positive is counter-clockwise, or clockwise with Clockwise = 1.</summary>
+            public double ArcLengthDegree; public double ZEndPos; public int Clockwise; public Profile Profile = new Profile();
         }
 
         readonly WMX3Api api;

@@ -275,7 +275,7 @@ namespace WMX3ApiCLR.Simulation
             double cx = c.CenterPos[0] + (relative ? x0 : 0), cy = c.CenterPos[1] + (relative ? y0 : 0);
             double z1 = c.ZEndPos + (relative ? z0 : 0);
             double rad = Math.Sqrt((x0 - cx) * (x0 - cx) + (y0 - cy) * (y0 - cy));
-            double t0 = Math.Atan2(y0 - cy, x0 - cx), sweep = c.ArcLengthDegree * Math.PI / 180;
+            double t0 = Math.Atan2(y0 - cy, x0 - cx), sweep = c.ArcLengthDegree * Math.PI / 180 * (c.Clockwise != 0 ? -1 : 1);
             double len = Math.Sqrt(Math.Pow(rad * sweep, 2) + Math.Pow(z1 - z0, 2));
             Begin(new PathMove(ax, s =>
             {
