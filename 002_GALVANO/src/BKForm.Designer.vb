@@ -519,7 +519,7 @@ Partial Class BKForm
         'PlcNumInput9
         '
         Me.PlcNumInput9.Addr = 60102
-        Me.PlcNumInput9.AddrMaxMin = GALVANO.PLCNumInput.AddrMaxMinEnum.连续
+        Me.PlcNumInput9.AddrMaxMin = GALVANO.PLCNumInput.AddrMaxMinEnum.非连续
         resources.ApplyResources(Me.PlcNumInput9, "PlcNumInput9")
         Me.PlcNumInput9.BackColor = System.Drawing.Color.Maroon
         Me.PlcNumInput9.DecimalPlaces = 3
@@ -552,7 +552,7 @@ Partial Class BKForm
         'PlcNumInput10
         '
         Me.PlcNumInput10.Addr = 60104
-        Me.PlcNumInput10.AddrMaxMin = GALVANO.PLCNumInput.AddrMaxMinEnum.连续
+        Me.PlcNumInput10.AddrMaxMin = GALVANO.PLCNumInput.AddrMaxMinEnum.非连续
         resources.ApplyResources(Me.PlcNumInput10, "PlcNumInput10")
         Me.PlcNumInput10.BackColor = System.Drawing.Color.Maroon
         Me.PlcNumInput10.DecimalPlaces = 3
@@ -590,7 +590,7 @@ Partial Class BKForm
         Me.PlcNumInput12.Manual = False
         Me.PlcNumInput12.ManualNum = 0
         Me.PlcNumInput12.MaxDifferent = 0
-        Me.PlcNumInput12.MaxNum = 100
+        Me.PlcNumInput12.MaxNum = 65.535R
         Me.PlcNumInput12.MinNum = 0
         Me.PlcNumInput12.Name = "PlcNumInput12"
         Me.PlcNumInput12.ShowMode = GALVANO.ShowModeEnum.十进制
@@ -628,7 +628,7 @@ Partial Class BKForm
         Me.PlcNumInput11.Manual = False
         Me.PlcNumInput11.ManualNum = 0
         Me.PlcNumInput11.MaxDifferent = 0
-        Me.PlcNumInput11.MaxNum = 100
+        Me.PlcNumInput11.MaxNum = 65.535R
         Me.PlcNumInput11.MinNum = 0
         Me.PlcNumInput11.Name = "PlcNumInput11"
         Me.PlcNumInput11.ShowMode = GALVANO.ShowModeEnum.十进制
@@ -661,7 +661,7 @@ Partial Class BKForm
         Me.PlcNumInput23.Manual = False
         Me.PlcNumInput23.ManualNum = 0
         Me.PlcNumInput23.MaxDifferent = 0
-        Me.PlcNumInput23.MaxNum = 100
+        Me.PlcNumInput23.MaxNum = 65.535R
         Me.PlcNumInput23.MinNum = 0
         Me.PlcNumInput23.Name = "PlcNumInput23"
         Me.PlcNumInput23.ShowMode = GALVANO.ShowModeEnum.十进制
@@ -778,7 +778,7 @@ Partial Class BKForm
         Me.PlcNumInput15.Manual = False
         Me.PlcNumInput15.ManualNum = 0
         Me.PlcNumInput15.MaxDifferent = 0
-        Me.PlcNumInput15.MaxNum = 100
+        Me.PlcNumInput15.MaxNum = 65.535R
         Me.PlcNumInput15.MinNum = 0
         Me.PlcNumInput15.Name = "PlcNumInput15"
         Me.PlcNumInput15.ShowMode = GALVANO.ShowModeEnum.十进制
@@ -812,7 +812,7 @@ Partial Class BKForm
         'PlcNumInput13
         '
         Me.PlcNumInput13.Addr = 60202
-        Me.PlcNumInput13.AddrMaxMin = GALVANO.PLCNumInput.AddrMaxMinEnum.连续
+        Me.PlcNumInput13.AddrMaxMin = GALVANO.PLCNumInput.AddrMaxMinEnum.非连续
         resources.ApplyResources(Me.PlcNumInput13, "PlcNumInput13")
         Me.PlcNumInput13.BackColor = System.Drawing.Color.Maroon
         Me.PlcNumInput13.DecimalPlaces = 3
@@ -840,7 +840,7 @@ Partial Class BKForm
         'PlcNumInput14
         '
         Me.PlcNumInput14.Addr = 60204
-        Me.PlcNumInput14.AddrMaxMin = GALVANO.PLCNumInput.AddrMaxMinEnum.连续
+        Me.PlcNumInput14.AddrMaxMin = GALVANO.PLCNumInput.AddrMaxMinEnum.非连续
         resources.ApplyResources(Me.PlcNumInput14, "PlcNumInput14")
         Me.PlcNumInput14.BackColor = System.Drawing.Color.Maroon
         Me.PlcNumInput14.DecimalPlaces = 3
@@ -883,7 +883,7 @@ Partial Class BKForm
         Me.PlcNumInput16.Manual = False
         Me.PlcNumInput16.ManualNum = 0
         Me.PlcNumInput16.MaxDifferent = 0
-        Me.PlcNumInput16.MaxNum = 200
+        Me.PlcNumInput16.MaxNum = 65.535R
         Me.PlcNumInput16.MinNum = 0
         Me.PlcNumInput16.Name = "PlcNumInput16"
         Me.PlcNumInput16.ShowMode = GALVANO.ShowModeEnum.十进制
@@ -1048,7 +1048,7 @@ Partial Class BKForm
         'Mark_Y
         '
         Me.Mark_Y.Addr = 60402
-        Me.Mark_Y.AddrMaxMin = GALVANO.PLCNumInput.AddrMaxMinEnum.连续
+        Me.Mark_Y.AddrMaxMin = GALVANO.PLCNumInput.AddrMaxMinEnum.非连续
         resources.ApplyResources(Me.Mark_Y, "Mark_Y")
         Me.Mark_Y.BackColor = System.Drawing.Color.Maroon
         Me.Mark_Y.DecimalPlaces = 3
@@ -1071,7 +1071,7 @@ Partial Class BKForm
         'Mark_X
         '
         Me.Mark_X.Addr = 60400
-        Me.Mark_X.AddrMaxMin = GALVANO.PLCNumInput.AddrMaxMinEnum.连续
+        Me.Mark_X.AddrMaxMin = GALVANO.PLCNumInput.AddrMaxMinEnum.非连续
         resources.ApplyResources(Me.Mark_X, "Mark_X")
         Me.Mark_X.BackColor = System.Drawing.Color.Maroon
         Me.Mark_X.DecimalPlaces = 3
@@ -1104,7 +1104,7 @@ Partial Class BKForm
         'Mark_Z
         '
         Me.Mark_Z.Addr = 60404
-        Me.Mark_Z.AddrMaxMin = GALVANO.PLCNumInput.AddrMaxMinEnum.连续
+        Me.Mark_Z.AddrMaxMin = GALVANO.PLCNumInput.AddrMaxMinEnum.非连续
         resources.ApplyResources(Me.Mark_Z, "Mark_Z")
         Me.Mark_Z.BackColor = System.Drawing.Color.Maroon
         Me.Mark_Z.DecimalPlaces = 3
@@ -1345,7 +1345,7 @@ Partial Class BKForm
         'PlcNumInput18
         '
         Me.PlcNumInput18.Addr = 60302
-        Me.PlcNumInput18.AddrMaxMin = GALVANO.PLCNumInput.AddrMaxMinEnum.连续
+        Me.PlcNumInput18.AddrMaxMin = GALVANO.PLCNumInput.AddrMaxMinEnum.非连续
         resources.ApplyResources(Me.PlcNumInput18, "PlcNumInput18")
         Me.PlcNumInput18.BackColor = System.Drawing.Color.Maroon
         Me.PlcNumInput18.DecimalPlaces = 3
@@ -1378,7 +1378,7 @@ Partial Class BKForm
         'PlcNumInput19
         '
         Me.PlcNumInput19.Addr = 60304
-        Me.PlcNumInput19.AddrMaxMin = GALVANO.PLCNumInput.AddrMaxMinEnum.连续
+        Me.PlcNumInput19.AddrMaxMin = GALVANO.PLCNumInput.AddrMaxMinEnum.非连续
         resources.ApplyResources(Me.PlcNumInput19, "PlcNumInput19")
         Me.PlcNumInput19.BackColor = System.Drawing.Color.Maroon
         Me.PlcNumInput19.DecimalPlaces = 3

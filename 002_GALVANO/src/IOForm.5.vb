@@ -19,8 +19,8 @@ Partial Public Class IOForm
             TableLayoutPanel9.Controls.Add(DT_Lamp(i), 1, i + 1)
             TableLayoutPanel9.Controls.Add(DT_Remarks(i), 3, i + 1)
             TC_(i) = New PLCLamp1 With {.Dock = DockStyle.Fill, .Margin = New Padding(2)}
-            TCS_Lamp(i) = New PLCNumInput With {.Dock = DockStyle.Fill}
-            TCE_Lamp(i) = New PLCNumInput With {.Dock = DockStyle.Fill}
+            TCS_Lamp(i) = New PLCNumInput With {.Dock = DockStyle.Fill, .Type = Module1.Data_Type.T_SV, .MaxNum = UShort.MaxValue}
+            TCE_Lamp(i) = New PLCNumInput With {.Dock = DockStyle.Fill, .Type = Module1.Data_Type.T_EV, .MaxNum = UShort.MaxValue}
             TC_Remarks(i) = NewRemarks()
             TableLayoutPanel7.Controls.Add(TC_(i), 0, i + 1)
             TableLayoutPanel7.Controls.Add(TCS_Lamp(i), 1, i + 1)
@@ -30,6 +30,7 @@ Partial Public Class IOForm
         ComboBox1.SelectedIndex = 0
         ComboBox2.SelectedIndex = 0
         ComboBox3.SelectedIndex = 0
+        DT_U.Checked = True
         PLC.IOFormCheck3(Me)
         If PLC.DoWork IsNot Nothing Then AddHandler PLC.DoWork.TimeComplete, AddressOf TimeComplete
     End Sub

@@ -1293,7 +1293,7 @@ Partial Public Class NT60Form
         Me.Position.AutoSize = True
         Me.TableLayoutPanel1.SetColumnSpan(Me.Position, 2)
         Me.Position.ForeColor = System.Drawing.Color.White
-        Me.Position.Headlinet = "实时位置:"
+        Me.Position.Headlinet = "命令位置:"
         Me.Position.ImeMode = System.Windows.Forms.ImeMode.NoControl
         Me.Position.Location = New System.Drawing.Point(3, 166)
         Me.Position.Name = "Position"
@@ -1308,7 +1308,7 @@ Partial Public Class NT60Form
         Me.ActualPos.AutoSize = True
         Me.TableLayoutPanel1.SetColumnSpan(Me.ActualPos, 2)
         Me.ActualPos.ForeColor = System.Drawing.Color.White
-        Me.ActualPos.Headlinet = "命令位置:"
+        Me.ActualPos.Headlinet = "实时位置:"
         Me.ActualPos.ImeMode = System.Windows.Forms.ImeMode.NoControl
         Me.ActualPos.Location = New System.Drawing.Point(3, 189)
         Me.ActualPos.Name = "ActualPos"

@@ -166,8 +166,8 @@ Partial Public Class WmxDMCForm
             Wmx_Axis.GetAxisStatus(True)
             With Axis
                 Dim B As Boolean = .Busy
-                Stop_.Enabled = B OrElse .Homeing OrElse .JOG_P OrElse .JOG_N
-                回零.Enabled = Not B
+                Stop_.EEnabled = B OrElse .Homeing OrElse .JOG_P OrElse .JOG_N
+                回零.EEnabled = Not B
                 Servo_On.Checked = .Servo_On
                 Homeing.Checked = .Homeing
                 Busy.Checked = B
@@ -192,6 +192,7 @@ Partial Public Class WmxDMCForm
                 ActualPos.Text = ActualPos.Headlinet & Module1.Format(.ActualPos, 3) & U
                 EncoderPos.Text = EncoderPos.Headlinet & Module1.Format(.EncoderPos, 0)
             End With
+            PLC.IterateThroughControls(Me)
         Finally
             If Not IsDisposed AndAlso MyLoad Then Timer1.Start()
         End Try
