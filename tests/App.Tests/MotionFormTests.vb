@@ -8,6 +8,9 @@ Imports Xunit
 Public Class MotionFormTests
     Sub New()
         MotionRig.Start()
+        ' The axis screen's controls are for the 景泰 user level, in manual mode.
+        PLC.User = _User.景泰
+        PLC.Manual(0) = True
     End Sub
 
     Private Shared Sub Tick(F As Form)

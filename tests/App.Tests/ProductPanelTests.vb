@@ -13,23 +13,9 @@ Public Class ProductPanelTests
         Return DataRig.Find(Of PLCNumInput)(F, Name)
     End Function
 
-    ''' <summary>Shows a BKForm with the flags set, runs Body with PLCRun set (as after PLC.Run), closes it.</summary>
-    Private Shared Sub WithForm(F As BKForm, Body As Action(Of BKForm))
-        ProductRig.OnUi(Sub()
-                            ControlsRig.SetRun(True)
-                            Try
-                                F.Show()
-                                Body(F)
-                            Finally
-                                F.Close()
-                                ControlsRig.SetRun(False)
-                            End Try
-                        End Sub)
-    End Sub
-
     <Fact>
     Sub Entries_land_in_the_registers_Panle_reads()
-        WithForm(New BKForm With {.Vision_EN = True, .Ag_EN = True, .IC_EN = True, .FPC_EN = True},
+        ProductRig.WithForm(New BKForm With {.Vision_EN = True, .Ag_EN = True, .IC_EN = True, .FPC_EN = True},
             Sub(F)
                 ProductRig.Enter(Input(F, "PlcNumInput1"), 150)
                 ProductRig.Enter(Input(F, "PlcNumInput2"), 80.5)
@@ -66,7 +52,7 @@ Public Class ProductPanelTests
     <Fact>
     Sub Positions_are_limited_to_the_panel_from_its_origin()
         ' Centred in X: a chip's X lies within half the width either side.
-        WithForm(New BKForm With {.IC_EN = True},
+        ProductRig.WithForm(New BKForm With {.IC_EN = True},
             Sub(F)
                 ProductRig.Enter(Input(F, "PlcNumInput1"), 100)
                 ProductRig.Enter(Input(F, "PlcNumInput2"), 60)
@@ -93,7 +79,7 @@ Public Class ProductPanelTests
                 Assert.Equal(Before, PLC.DT(60102).L)
             End Sub)
         ' From the edges, with Y running negative.
-        WithForm(New BKForm With {.IC_EN = True, .LRCenPos_EN = False, .UDNegative_EN = True},
+        ProductRig.WithForm(New BKForm With {.IC_EN = True, .LRCenPos_EN = False, .UDNegative_EN = True},
             Sub(F)
                 ProductRig.Enter(Input(F, "PlcNumInput1"), 120)
                 ProductRig.Enter(Input(F, "PlcNumInput2"), 40)
@@ -108,8 +94,8 @@ Public Class ProductPanelTests
     <Fact>
     Sub Load_leaves_out_the_disabled_sections_and_applies_the_size_limits()
         Dim Full As Integer
-        WithForm(New BKForm With {.Vision_EN = True, .Ag_EN = True, .IC_EN = True, .FPC_EN = True}, Sub(F) Full = F.Width)
-        WithForm(New BKForm With {.Vision_EN = True, .Max_L = 300, .Max_W = 250},
+        ProductRig.WithForm(New BKForm With {.Vision_EN = True, .Ag_EN = True, .IC_EN = True, .FPC_EN = True}, Sub(F) Full = F.Width)
+        ProductRig.WithForm(New BKForm With {.Vision_EN = True, .Max_L = 300, .Max_W = 250},
             Sub(F)
                 Dim Table = DataRig.Find(Of TableLayoutPanel)(F, "TableLayoutPanel4")
                 Assert.DoesNotContain(Table.Controls.Cast(Of Control), Function(c) c.Name = "IC" OrElse c.Name = "FPC" OrElse c.Name = "ITO")
@@ -119,6 +105,6 @@ Public Class ProductPanelTests
                 Assert.Equal(300.0, Input(F, "PlcNumInput1").MaxNum)
                 Assert.Equal(250.0, Input(F, "PlcNumInput2").MaxNum)
             End Sub)
-        WithForm(New BKForm, Sub(F) Assert.Equal(Full - 338 - 165, F.Width))
+        ProductRig.WithForm(New BKForm, Sub(F) Assert.Equal(Full - 338 - 165, F.Width))
     End Sub
 End Class

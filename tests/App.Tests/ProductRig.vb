@@ -30,6 +30,20 @@ Public Module ProductRig
         ControlsRig.OnUi(Body)
     End Sub
 
+    ''' <summary>Shows a form (a BKForm with its flags set, ...), runs Body with PLCRun set (as after PLC.Run), closes it.</summary>
+    Sub WithForm(Of T As Form)(F As T, Body As Action(Of T))
+        OnUi(Sub()
+                 ControlsRig.SetRun(True)
+                 Try
+                     F.Show()
+                     Body(F)
+                 Finally
+                     F.Close()
+                     ControlsRig.SetRun(False)
+                 End Try
+             End Sub)
+    End Sub
+
     Function Tag() As String
         Return Guid.NewGuid().ToString("N").Substring(0, 8)
     End Function
