@@ -192,9 +192,10 @@ Partial Public Class PLC
         Select Case Type
             Case Module1.Bit_Type.X
                 If Start Then
-                    ' Works whichever of the two addresses is larger. st is stepped toward et
-                    ' before each write; moving the step after the write would shift the cleared
-                    ' range by one address. Nothing happens when Interval_ is zero or less.
+                    ' Works whichever of the two addresses is larger. The first address is
+                    ' cleared, then st is stepped toward et and each address cleared, so both
+                    ' ends are included.
+                    X(st.Addr) = False
                     For i As Integer = 0 To Interval_ - 1
                         If et.Addr > st.Addr Then
                             st.Add(1)
@@ -208,6 +209,7 @@ Partial Public Class PLC
 
             Case Module1.Bit_Type.Y
                 If Start Then
+                    Y(st.Addr) = False
                     For i As Integer = 0 To Interval_ - 1
                         If et.Addr > st.Addr Then
                             st.Add(1)
@@ -220,6 +222,7 @@ Partial Public Class PLC
                 End If
             Case Module1.Bit_Type.R
                 If Start Then
+                    R(st.Addr) = False
                     For i As Integer = 0 To Interval_ - 1
                         If et.Addr > st.Addr Then
                             st.Add(1)
@@ -233,6 +236,7 @@ Partial Public Class PLC
 
             Case Module1.Bit_Type.HR
                 If Start Then
+                    HR(st.Addr) = False
                     For i As Integer = 0 To Interval_ - 1
                         If et.Addr > st.Addr Then
                             st.Add(1)
@@ -246,6 +250,7 @@ Partial Public Class PLC
 
             Case Module1.Bit_Type.S
                 If Start Then
+                    S(st.Addr) = False
                     For i As Integer = 0 To Interval_ - 1
                         If et.Addr > st.Addr Then
                             st.Add(1)
@@ -262,6 +267,7 @@ Partial Public Class PLC
             Case Module1.Bit_Type.LW
             Case Module1.Bit_Type.DT
                 If Start Then
+                    DT_B(st.Addr) = False
                     For i As Integer = 0 To Interval_ - 1
                         If et.Addr > st.Addr Then
                             st.Add(1)
@@ -296,6 +302,7 @@ Partial Public Class PLC
                 End If
             Case Module1.Bit_Type.TS
                 If Start Then
+                    T_SV_Bit(st.Addr) = False
                     For i As Integer = 0 To Interval_ - 1
                         If et.Addr > st.Addr Then
                             st.Add(1)
@@ -309,6 +316,7 @@ Partial Public Class PLC
 
             Case Module1.Bit_Type.TE
                 If Start Then
+                    T_EV_Bit(st.Addr) = False
                     For i As Integer = 0 To Interval_ - 1
                         If et.Addr > st.Addr Then
                             st.Add(1)
@@ -342,6 +350,7 @@ Partial Public Class PLC
 
             Case Module1.Bit_Type.CS
                 If Start Then
+                    C_SV_Bit(st.Addr) = False
                     For i As Integer = 0 To Interval_ - 1
                         If et.Addr > st.Addr Then
                             st.Add(1)
@@ -355,6 +364,7 @@ Partial Public Class PLC
 
             Case Module1.Bit_Type.CE
                 If Start Then
+                    C_EV_Bit(st.Addr) = False
                     For i As Integer = 0 To Interval_ - 1
                         If et.Addr > st.Addr Then
                             st.Add(1)
@@ -385,9 +395,11 @@ Partial Public Class PLC
         '判断PLC输出状态
         If PLCRun = False Then Exit Sub
         Dim st As New BaseStructure.CHData(Start_Addr), et As New BaseStructure.CHData(End_Addr)
-        ' This is one less than the span. The loop's last pass (i = Interval_) writes State into
-        ' st.Addr, and the passes before it do the moves.
-        Dim Interval_ As Integer = BaseStructure.CHData.Interval(st.Addr, et.Addr) - 1
+        ' The span in bit steps. The passes before the last do the moves, and the last pass
+        ' (i = Interval_) writes State into st.Addr.
+        Dim Interval_ As Integer = BaseStructure.CHData.Interval(st.Addr, et.Addr)
+        ' The address n bit steps from et, carried across word boundaries (111.15 + 1 = 112.00).
+        Dim Bit As Func(Of Integer, Double) = Function(n) BaseStructure.CHData.No_To_Addr(BaseStructure.CHData.Addr_To_No(et.Addr) + n)
         Select Case Type
             Case Module1.Bit_Type.X
                 If Start And Interval_ >= 0 Then
@@ -398,11 +410,9 @@ Partial Public Class PLC
                     For i As Integer = 0 To Interval_
                         If i < Interval_ Then
                             If et.Addr > st.Addr Then
-                                ' Bit addresses step by 0.01 here by plain Double arithmetic, not
-                                ' through CHData.Add.
-                                X(et.Addr - i / 100) = X(et.Addr - i / 100 - 0.01)
+                                X(Bit(-i)) = X(Bit(-i - 1))
                             ElseIf et.Addr < st.Addr Then
-                                X(et.Addr + i / 100) = X(et.Addr + i / 100 + 0.01)
+                                X(Bit(i)) = X(Bit(i + 1))
                             End If
                         Else
                             X(st.Addr) = State
@@ -414,9 +424,9 @@ Partial Public Class PLC
                     For i As Integer = 0 To Interval_
                         If i < Interval_ Then
                             If et.Addr > st.Addr Then
-                                Y(et.Addr - i / 100) = Y(et.Addr - i / 100 - 0.01)
+                                Y(Bit(-i)) = Y(Bit(-i - 1))
                             ElseIf et.Addr < st.Addr Then
-                                Y(et.Addr + i / 100) = Y(et.Addr + i / 100 + 0.01)
+                                Y(Bit(i)) = Y(Bit(i + 1))
                             End If
                         Else
                             Y(st.Addr) = State
@@ -430,9 +440,9 @@ Partial Public Class PLC
                     For i As Integer = 0 To Interval_
                         If i < Interval_ Then
                             If et.Addr > st.Addr Then
-                                R(et.Addr - i / 100) = R(et.Addr - i / 100 - 0.01)
+                                R(Bit(-i)) = R(Bit(-i - 1))
                             ElseIf et.Addr < st.Addr Then
-                                R(et.Addr + i / 100) = R(et.Addr + i / 100 + 0.01)
+                                R(Bit(i)) = R(Bit(i + 1))
                             End If
                         Else
                             R(st.Addr) = State
@@ -445,9 +455,9 @@ Partial Public Class PLC
                     For i As Integer = 0 To Interval_
                         If i < Interval_ Then
                             If et.Addr > st.Addr Then
-                                HR(et.Addr - i / 100) = HR(et.Addr - i / 100 - 0.01)
+                                HR(Bit(-i)) = HR(Bit(-i - 1))
                             ElseIf et.Addr < st.Addr Then
-                                HR(et.Addr + i / 100) = HR(et.Addr + i / 100 + 0.01)
+                                HR(Bit(i)) = HR(Bit(i + 1))
                             End If
                         Else
                             HR(st.Addr) = State
@@ -459,9 +469,9 @@ Partial Public Class PLC
                     For i As Integer = 0 To Interval_
                         If i < Interval_ Then
                             If et.Addr > st.Addr Then
-                                S(et.Addr - i / 100) = S(et.Addr - i / 100 - 0.01)
+                                S(Bit(-i)) = S(Bit(-i - 1))
                             ElseIf et.Addr < st.Addr Then
-                                S(et.Addr + i / 100) = S(et.Addr + i / 100 + 0.01)
+                                S(Bit(i)) = S(Bit(i + 1))
                             End If
                         Else
                             S(st.Addr) = State
@@ -477,9 +487,9 @@ Partial Public Class PLC
                     For i As Integer = 0 To Interval_
                         If i < Interval_ Then
                             If et.Addr > st.Addr Then
-                                DT_B(et.Addr - i / 100) = DT_B(et.Addr - i / 100 - 0.01)
+                                DT_B(Bit(-i)) = DT_B(Bit(-i - 1))
                             ElseIf et.Addr < st.Addr Then
-                                DT_B(et.Addr + i / 100) = DT_B(et.Addr + i / 100 + 0.01)
+                                DT_B(Bit(i)) = DT_B(Bit(i + 1))
                             End If
                         Else
                             DT_B(st.Addr) = State
@@ -522,9 +532,9 @@ Partial Public Class PLC
                     For i As Integer = 0 To Interval_
                         If i < Interval_ Then
                             If et.Addr > st.Addr Then
-                                T_SV_Bit(et.Addr - i / 100) = T_SV_Bit(et.Addr - i / 100 - 0.01)
+                                T_SV_Bit(Bit(-i)) = T_SV_Bit(Bit(-i - 1))
                             ElseIf et.Addr < st.Addr Then
-                                T_SV_Bit(et.Addr + i / 100) = T_SV_Bit(et.Addr + i / 100 + 0.01)
+                                T_SV_Bit(Bit(i)) = T_SV_Bit(Bit(i + 1))
                             End If
                         Else
                             T_SV_Bit(st.Addr) = State
@@ -537,9 +547,9 @@ Partial Public Class PLC
                     For i As Integer = 0 To Interval_
                         If i < Interval_ Then
                             If et.Addr > st.Addr Then
-                                T_EV_Bit(et.Addr - i / 100) = T_EV_Bit(et.Addr - i / 100 - 0.01)
+                                T_EV_Bit(Bit(-i)) = T_EV_Bit(Bit(-i - 1))
                             ElseIf et.Addr < st.Addr Then
-                                T_EV_Bit(et.Addr + i / 100) = T_EV_Bit(et.Addr + i / 100 + 0.01)
+                                T_EV_Bit(Bit(i)) = T_EV_Bit(Bit(i + 1))
                             End If
                         Else
                             T_EV_Bit(st.Addr) = State
@@ -579,9 +589,9 @@ Partial Public Class PLC
                     For i As Integer = 0 To Interval_
                         If i < Interval_ Then
                             If et.Addr > st.Addr Then
-                                C_SV_Bit(et.Addr - i / 100) = C_SV_Bit(et.Addr - i / 100 - 0.01)
+                                C_SV_Bit(Bit(-i)) = C_SV_Bit(Bit(-i - 1))
                             ElseIf et.Addr < st.Addr Then
-                                C_SV_Bit(et.Addr + i / 100) = C_SV_Bit(et.Addr + i / 100 + 0.01)
+                                C_SV_Bit(Bit(i)) = C_SV_Bit(Bit(i + 1))
                             End If
                         Else
                             C_SV_Bit(st.Addr) = State
@@ -594,9 +604,9 @@ Partial Public Class PLC
                     For i As Integer = 0 To Interval_
                         If i < Interval_ Then
                             If et.Addr > st.Addr Then
-                                C_EV_Bit(et.Addr - i / 100) = C_EV_Bit(et.Addr - i / 100 - 0.01)
+                                C_EV_Bit(Bit(-i)) = C_EV_Bit(Bit(-i - 1))
                             ElseIf et.Addr < st.Addr Then
-                                C_EV_Bit(et.Addr + i / 100) = C_EV_Bit(et.Addr + i / 100 + 0.01)
+                                C_EV_Bit(Bit(i)) = C_EV_Bit(Bit(i + 1))
                             End If
                         Else
                             C_EV_Bit(st.Addr) = State
