@@ -355,7 +355,9 @@ Partial Public Class Dispensing
                                 Temp_Obj = Continue_Obj(i) : Judge = CType(Continue_Obj(i), DJ_Judge) : Judge.Run(i, Me)
                             Case TypeOf Continue_Obj(i) Is DJ_ProEnd
                                 Temp_Obj = Continue_Obj(i) : ProEnd = CType(Continue_Obj(i), DJ_ProEnd) : ProEnd.Run(i, Me)
-                                MyBusy = False
+                                ' The steps buffered before it are executed first; the S(2) branch
+                                ' ends the run once the buffer has drained.
+                                Exit For
                         End Select
                         ' Any step that clears MyBusy ends the scan, and the While is then left
                         ' without Execute.
