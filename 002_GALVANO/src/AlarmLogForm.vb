@@ -63,7 +63,8 @@ Public Class AlarmLogForm
                 ' The date limits are re-applied on every tick so they follow the clock across
                 ' shift boundaries. The query is not re-run here.
                 Select Case 当前时
-                    Case Log_StartHour To Log_StartHour + 11
+                    ' 当前时 moves in whole minutes, so + 11.99 takes in the day shift's last minute.
+                    Case Log_StartHour To Log_StartHour + 11.99
                         DateTimePicker1.MaxDate = Now.Date
                         DateTimePicker2.MaxDate = Now.Date
                     Case Is < Log_StartHour
@@ -379,6 +380,7 @@ Public Class AlarmLogForm
         NowUpdate()
     End Sub
     Private Sub Check()
+        Dim Now As Date = Clock()
         Dim 当前时 As Double = Now.Hour + Now.Minute / 60
         ' Check changes the pickers, and each change raises ValueChanged. Checking makes those
         ' handlers skip, so the query runs only once, at the end.
@@ -394,8 +396,8 @@ Public Class AlarmLogForm
                 Select Case 当前时
                     ' With Log_StartHour 8 at 14:30 (14.5), this gives 08:00 to 20:00 today. At
                     ' 03:00 it gives yesterday 20:00 to today 08:00. At 21:00 it gives today 20:00
-                    ' to tomorrow 08:00.
-                    Case Log_StartHour To Log_StartHour + 11
+                    ' to tomorrow 08:00. 当前时 moves in whole minutes, so + 11.99 takes in 19:59.
+                    Case Log_StartHour To Log_StartHour + 11.99
                         ' MaxDate is set before Value, because a DateTimePicker rejects a Value
                         ' outside MinDate/MaxDate.
                         DateTimePicker1.MaxDate = Now.Date
@@ -481,5 +483,7 @@ Public Class AlarmLogForm
     Dim TotalPage As Integer
     Dim Checking As Boolean
     Dim pageIndex As Integer
+    ''' <summary>The time Check takes the current shift from.</summary>
+    Friend Clock As Func(Of Date) = Function() Date.Now
 End Class
 End Namespace

@@ -11,6 +11,8 @@ Public Class LogForm
     Private Checking As Boolean
     Private PageIndex As Integer
     Private TotalPage As Integer
+    ''' <summary>The time Check takes the current shift from.</summary>
+    Friend Clock As Func(Of Date) = Function() Date.Now
     Private Sub LogForm_Load(sender As Object, e As EventArgs) Handles MyBase.Load
 
         ' Setting ComboBox1 runs Check, which applies the range and loads the first page.
@@ -203,6 +205,7 @@ Public Class LogForm
     ''' </summary>
     Private Sub Check()
 
+        Dim Now As Date = Clock()
         ' Current time as fractional hours, e.g. 14:30 gives 14.5.
         Dim NowHour As Double = Now.Hour + Now.Minute / 60
 
@@ -216,7 +219,8 @@ Public Class LogForm
                 NumericUpDown2.Enabled = False
                 Select Case NowHour
                     ' Day shift runs from Log_StartHour to Log_StartHour + 12 on today's date.
-                    Case PLC.Log_StartHour To (PLC.Log_StartHour + 11)
+                    ' NowHour moves in whole minutes, so + 11.99 takes in the shift's last minute.
+                    Case PLC.Log_StartHour To (PLC.Log_StartHour + 11.99)
                         ' MaxDate is set before Value because a DateTimePicker rejects a Value
                         ' past its MaxDate.
                         DateTimePicker1.MaxDate = Now.Date
