@@ -54,7 +54,7 @@ Public Class UserForm
                         End Select
                 End Select
 
-                Password.Text = User_db.QueryStringDncodeCode(UserRow.Item(i).Password)
+                Password.Text = User_db.QueryStringDncodeCode(UserRow.Item(0).Password)
 
             Next
         End If
@@ -106,7 +106,7 @@ Public Class UserForm
                                     UserDataGridView.Rows(index).Cells(2).Value = "操作员"
                             End Select
                     End Select
-                    Password.Text = User_db.QueryStringDncodeCode(UserRow.Item(i).Password)
+                    Password.Text = User_db.QueryStringDncodeCode(UserRow.Item(0).Password)
 
                 Next
             End If
