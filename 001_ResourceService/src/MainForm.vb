@@ -227,7 +227,7 @@ Public Class MainForm
                 Count = WLCountV.S
                 If StartAddr < 0 Then MsgBox("WL addr < 0")
                 If StartAddr > 511 Then MsgBox("WL addr > 511")
-                If StartAddr + Count > 511 Then MsgBox("WL addr + Count > 511")
+                If StartAddr + Count > 512 Then MsgBox("WL addr + Count > 512")
                 If Count > 0 AndAlso StartAddr >= 0 AndAlso StartAddr < 512 AndAlso CInt(StartAddr) + CInt(Count) <= 512 AndAlso
                         data.Length >= 8 + CInt(Count) * 2 Then
                     PLC.SaveBase.Mu.WaitOne()
@@ -244,7 +244,7 @@ Public Class MainForm
                 LWCount = LWCountV.S
                 If StartAddr < 0 Then MsgBox("LW addr < 0")
                 If StartAddr >= UInt16.MaxValue Then MsgBox("LW addr > " & (UInt16.MaxValue - 1).ToString)
-                If StartAddr + LWCount >= UInt16.MaxValue Then MsgBox("LW addr + Count > " & (UInt16.MaxValue - 1).ToString)
+                If CInt(StartAddr) + LWCount >= UInt16.MaxValue Then MsgBox("LW addr + Count > " & (UInt16.MaxValue - 1).ToString)
                 If LWCount > 0 AndAlso StartAddr >= 0 AndAlso StartAddr < UInt16.MaxValue AndAlso CInt(StartAddr) + CInt(LWCount) < UInt16.MaxValue AndAlso
                         Count >= 0 AndAlso data.Length >= 8 + CInt(Count) * 2 + CInt(LWCount) * 2 Then
                     PLC.SaveBase.Mu.WaitOne()
