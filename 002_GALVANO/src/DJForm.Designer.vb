@@ -5,8 +5,8 @@ Partial Class DJForm
 
     Protected Overrides Sub Dispose(ByVal disposing As Boolean)
         Try
-            ' Product1 is shared and outlives this form.
-            If disposing Then ProductPage.Controls.Remove(PLC.Product1)
+            ' Product1 and the alarm list are shared and outlive this form.
+            If disposing Then ProductPage.Controls.Remove(PLC.Product1) : Controls.Remove(Alm.ListView1)
             If disposing AndAlso components IsNot Nothing Then components.Dispose()
         Finally
             MyBase.Dispose(disposing)
@@ -23,6 +23,12 @@ Partial Class DJForm
     Friend WithEvents StopButton As PLCButton
     Friend WithEvents ResetButton As PLCButton
     Friend WithEvents IOButton As MyButton
+    Friend WithEvents AxisButton As MyButton
+    Friend WithEvents RS485Button As MyButton
+    Friend WithEvents NT60Button As MyButton
+    Friend WithEvents BKButton As MyButton
+    Friend WithEvents UserButton As MyButton
+    Friend WithEvents LoginButton As MyButton
     Friend WithEvents TabControl1 As TabControl
     Friend WithEvents ProductPage As TabPage
     Friend WithEvents RefreshTimer As Timer
@@ -37,7 +43,7 @@ Partial Class DJForm
         CommandBar = New FlowLayoutPanel With {.Name = "CommandBar", .Dock = DockStyle.Top, .Height = 52, .Padding = New Padding(4)}
         TabControl1 = New TabControl With {.Name = "TabControl1", .Dock = DockStyle.Fill}
         ProductPage = New TabPage With {.Name = "ProductPage", .Text = "产品"}
-        Dim mk = Function(n As String, t As String) New PLCButton With {.Name = n, .Text = t, .OffShowText = t, .OnShowText = t, .Size = New Size(96, 40), .RType = Bit_Type.R, .WType = Bit_Type.R, .SetType = _SetType.复归型, .Door = False, .UserNum = _User.操作员, .OnColor = Color.Lime, .OffColor = SystemColors.Control}
+        Dim mk = Function(n As String, t As String) New PLCButton With {.Name = n, .Text = t, .OffShowText = t, .OnShowText = t, .Size = New Size(66, 40), .RType = Bit_Type.R, .WType = Bit_Type.R, .SetType = _SetType.复归型, .Door = False, .UserNum = _User.操作员, .OnColor = Color.Lime, .OffColor = SystemColors.Control}
         ManualButton = mk("ManualButton", "手动")
         AutoButton = mk("AutoButton", "自动")
         HomeButton = mk("HomeButton", "回零")
@@ -45,9 +51,18 @@ Partial Class DJForm
         PauseButton = mk("PauseButton", "暂停")
         StopButton = mk("StopButton", "停止")
         ResetButton = mk("ResetButton", "报警复位")
-        IOButton = New MyButton With {.Name = "IOButton", .Text = "IO", .Size = New Size(96, 40), .Door = False, .UserNum = _User.操作员}
+        Dim screen = Function(n As String, t As String, u As _User) New MyButton With {.Name = n, .Text = t, .Size = New Size(66, 40), .Door = False, .UserNum = u}
+        ManualButton.SetType = _SetType.切换开关
+        AutoButton.SetType = _SetType.切换开关
+        IOButton = screen("IOButton", "IO", _User.操作员)
+        AxisButton = screen("AxisButton", "轴", _User.操作员)
+        RS485Button = screen("RS485Button", "RS485", _User.工程师)
+        NT60Button = screen("NT60Button", "NT60", _User.操作员)
+        BKButton = screen("BKButton", "参数", _User.操作员)
+        UserButton = screen("UserButton", "用户", UserForm.User)
+        LoginButton = screen("LoginButton", "登录", _User.来宾)
         SuspendLayout()
-        CommandBar.Controls.AddRange(New Control() {ManualButton, AutoButton, HomeButton, StartButton, PauseButton, StopButton, ResetButton, IOButton})
+        CommandBar.Controls.AddRange(New Control() {ManualButton, AutoButton, HomeButton, StartButton, PauseButton, StopButton, ResetButton, IOButton, AxisButton, RS485Button, NT60Button, BKButton, UserButton, LoginButton})
         TabControl1.TabPages.Add(ProductPage)
         Controls.Add(TabControl1)
         Controls.Add(CommandBar)

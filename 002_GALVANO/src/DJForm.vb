@@ -1,8 +1,9 @@
 Namespace GALVANO
 ''' <summary>
 ''' The work screen (PLC.DJForm1): a bar of the machine's command bits (R901.05-901.11 of the
-''' program, as PLC.2.vb names them), the recipe manager PLC.Product1 and one program editor
-''' (DisControl) per PLC.Dis. Its controls are refreshed every 100 ms.
+''' program, as PLC.2.vb names them) and of the buttons that open the other screens and log a user
+''' in; pages for the recipe manager PLC.Product1 and one program editor (DisControl) per PLC.Dis;
+''' the active alarms (Alm.ListView1) below them. Its controls are refreshed every 100 ms.
 ''' </summary>
 Public Class DJForm
     Private RefreshFailed As Boolean
@@ -23,6 +24,12 @@ Public Class DJForm
         Next
         PLC.Product1.Dock = DockStyle.Fill
         ProductPage.Controls.Add(PLC.Product1)
+        ' The active alarms stay in sight below the pages.
+        Alm.ListView1.Dock = DockStyle.Bottom
+        Alm.ListView1.Height = 120
+        Controls.Add(Alm.ListView1)
+        RS485Button.Visible = PLC.RS485.DTC_Count + PLC.RS485.ST03D_Count > 0
+        NT60Button.Visible = Startup.NT60 IsNot Nothing
         If PLC.Dis IsNot Nothing Then
             For i = 0 To PLC.Dis.Count - 1
                 ' A program view that cannot be built (its 3-D view needs WPF) is left out and logged.
@@ -55,11 +62,62 @@ Public Class DJForm
         End Try
     End Sub
 
-    Private Sub IOButton_Click(sender As Object, e As EventArgs) Handles IOButton.Click
-        If PLC.IOForm1 Is Nothing OrElse PLC.IOForm1.IsDisposed Then PLC.IOForm1 = New IOForm
-        PLC.IOForm1.Show()
-        PLC.IOForm1.Focus()
+    ''' <summary>
+    ''' 手动 and 自动 exclude each other and stay once pressed: a press clears both bits, then the pressed
+    ''' button (切换开关) sets its own.
+    ''' </summary>
+    Private Sub ModeButton_MouseDown(sender As Object, e As MouseEventArgs) Handles ManualButton.MouseDown, AutoButton.MouseDown
+        If e.Button <> MouseButtons.Left Then Return
+        PLC.Manual(PLC.ProgramNum) = False
+        PLC.Auto(PLC.ProgramNum) = False
     End Sub
+
+    ''' <summary>Shows Screen, made by Make when it is not open.</summary>
+    Private Shared Sub Open(Of F As Form)(ByRef Screen As F, Make As Func(Of F))
+        If Screen Is Nothing OrElse Screen.IsDisposed Then Screen = Make()
+        Screen.Show()
+        Screen.Focus()
+    End Sub
+    Private RS485Screen As RS485Form, NT60Screen As NT60Form, BKScreen As BKForm, UserScreen As UserForm
+
+    Private Sub IOButton_Click(sender As Object, e As EventArgs) Handles IOButton.Click
+        Open(PLC.IOForm1, Function() New IOForm)
+    End Sub
+
+    Private Sub AxisButton_Click(sender As Object, e As EventArgs) Handles AxisButton.Click
+        Open(PLC.WmxDMCForm1, Function() New WmxDMCForm)
+    End Sub
+
+    Private Sub RS485Button_Click(sender As Object, e As EventArgs) Handles RS485Button.Click
+        Open(RS485Screen, Function() New RS485Form With {.DTC_Count = PLC.RS485.DTC_Count, .ST03D_Count = PLC.RS485.ST03D_Count})
+    End Sub
+
+    Private Sub NT60Button_Click(sender As Object, e As EventArgs) Handles NT60Button.Click
+        Open(NT60Screen, Function() New NT60Form With {.NT60 = Startup.NT60})
+    End Sub
+
+    Private Sub BKButton_Click(sender As Object, e As EventArgs) Handles BKButton.Click
+        Open(BKScreen, Function() New BKForm)
+    End Sub
+
+    Private Sub UserButton_Click(sender As Object, e As EventArgs) Handles UserButton.Click
+        Open(UserScreen, Function() New UserForm)
+    End Sub
+
+    ''' <summary>Asks for the name and the password on the text keypad and logs the user in (User_db.Login).</summary>
+    Private Sub LoginButton_Click(sender As Object, e As EventArgs) Handles LoginButton.Click
+        Dim Name = Ask("用户名")
+        Dim Password = If(Name Is Nothing, Nothing, Ask("密码"))
+        If Password Is Nothing Then Return
+        If Not User_db.Login(Name, Password, UserChageMode.Manual) Then MessageBox.Show("用户名或密码错误", "登录")
+    End Sub
+
+    ''' <summary>The text typed on PLC.StrKeyPad under Title; Nothing when cancelled.</summary>
+    Private Shared Function Ask(Title As String) As String
+        PLC.StrKeyPad.Text = Title
+        PLC.StrKeyPad.SourceValue = ""
+        Return If(PLC.StrKeyPad.ShowDialog() = DialogResult.OK, PLC.StrKeyPad.StrOutput, Nothing)
+    End Function
 
     Protected Overrides Sub OnFormClosed(e As FormClosedEventArgs)
         RefreshTimer.Stop()

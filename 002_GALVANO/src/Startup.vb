@@ -13,6 +13,10 @@ Public Module Startup
     Public Sub MachineProgram()
     End Sub
 
+    ''' <summary>The NT60 drives and the encoder/EPV line of AppDATA.ini; Nothing where it names none.</summary>
+    Public NT60 As NT60_Modbus
+    Public Encoder As Encoder_EPV
+
     ''' <summary>
     ''' Steps 1-3: creates MainForm, configures (ResourceService started from AppDataPath with
     ''' ServiceComm, GALVANO attached to its memory as client) and creates what the scan uses.
@@ -47,8 +51,18 @@ Public Module Startup
         PLC.MainSl = New Threading.Mutex
         PLC.InitRegisters()
         PLC.Main = AddressOf MachineProgram
-        PLC.RS485 = New RS485("COM1", 0, 0)
-        PLC.ST06D = New List(Of ST06D)
+        ' The machine's devices and dispensing heads, from AppDATA.ini (keys: README); a missing key is no such device.
+        PLC.RS485 = New RS485(Ini("RS485", "Port", "COM1"), CInt(Ini("RS485", "DTC", "0")), CInt(Ini("RS485", "ST03D", "0")))
+        PLC.ST03D = List("ST03D", "Ports").Select(Function(P) New ST03D(P)).ToList
+        St03d.Count = PLC.ST03D.Count
+        PLC.ST06D = List("ST06D", "Ports").Select(Function(P) New ST06D(P)).ToList
+        St06d.Count = PLC.ST06D.Count
+        NT60 = If(Ini("NT60", "Port") = "", Nothing, New NT60_Modbus(Ini("NT60", "Port"), CInt(Ini("NT60", "Axes", "1"))))
+        Encoder = If(Ini("Encoder", "Port") = "", Nothing, New Encoder_EPV(CUShort(Ini("Encoder", "Count", "0")), CUShort(Ini("Encoder", "CircleAddr", "0"))) With {.PortName = Ini("Encoder", "Port")})
+        PLC.Cam = If(Ini("Camera", "Count") = "", Nothing, New Camera(CInt(Ini("Camera", "Count"))))
+        For i = 0 To CInt(Ini("Dispensing", "Count", "0")) - 1
+            AddHead("Dispensing" & i)
+        Next
         PLC.NumKeyPad = New NumKeyPad
         PLC.NumKeyPadMaxMin = New NumKeyPad
         PLC.StrKeyPad = New StrKeyPad
@@ -56,11 +70,49 @@ Public Module Startup
         PLC.CauseForm = New CauseForm
     End Sub
 
-    ''' <summary>Step 4, once MainForm has loaded: guest user, PLC.Run (the dongle check first), MainForm.Run.</summary>
+    ''' <summary>Key of [Section] in AppDATA.ini (PLC.ConfigPath).</summary>
+    Private Function Ini(Section As String, Key As String, Optional DefaultValue As String = "") As String
+        Return GetINI(Section, Key, DefaultValue, PLC.ConfigPath)
+    End Function
+
+    ''' <summary>A comma-separated key of AppDATA.ini.</summary>
+    Private Function List(Section As String, Key As String) As String()
+        Return Ini(Section, Key).Split({","c}, StringSplitOptions.RemoveEmptyEntries)
+    End Function
+
+    ''' <summary>
+    ''' The dispensing head of AppDATA.ini's [Section]: table mode, the axis numbers of X, Y, Z, C, A, B,
+    ''' the Y addresses of its valve outputs and its camera of PLC.Cam.
+    ''' </summary>
+    Private Sub AddHead(Section As String)
+        Dim D As New Dispensing With {.Mode = CType([Enum].Parse(GetType(Dispensing.TableMode), Ini(Section, "Mode", "XYZ")), Dispensing.TableMode)}
+        Dim Axis = Function(Key As String) If(Ini(Section, Key) = "", Nothing, Wmx_ControlerBase.Card.Axis(CInt(Ini(Section, Key))))
+        D.AxisX = Axis("X") : D.AxisY = Axis("Y") : D.AxisZ = Axis("Z") : D.AxisC = Axis("C") : D.AxisA = Axis("A") : D.AxisB = Axis("B")
+        For Each V In List(Section, "Valve")
+            D.Valve.Add(Wmx_ControlerBase.Card.IO.SelectMany(Function(M) M.Y).First(Function(Y) BaseStructure.CHData.Addr_To_No(Y.Addr.Addr) = BaseStructure.CHData.Addr_To_No(Val(V))))
+        Next
+        If PLC.Cam IsNot Nothing AndAlso Ini(Section, "Camera") <> "" Then D.Camera = PLC.Cam : D.CameraNum = CInt(Ini(Section, "Camera"))
+        PLC.Dis.Add(D)
+    End Sub
+
+    ''' <summary>Step 4, once MainForm has loaded: guest user, PLC.Run (the dongle check first), MainForm.Run, the work screen.</summary>
     Public Sub Go(Form As MainForm)
         PLC.SetUser(_User.来宾, UserChageMode.Manual, "")
         PLC.Run()
         Form.Run()
+        ShowWorkScreen()
+    End Sub
+
+    ''' <summary>
+    ''' Behind the licence check: the NT60 and encoder scans, the recipe list, the folder where a failed
+    ''' step is logged (AppDataPath\Log), and the work screen.
+    ''' </summary>
+    Public Sub ShowWorkScreen()
+        NT60?.SerialPort_Open()
+        Encoder?.ModbusOpen(Encoder.PortName)
+        PLC.Product1.Init()
+        IO.Directory.CreateDirectory(IO.Path.Combine(PLC.AppDataPath, "Log"))
+        Call New DJForm().Show()
     End Sub
 End Module
 End Namespace

@@ -18,6 +18,8 @@ Public Class ControlsRig
         DataRig.Start()
         ' The registers as InitConfigure builds them (Startup.Prepare).
         If PLC.DT(1).Offset = 0 Then GetType(PLC).GetMethod("InitRegisters", BindingFlags.Static Or BindingFlags.NonPublic).Invoke(Nothing, Nothing)
+        ' The RS485 line the start builds where the settings name none.
+        If PLC.RS485 Is Nothing Then PLC.RS485 = New RS485("COM1", 0, 0)
         Block = New ResourceService.SharedMemory
         Block.Open("PLC", ResourceService.SaveBase.SaveNum)
     End Sub

@@ -6,7 +6,7 @@ Imports Xunit
 ''' <summary>
 ''' The start as the program makes it (Startup.Start: MainForm, InitConfigure with ResourceService
 ''' extracted and started, SaveBase as client, the scan's pieces), then what PLC.Run starts behind the
-''' dongle check: the user, the scan timers and MainForm.Run. It runs in an AppDomain of its own (its
+''' dongle check: the user, the scan timers, the RS485 line's scan, MainForm.Run and the work screen. It runs in an AppDomain of its own (its
 ''' PLC statics apart from the other tests') on a UI thread of its own, with private AppData and
 ''' shared-memory folders. Steps run there through DoCallBack; values come back through GetData.
 ''' </summary>
@@ -14,15 +14,20 @@ Public Module StartSteps
     Private Form As MainForm
     Private Ready As New Threading.ManualResetEvent(False)
 
-    Private Sub Put(Name As String, Value As Object)
+    Friend Sub Put(Name As String, Value As Object)
         AppDomain.CurrentDomain.SetData(Name, Value)
     End Sub
 
-    Private Sub OnUi(Action As Action)
+    Friend Sub OnUi(Action As Action)
         Form.Invoke(Action)
     End Sub
 
     Sub Start()
+        Put("since", Date.Now)
+        ' The machine's settings of a StartDomain that has them.
+        Dim Ini = CStr(AppDomain.CurrentDomain.GetData("ini"))
+        Dim AppData = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData), If(Reflection.Assembly.GetEntryAssembly, GetType(PLC).Assembly).GetName.Name)
+        If Ini IsNot Nothing Then Directory.CreateDirectory(AppData) : File.WriteAllText(Path.Combine(AppData, "AppDATA.ini"), Ini)
         Dim Ui As New Threading.Thread(
             Sub()
                 Form = Startup.Start("0 4 10 3")
@@ -36,7 +41,15 @@ Public Module StartSteps
                         PLC.TimWork.Start(0)
                         PLC.DoWork = New QueueTimer("DoWork", PLC.Interval)
                         PLC.DoWork.Start(0)
+                        If PLC.RS485.DTC_Count > 0 Or PLC.RS485.ST03D_Count > 0 Then
+                            PLC.RS485.SerialPort_Open()
+                            PLC.RS485_DoWork_Thread = New ResourceService.PLC_Timer("RS485", PLC.RS485.Interval)
+                            PLC.RS485_DoWork_Thread.Start()
+                        End If
                         Form.Run()
+                        ' A recipe stored before this start.
+                        PLC.Product_db.Add(New Garretor.Repository.Product_row With {.ProductName = "配方1", .ProductID = "01", .DT = {}, .HR = {}})
+                        Startup.ShowWorkScreen()
                         Ready.Set()
                     End Sub
                 Application.Run(Form)
@@ -138,6 +151,11 @@ Public Class StartDomain
     Private ReadOnly Saved As String()
 
     Sub New()
+        Me.New(Nothing)
+    End Sub
+
+    ''' <summary>A start with Ini as its AppDATA.ini.</summary>
+    Protected Sub New(Ini As String)
         ' The data tests' block is set up first; until Dispose the variables below are this start's.
         DataRig.Start()
         Saved = {Environment.GetEnvironmentVariable("PLC_SHM_DIR"), Environment.GetEnvironmentVariable("XDG_CONFIG_HOME")}
@@ -145,6 +163,7 @@ Public Class StartDomain
         Environment.SetEnvironmentVariable("PLC_SHM_DIR", Path.Combine(Dir, "shm"))
         Environment.SetEnvironmentVariable("XDG_CONFIG_HOME", Path.Combine(Dir, "config"))
         Domain = AppDomain.CreateDomain("start", Nothing, AppDomain.CurrentDomain.SetupInformation)
+        Domain.SetData("ini", Ini)
         ' A run cut short still ends this start's ResourceService.
         AddHandler AppDomain.CurrentDomain.DomainUnload, Sub() StopService()
         Try
@@ -200,7 +219,7 @@ Public Class StartDomain
         Run(AddressOf StartSteps.Close)
     End Sub
 
-    Public Sub Dispose() Implements IDisposable.Dispose
+    Public Overridable Sub Dispose() Implements IDisposable.Dispose
         Try
             Close()
         Finally

@@ -1,0 +1,228 @@
+Imports System.IO
+Imports System.Reflection
+Imports System.Windows.Forms
+Imports GALVANO
+Imports Xunit
+
+''' <summary>
+''' The start of a machine that AppDATA.ini describes: one XYZ head on axes 0-2 with its valve on the
+''' first output (Y0.00), the RS485 line (DTC 1, 2, ST03D 1, 2) and two NT60 drives of the serial stand-ins.
+''' </summary>
+Public Class MachineDomain
+    Inherits StartDomain
+    Private Shared Devices As SerialDevices
+
+    Sub New()
+        MyBase.New(Settings())
+    End Sub
+
+    Private Shared Function Settings() As String
+        Devices = New SerialDevices
+        Return String.Join(vbLf, "[RS485]", "Port=" & Devices.Port("rs485"), "DTC=2", "ST03D=2",
+                           "[NT60]", "Port=" & Devices.Port("nt60"), "Axes=2",
+                           "[Dispensing]", "Count=1", "[Dispensing0]", "Mode=XYZ", "X=0", "Y=1", "Z=2", "Valve=0.00")
+    End Function
+
+    Public Overrides Sub Dispose()
+        MyBase.Dispose()
+        Devices.Dispose()
+    End Sub
+End Class
+
+''' <summary>Steps on the work screen of the started program, run in its AppDomain.</summary>
+Public Module WorkScreenSteps
+    Private ReadOnly Property Screen As DJForm
+        Get
+            Return PLC.DJForm1
+        End Get
+    End Property
+
+    Private Sub Press(B As Control)
+        Dim Args As New MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0)
+        GetType(Control).GetMethod("OnMouseDown", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(B, {Args})
+        GetType(Control).GetMethod("OnMouseUp", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(B, {Args})
+    End Sub
+
+    Private Sub LogIn(User As _User)
+        PLC.SetUser(User, UserChageMode.Manual, "")
+        PLC.IterateThroughControls(Screen)
+    End Sub
+
+    ''' <summary>
+    ''' Runs Body on the UI thread while a timer answers each modal dialog it opens, in order, with the
+    ''' next of Answers; any other one (a message box) is closed and its caption noted under "message".
+    ''' </summary>
+    Private Sub Answering(Body As Action, ParamArray Answers As Action(Of Form)())
+        Dim Queue As New Queue(Of Action(Of Form))(Answers)
+        ' A dialog is answered once a showing (the keypad is one form shown again and again).
+        Dim Answered As New HashSet(Of Form), Hooked As New List(Of Form)
+        Dim Reshown As EventHandler = Sub(F, e) If CType(F, Form).Visible Then Answered.Remove(CType(F, Form))
+        StartSteps.OnUi(Sub()
+                            Dim Tm As New Timer With {.Interval = 50}
+                            AddHandler Tm.Tick, Sub()
+                                                    For Each F As Form In Application.OpenForms
+                                                        If F.Visible AndAlso F.Modal AndAlso Answered.Add(F) Then
+                                                            If Not Hooked.Contains(F) Then Hooked.Add(F) : AddHandler F.VisibleChanged, Reshown
+                                                            If TypeOf F Is StrKeyPad OrElse TypeOf F Is NewUserForm Then
+                                                                Queue.Dequeue()(F)
+                                                            Else
+                                                                StartSteps.Put("message", F.Text)
+                                                                F.Close()
+                                                            End If
+                                                            Exit For
+                                                        End If
+                                                    Next
+                                                End Sub
+                            Tm.Start()
+                            Try
+                                Body()
+                            Finally
+                                Tm.Dispose()
+                                Hooked.ForEach(Sub(F) RemoveHandler F.VisibleChanged, Reshown)
+                            End Try
+                        End Sub)
+    End Sub
+
+    Private Function Typed(Text As String) As Action(Of Form)
+        Return Sub(F)
+                   ControlsRig.Find(Of TextBox)(F, "InputText").Text = Text
+                   ControlsRig.Find(Of Button)(F, "OKButton").PerformClick()
+               End Sub
+    End Function
+
+    ''' <summary>The work screen after the start: its pages, the head built from the settings, the recipes listed.</summary>
+    Sub Shown()
+        StartSteps.OnUi(
+            Sub()
+                StartSteps.Put("shown", Screen IsNot Nothing AndAlso Screen.Visible)
+                StartSteps.Put("pages", String.Join(",", Screen.TabControl1.TabPages.Cast(Of TabPage).Select(Function(P) P.Name)))
+                ' Where the editor cannot load (it needs WPF), its page is left out and logged.
+                Dim Since = CDate(AppDomain.CurrentDomain.GetData("since")).ToString("yyyy-MM-dd HH:mm:ss")
+                StartSteps.Put("logged", Directory.GetFiles(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "logs")).Any(
+                    Function(F)
+                        Using R As New StreamReader(New FileStream(F, FileMode.Open, FileAccess.Read, FileShare.ReadWrite))
+                            Return R.ReadToEnd().Split({vbLf}, StringSplitOptions.None).Any(Function(L) L.Contains("DJForm: 程序0") AndAlso String.CompareOrdinal(L, Since) >= 0)
+                        End Using
+                    End Function))
+                Dim D = PLC.Dis.Single()
+                StartSteps.Put("head", String.Join(",", D.Mode, D.AxisX.Num, D.AxisY.Num, D.AxisZ.Num, D.AxisC Is Nothing, D.Valve.Single() Is Wmx_ControlerBase.Card.IO(0).Y(0)))
+                StartSteps.Put("recipes", String.Join(",", PLC.Product1.PrescriptionDataGridView.Rows.Cast(Of DataGridViewRow).Select(Function(R) R.Cells(0).Value)))
+            End Sub)
+    End Sub
+
+    ''' <summary>Each screen button, clicked by a guest and then by an administrator: the windows opened.</summary>
+    Sub Screens()
+        StartSteps.OnUi(
+            Sub()
+                Dim Names = {"IOButton", "AxisButton", "RS485Button", "NT60Button", "BKButton", "UserButton"}
+                LogIn(_User.来宾)
+                StartSteps.Put("guest", String.Join(",", Names.Where(Function(N) ControlsRig.Find(Of MyButton)(Screen, N).Enabled)))
+                LogIn(_User.管理员)
+                Dim Before = Application.OpenForms.Cast(Of Form).ToList
+                For Each N In Names
+                    ControlsRig.Find(Of MyButton)(Screen, N).PerformClick()
+                    Application.DoEvents()
+                Next
+                Dim Opened = Application.OpenForms.Cast(Of Form).Except(Before).ToList
+                StartSteps.Put("screens", String.Join(",", Opened.Select(Function(F) F.GetType.Name)))
+                StartSteps.Put("axisform", PLC.WmxDMCForm1 IsNot Nothing AndAlso Opened.Contains(PLC.WmxDMCForm1))
+                For Each F In Opened
+                    F.Close()
+                Next
+            End Sub)
+    End Sub
+
+    ''' <summary>A user added in UserForm, then the login button with a wrong and with the right password.</summary>
+    Sub Login()
+        StartSteps.OnUi(Sub() LogIn(_User.管理员))
+        Answering(Sub()
+                      Using F As New UserForm
+                          F.Show()
+                          ControlsRig.Find(Of Button)(F, "新增").PerformClick()
+                      End Using
+                  End Sub,
+                  Sub(F)
+                      ControlsRig.Find(Of TextBox)(F, "UserName").Text = "张工"
+                      ControlsRig.Find(Of TextBox)(F, "Password").Text = "2468"
+                      ControlsRig.Find(Of ComboBox)(F, "Grade").SelectedIndex = 1
+                      ControlsRig.Find(Of Button)(F, "Button1").PerformClick()
+                  End Sub)
+        StartSteps.OnUi(Sub() LogIn(_User.来宾))
+        Answering(Sub() Screen.LoginButton.PerformClick(), Typed("张工"), Typed("1357"))
+        StartSteps.Put("refused", PLC.User = _User.来宾)
+        Answering(Sub() Screen.LoginButton.PerformClick(), Typed("张工"), Typed("2468"))
+        StartSteps.Put("loggedin", PLC.LoginName)
+        StartSteps.Put("user", CInt(PLC.User).ToString)
+    End Sub
+
+    ''' <summary>An alarm bit raised while the scan runs: the work screen's list of active alarms.</summary>
+    Sub Alarm()
+        PLC.Alarm_db.Add(New Alarm_row With {.Addr = 950.03, .ALCD = 7, .Alarm = "胶量不足", .AlarmE = "Glue low"})
+        PLC.SaveBase.AlarmInit = True
+        PLC.R(950.03) = True
+        DataRig.WaitFor(Function() Alm.ListView1.Items.Count > 0)
+        StartSteps.OnUi(Sub()
+                            StartSteps.Put("alarm", Alm.ListView1.FindForm() Is Screen AndAlso Alm.ListView1.Items.Cast(Of ListViewItem).Any(Function(I) I.SubItems(2).Text = "胶量不足"))
+                        End Sub)
+        PLC.R(950.03) = False
+    End Sub
+
+    ''' <summary>自动, then 手动 twice, each pressed and released.</summary>
+    Sub Modes()
+        StartSteps.OnUi(Sub()
+                            LogIn(_User.操作员)
+                            Press(Screen.AutoButton)
+                            StartSteps.Put("auto", PLC.Auto(PLC.ProgramNum) AndAlso Not PLC.Manual(PLC.ProgramNum))
+                            ' Manual last: the program refuses to exit in auto.
+                            Press(Screen.ManualButton)
+                            Press(Screen.ManualButton)
+                            StartSteps.Put("manual", PLC.Manual(PLC.ProgramNum) AndAlso Not PLC.Auto(PLC.ProgramNum))
+                        End Sub)
+    End Sub
+End Module
+
+<Collection("Start")>
+Public Class WorkScreenTests
+    Implements IClassFixture(Of MachineDomain)
+    Private ReadOnly S As MachineDomain
+    Sub New(S As MachineDomain)
+        Me.S = S
+    End Sub
+
+    <Fact> Sub TheStartBuildsTheMachineAndShowsTheWorkScreen()
+        S.Run(AddressOf WorkScreenSteps.Shown)
+        Assert.True(CBool(S.Data("shown")))
+        Assert.Equal("XYZ,0,1,2,True,True", CStr(S.Data("head")))
+        Assert.Equal("配方1", CStr(S.Data("recipes")))
+        If CStr(S.Data("pages")) <> "ProductPage,DisPage0" Then
+            Assert.Equal("ProductPage", CStr(S.Data("pages")))
+            Assert.True(CBool(S.Data("logged")))
+        End If
+    End Sub
+
+    <Fact> Sub EachButtonOpensItsScreenForItsUserLevel()
+        S.Run(AddressOf WorkScreenSteps.Screens)
+        Assert.Equal("", CStr(S.Data("guest")))
+        Assert.Equal("IOForm,WmxDMCForm,RS485Form,NT60Form,BKForm,UserForm", CStr(S.Data("screens")))
+        Assert.True(CBool(S.Data("axisform")))
+    End Sub
+
+    <Fact> Sub AUserAddedInUserFormLogsInWithTheRightPasswordOnly()
+        S.Run(AddressOf WorkScreenSteps.Login)
+        Assert.True(CBool(S.Data("refused")))
+        Assert.StartsWith("登录", CStr(S.Data("message")))
+        Assert.Equal("2", CStr(S.Data("user")))
+        Assert.Contains("张工", CStr(S.Data("loggedin")))
+    End Sub
+
+    <Fact> Sub ARaisedAlarmShowsInTheActiveList()
+        S.Run(AddressOf WorkScreenSteps.Alarm)
+        Assert.True(CBool(S.Data("alarm")))
+    End Sub
+
+    <Fact> Sub ManualAndAutoStayOnceSelected()
+        S.Run(AddressOf WorkScreenSteps.Modes)
+        Assert.True(CBool(S.Data("manual")))
+        Assert.True(CBool(S.Data("auto")))
+    End Sub
+End Class
