@@ -49,8 +49,43 @@ Public Class DJForm
     <Global.System.Runtime.CompilerServices.MethodImpl(Global.System.Runtime.CompilerServices.MethodImplOptions.NoInlining)>
     Private Sub AddProgramPage(i As Integer)
         Dim p As New TabPage("程序" & i) With {.Name = "DisPage" & i}
-        p.Controls.Add(New DisControl() With {.Dis = PLC.Dis(i), .Dock = DockStyle.Fill})
+        Dim Editor As New DisControl() With {.Dis = PLC.Dis(i), .Dock = DockStyle.Fill}
+        ' 复制到 offers the other heads.
+        Editor.CopyStr.AddRange(PLC.Dis.Where(Function(D) D IsNot PLC.Dis(i)).Select(Function(D) CUInt(D.iDMC)))
+        AddHandler Editor.CopyToDis, AddressOf Editor_CopyToDis
+        p.Controls.Add(Editor)
         TabControl1.TabPages.Add(p)
+    End Sub
+
+    ''' <summary>复制到: the rows go to the end of the chosen head's program, and its editor shows them.</summary>
+    Private Sub Editor_CopyToDis(Control As DisControl, CopyNum As Integer, EditNum As Integer)
+        CopyRows(Control.Dis, CopyNum, EditNum)
+        For Each Editor In TabControl1.TabPages.Cast(Of TabPage).SelectMany(Function(P) P.Controls.OfType(Of DisControl))
+            If Editor.Dis.iDMC = CopyNum Then Editor.LoadTable()
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' Appends the rows of sub-program EditNum of head From (current product) to the same sub-program
+    ''' of head CopyNum (iDMC); that head reads them before its next run.
+    ''' </summary>
+    Friend Shared Sub CopyRows(From As Dispensing, CopyNum As Integer, EditNum As Integer)
+        Dim Product = CStr(PLC.CurrentID)
+        Try
+            Dispensing.ReadMu.WaitOne()
+            Dim Count = Dis_db.Find(Product, CopyNum, EditNum).Count
+            Dim Rows = Dis_db.Find(Product, From.iDMC, EditNum)
+            For i = 0 To Rows.Count - 1
+                Rows(i).PathNum = CopyNum
+                Rows(i).Num = Count + i
+            Next
+            If Rows.Count > 0 Then Dis_db.AddRange(Rows)
+        Finally
+            Dispensing.ReadMu.ReleaseMutex()
+        End Try
+        For Each D In PLC.Dis.Where(Function(H) H.iDMC = CopyNum)
+            D.UpData = True
+        Next
     End Sub
 
     Private Sub RefreshTimer_Tick(sender As Object, e As EventArgs) Handles RefreshTimer.Tick

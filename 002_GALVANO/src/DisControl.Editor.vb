@@ -73,7 +73,7 @@ Partial Public Class DisControl
     End Sub
 
     ''' <summary>Loads the rows of the edited sub-program (Dis.EditNum) of the current product.</summary>
-    Private Sub LoadTable()
+    Friend Sub LoadTable()
         Dim Texts As New List(Of String)
         For Each Row As Dis_row In Dis.ReadXml(CUShort(Dis.EditNum)).OrderBy(Function(r) r.Num)
             Texts.Add(Row.Command)

@@ -2,15 +2,82 @@ Namespace GALVANO
 ''' <summary>
 ''' The start of GALVANO in the order the code implies: MainForm (the tray host), PLC.InitConfigure
 ''' (databases, ResourceService, SaveBase as client, app builder), what the scan needs, then the
-''' user, PLC.Run (behind the dongle check) and MainForm.Run.
+''' user, PLC.Run (behind the dongle check), MainForm.Run and the work screen; and the machine routine
+''' that the scan runs.
 ''' </summary>
 Public Module Startup
 
     ''' <summary>
-    ''' The machine-program hook that MainWork invokes each scan (PLC.Main). The program holds no
-    ''' machine program: this routine does nothing; a machine's own Work routine replaces it.
+    ''' The machine routine that MainWork invokes each scan (PLC.Main). On the rising edge of the work
+    ''' screen's command bits: 回零 asks every head's axes to home; 启动 in 自动 resumes paused runs or,
+    ''' with the heads idle and homed, runs the current product's program on each head; 暂停 pauses
+    ''' the runs, 停止 ends them; 报警复位 clears the alarm flag and the axes' alarms. Then the editor's
+    ''' move-to (MoveTo).
     ''' </summary>
     Public Sub MachineProgram()
+        Dim Heads = PLC.Dis
+        If PLC.DF(PLC.回零按钮, Edges(0)) Then
+            For Each A In Heads.SelectMany(AddressOf Axes)
+                A.Homeing = True
+            Next
+        End If
+        If PLC.DF(PLC.启动按钮, Edges(1)) AndAlso PLC.Auto(PLC.ProgramNum) Then
+            If Heads.Any(Function(D) D.Busy) Then
+                Heads.ForEach(Sub(D) D.Resume_Run())
+            ElseIf Heads.SelectMany(AddressOf Axes).All(Function(A) A.Home_OK) Then
+                For Each D In Heads
+                    ' The path switches the head's valves and outputs while it runs; its end hands them back.
+                    For Each Output In D.Valve.OfType(Of Wmx_Y)().Concat(D.YOut)
+                        Output.Y_EX = True
+                    Next
+                    D.ReadXml(True)
+                    D.Run(New CCDPosition, True, True)
+                Next
+            End If
+        End If
+        If PLC.DF(PLC.暂停按钮, Edges(2)) Then Heads.ForEach(Sub(D) D.Pause_Run())
+        If PLC.DF(PLC.停止按钮, Edges(3)) Then Heads.ForEach(Sub(D) D.Busy = False)
+        If PLC.DF(PLC.报警复位按钮, Edges(4)) Then
+            PLC.ALM_Flag(PLC.ProgramNum) = False
+            Wmx_ControlerBase.Card.Axis.ForEach(Sub(A) A.ALM_Clr())
+        End If
+        Heads.ForEach(AddressOf MoveTo)
+    End Sub
+    Private ReadOnly Edges(4) As Boolean
+    Private ReadOnly Going As New HashSet(Of Dispensing)
+
+    ''' <summary>A head's X, Y, Z, C, A and B axes (Nothing where it has none).</summary>
+    Private Function AxisSet(D As Dispensing) As Wmx_Axis()
+        Return {D.AxisX, D.AxisY, D.AxisZ, D.AxisC, D.AxisA, D.AxisB}
+    End Function
+
+    ''' <summary>The axes a head has.</summary>
+    Private Function Axes(D As Dispensing) As IEnumerable(Of Wmx_Axis)
+        Return AxisSet(D).Where(Function(A) A IsNot Nothing)
+    End Function
+
+    ''' <summary>
+    ''' While a head's Go is set (the editor's 移动到 held) and it does not run, its axes go at their
+    ''' JogFast speed to point Go_Num of Go_X..Go_C, from the head's origin: a vision point
+    ''' (Go_Type Vision and after) with offset 0, as the run takes it, any other with the offset
+    ''' Go_MoveOffsetSelect chooses (none past the last). They stop when Go is cleared.
+    ''' </summary>
+    Private Sub MoveTo(D As Dispensing)
+        If D.Go AndAlso Not D.Busy AndAlso Going.Add(D) Then
+            Dim n = D.Go_Num
+            Dim Sel = If(D.Go_Type >= MachineSetValue.GoTypeInfor.Vision, 0, D.Go_MoveOffsetSelect)
+            Dim O As New BaseStructure.XYZPosition
+            If Sel < D.MoveOffset.Count Then O = New BaseStructure.XYZPosition With {.X = D.MoveOffset.X(Sel), .Y = D.MoveOffset.Y(Sel), .Z = D.MoveOffset.Z(Sel)}
+            Dim Targets = {D.Go_X(n) + D.OriginPos.X + O.X, D.Go_Y(n) + D.OriginPos.Y + O.Y, D.Go_Z(n) + D.OriginPos.Z + O.Z, D.Go_C(n) + D.OriginPos.C, D.Go_A(n), D.Go_B(n)}
+            Dim All = AxisSet(D)
+            For i = 0 To All.Length - 1
+                If All(i) IsNot Nothing Then Wmx_Controler.PMove(All(i), All(i).JogFast, Targets(i), All(i).Acc)
+            Next
+        ElseIf Not D.Go AndAlso Going.Remove(D) Then
+            For Each A In Axes(D)
+                A.Stop()
+            Next
+        End If
     End Sub
 
     ''' <summary>The NT60 drives and the encoder/EPV line of AppDATA.ini; Nothing where it names none.</summary>

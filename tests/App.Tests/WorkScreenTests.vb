@@ -31,19 +31,23 @@ End Class
 
 ''' <summary>Steps on the work screen of the started program, run in its AppDomain.</summary>
 Public Module WorkScreenSteps
-    Private ReadOnly Property Screen As DJForm
+    Friend ReadOnly Property Screen As DJForm
         Get
             Return PLC.DJForm1
         End Get
     End Property
 
-    Private Sub Press(B As Control)
-        Dim Args As New MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0)
-        GetType(Control).GetMethod("OnMouseDown", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(B, {Args})
-        GetType(Control).GetMethod("OnMouseUp", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(B, {Args})
+    ''' <summary>A left-button event of a control (OnMouseDown, OnMouseUp).</summary>
+    Friend Sub Mouse(B As Control, Name As String)
+        GetType(Control).GetMethod(Name, BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(B, {New MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0)})
     End Sub
 
-    Private Sub LogIn(User As _User)
+    Private Sub Press(B As Control)
+        Mouse(B, "OnMouseDown")
+        Mouse(B, "OnMouseUp")
+    End Sub
+
+    Friend Sub LogIn(User As _User)
         PLC.SetUser(User, UserChageMode.Manual, "")
         PLC.IterateThroughControls(Screen)
     End Sub
