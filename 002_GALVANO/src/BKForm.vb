@@ -43,8 +43,8 @@ Partial Public Class BKForm
     Friend WithEvents Label66 As System.Windows.Forms.Label
 
     ''' <summary>
-    ''' These flags start False, so each stage counts as disabled until other code on this screen
-    ''' sets it.
+    ''' These flags start False, so each stage counts as disabled unless the opener (DJForm, from
+    ''' AppDATA.ini [Panel]) sets it.
     ''' </summary>
     Public Vision_EN As Boolean
     Public Ag_EN As Boolean

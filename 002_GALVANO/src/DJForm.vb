@@ -49,7 +49,7 @@ Public Class DJForm
     <Global.System.Runtime.CompilerServices.MethodImpl(Global.System.Runtime.CompilerServices.MethodImplOptions.NoInlining)>
     Private Sub AddProgramPage(i As Integer)
         Dim p As New TabPage("程序" & i) With {.Name = "DisPage" & i}
-        Dim Editor As New DisControl() With {.Dis = PLC.Dis(i), .Dock = DockStyle.Fill}
+        Dim Editor As New DisControl() With {.Dis = PLC.Dis(i), .Dock = DockStyle.Fill, .IC_EN = Panel("IC"), .FPC_EN = Panel("FPC")}
         ' 复制到 offers the other heads.
         Editor.CopyStr.AddRange(PLC.Dis.Where(Function(D) D IsNot PLC.Dis(i)).Select(Function(D) CUInt(D.iDMC)))
         AddHandler Editor.CopyToDis, AddressOf Editor_CopyToDis
@@ -88,8 +88,15 @@ Public Class DJForm
         Next
     End Sub
 
+    ''' <summary>A panel feature that AppDATA.ini's [Panel] switches on (1); off when the key is missing.</summary>
+    Private Shared Function Panel(Key As String) As Boolean
+        Return GetINI("Panel", Key, "0", PLC.ConfigPath) = "1"
+    End Function
+
     Private Sub RefreshTimer_Tick(sender As Object, e As EventArgs) Handles RefreshTimer.Tick
         Try
+            ' While no user is stored, whoever is logged in adds the first one in 用户.
+            UserButton.UserNum = If(User_db.Find_ID_OrderBy.Count = 0, _User.来宾, UserForm.User)
             PLC.IterateThroughControls(Me)
         Catch ex As Exception
             If Not RefreshFailed Then Microsoft.Extensions.Logging.LoggerExtensions.LogError(Logger, ex, "DJForm刷新")
@@ -132,7 +139,7 @@ Public Class DJForm
     End Sub
 
     Private Sub BKButton_Click(sender As Object, e As EventArgs) Handles BKButton.Click
-        Open(BKScreen, Function() New BKForm)
+        Open(BKScreen, Function() New BKForm With {.Vision_EN = Panel("Vision"), .Ag_EN = Panel("Ag"), .IC_EN = Panel("IC"), .FPC_EN = Panel("FPC")})
     End Sub
 
     Private Sub UserButton_Click(sender As Object, e As EventArgs) Handles UserButton.Click

@@ -8,19 +8,32 @@ Namespace GALVANO
 Public Module Startup
 
     ''' <summary>
-    ''' The machine routine that MainWork invokes each scan (PLC.Main). On the rising edge of the work
-    ''' screen's command bits: 回零 asks every head's axes to home; 启动 in 自动 resumes paused runs or,
-    ''' with the heads idle and homed, runs the current product's program on each head; 暂停 pauses
-    ''' the runs, 停止 ends them; 报警复位 clears the alarm flag and the axes' alarms. Then the editor's
-    ''' move-to (MoveTo).
+    ''' The machine routine that MainWork invokes each scan (PLC.Main). First the doors: DoorClose(i)
+    ''' follows the sensor input of door i ([Door] Inputs; with none, door 0 counts as closed). On the
+    ''' rising edge of the work screen's command bits: 回零, while no head runs, switches the servos of
+    ''' every head's axes on and has each axis home once its servo is on; 启动 in 自动 resumes paused
+    ''' runs or, with the heads idle and homed, runs the current product's program on each head; 暂停
+    ''' pauses the runs, 停止 ends them; 报警复位 clears the alarm flag and the axes' alarms. Then the
+    ''' editor's move-to (MoveTo).
     ''' </summary>
     Public Sub MachineProgram()
         Dim Heads = PLC.Dis
-        If PLC.DF(PLC.回零按钮, Edges(0)) Then
+        PLC.DoorCount = CUShort(DoorInputs.Length)
+        If DoorInputs.Length = 0 Then PLC.DoorClose(0) = True
+        For i = 0 To DoorInputs.Length - 1
+            PLC.DoorClose(i) = PLC.X(DoorInputs(i))
+        Next
+        If PLC.DF(PLC.回零按钮, Edges(0)) AndAlso Not Heads.Any(Function(D) D.Busy) Then
             For Each A In Heads.SelectMany(AddressOf Axes)
-                A.Homeing = True
+                A.Servo_On = True
+                ToHome.Add(A)
             Next
         End If
+        ' A drive reports its servo on a scan or more after the switch; an alarm drops the request.
+        For Each A In ToHome.ToList
+            If A.Servo_On Then A.Homeing = True
+            If A.Servo_On OrElse A.ALM Then ToHome.Remove(A)
+        Next
         If PLC.DF(PLC.启动按钮, Edges(1)) AndAlso PLC.Auto(PLC.ProgramNum) Then
             If Heads.Any(Function(D) D.Busy) Then
                 Heads.ForEach(Sub(D) D.Resume_Run())
@@ -45,6 +58,9 @@ Public Module Startup
     End Sub
     Private ReadOnly Edges(4) As Boolean
     Private ReadOnly Going As New HashSet(Of Dispensing)
+    Private ReadOnly ToHome As New HashSet(Of Wmx_Axis)
+    ''' <summary>The X address of each door's sensor (AppDATA.ini [Door] Inputs); on = closed.</summary>
+    Private DoorInputs As Double() = {}
 
     ''' <summary>A head's X, Y, Z, C, A and B axes (Nothing where it has none).</summary>
     Private Function AxisSet(D As Dispensing) As Wmx_Axis()
@@ -130,6 +146,7 @@ Public Module Startup
         For i = 0 To CInt(Ini("Dispensing", "Count", "0")) - 1
             AddHead("Dispensing" & i)
         Next
+        DoorInputs = List("Door", "Inputs").Select(Function(V) Val(V)).ToArray
         PLC.NumKeyPad = New NumKeyPad
         PLC.NumKeyPadMaxMin = New NumKeyPad
         PLC.StrKeyPad = New StrKeyPad

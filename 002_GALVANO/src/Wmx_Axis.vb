@@ -392,7 +392,8 @@ Public Class Wmx_Axis
 
     Private Sub LoadParameter()
         Dim Path As String = ParameterFile
-        If Path = "" OrElse Not System.IO.File.Exists(Path) Then Exit Sub
+        ' Without a file the controller takes the default limits the axis shows.
+        If Path = "" OrElse Not System.IO.File.Exists(Path) Then WriteLimits() : Exit Sub
         For Each Line As String In System.IO.File.ReadAllLines(Path)
             Dim k As Integer = Line.IndexOf("="c)
             If k <= 0 Then Continue For

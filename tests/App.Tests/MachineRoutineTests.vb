@@ -39,22 +39,23 @@ Public Module MachineSteps
         Return Simulator.GetPosition({Head.AxisX, Head.AxisY, Head.AxisZ}(n).Num)
     End Function
 
-    ''' <summary>Servo on, homing toward the negative limit switch, speeds (as the axis screen sets them), not yet homed.</summary>
+    ''' <summary>Servo off (as at a start), homing toward the negative limit switch, homing and jog speeds (as the axis screen sets them), not yet homed.</summary>
     Sub Prepare()
         For Each A In {Head.AxisX, Head.AxisY, Head.AxisZ}
-            A.Servo_On = True
+            A.Servo_On = False
             A.HomeMode = Wmx_Axis.Home_Mode.Rev_LS
-            A.Home_Vel = 200 : A.Home_Acc = 100000 : A.JogFast = 200 : A.DotMaxVel(0) = 200
+            A.Home_Vel = 200 : A.Home_Acc = 100000 : A.JogFast = 200
             Wmx_ControlerBase.CoreMotion.Home.SetHomeDone(A.Num, 0)
         Next
     End Sub
 
-    ''' <summary>回零: each axis of the head ends homed.</summary>
+    ''' <summary>回零: each axis of the head ends homed with its servo on.</summary>
     Sub Home()
         Prepare()
-        StartSteps.Put("before", Head.AxisX.Home_OK)
+        DataRig.WaitFor(Function() Not Head.AxisX.Servo_On)
+        StartSteps.Put("before", Head.AxisX.Home_OK OrElse Head.AxisX.Servo_On)
         Hold(WorkScreenSteps.Screen.HomeButton)
-        StartSteps.Put("homed", DataRig.WaitFor(Function() {Head.AxisX, Head.AxisY, Head.AxisZ}.All(Function(A) A.Home_OK AndAlso Not A.Homeing)))
+        StartSteps.Put("homed", DataRig.WaitFor(Function() {Head.AxisX, Head.AxisY, Head.AxisZ}.All(Function(A) A.Home_OK AndAlso A.Servo_On AndAlso Not A.Homeing)))
     End Sub
 
     Private Sub Homed()
@@ -108,6 +109,10 @@ Public Module MachineSteps
             Thread.Sleep(1)
         Next
         StartSteps.Put("open", Open)
+        ' 回零 while the head runs changes nothing.
+        Dim At = Position(0)
+        Hold(WorkScreenSteps.Screen.HomeButton)
+        StartSteps.Put("homeignored", DataRig.WaitFor(Function() Position(0) > At + 1, 5) AndAlso Head.Busy AndAlso {Head.AxisX, Head.AxisY, Head.AxisZ}.All(Function(A) A.Home_OK AndAlso Not A.Homeing))
         Hold(WorkScreenSteps.Screen.PauseButton)
         Thread.Sleep(300)
         Dim Paused = Position(0)
@@ -159,6 +164,17 @@ Public Module MachineSteps
         StartSteps.Put("released", Left > 0.5 AndAlso Left < 30 AndAlso Position(0) = Left)
     End Sub
 
+    ''' <summary>An axis that no head uses and no Axis{n}.cfg describes, sent to 400.</summary>
+    Sub Limit()
+        Dim A = Wmx_ControlerBase.Card.Axis(5)
+        A.Servo_On = True
+        DataRig.WaitFor(Function() A.Servo_On)
+        Wmx_Controler.PMove(A, 200, 400, A.Acc)
+        DataRig.WaitFor(Function() Simulator.GetPosition(A.Num) > 0)
+        DataRig.WaitFor(Function() Not A(False))
+        StartSteps.Put("limit", A.RLimit_U & "," & Math.Round(Simulator.GetPosition(A.Num), 3))
+    End Sub
+
     ''' <summary>复制到: the program of head 0 goes to the end of head 1's.</summary>
     Sub CopyTo()
         Store(20, 50)
@@ -177,7 +193,7 @@ Public Class MachineRoutineTests
         Me.S = S
     End Sub
 
-    <Fact> Sub HomeHomesTheHeadsAxes()
+    <Fact> Sub HomeSwitchesTheServosOnAndHomesTheHeadsAxes()
         S.Run(AddressOf MachineSteps.Home)
         Assert.False(CBool(S.Data("before")))
         Assert.True(CBool(S.Data("homed")))
@@ -188,9 +204,10 @@ Public Class MachineRoutineTests
         Assert.Equal("正常,True,30,30", CStr(S.Data("run")))
     End Sub
 
-    <Fact> Sub PauseHoldsTheRun_StartResumesIt_StopEndsIt()
+    <Fact> Sub PauseHoldsTheRun_StartResumesIt_StopEndsIt_HomeLeavesIt()
         S.Run(AddressOf MachineSteps.PauseResumeStop)
         Assert.True(CBool(S.Data("open")))
+        Assert.True(CBool(S.Data("homeignored")))
         Assert.True(CBool(S.Data("paused")))
         Assert.True(CBool(S.Data("resumed")))
         Assert.True(CBool(S.Data("stopped")))
@@ -210,6 +227,11 @@ Public Class MachineRoutineTests
         S.Run(AddressOf MachineSteps.MoveTo)
         Assert.True(CBool(S.Data("moved")))
         Assert.True(CBool(S.Data("released")))
+    End Sub
+
+    <Fact> Sub AnAxisWithoutSettingsStopsAtTheSoftLimitItShows()
+        S.Run(AddressOf MachineSteps.Limit)
+        Assert.Equal("300,300", CStr(S.Data("limit")))
     End Sub
 
     <Fact> Sub CopyToAppendsTheProgramToTheOtherHead()

@@ -24,10 +24,13 @@ Public Module StartSteps
 
     Sub Start()
         Put("since", Date.Now)
-        ' The machine's settings of a StartDomain that has them.
-        Dim Ini = CStr(AppDomain.CurrentDomain.GetData("ini"))
+        ' The machine's settings of a StartDomain that has them (paths within AppData).
+        Dim Files = CType(AppDomain.CurrentDomain.GetData("files"), Dictionary(Of String, String))
         Dim AppData = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData), If(Reflection.Assembly.GetEntryAssembly, GetType(PLC).Assembly).GetName.Name)
-        If Ini IsNot Nothing Then Directory.CreateDirectory(AppData) : File.WriteAllText(Path.Combine(AppData, "AppDATA.ini"), Ini)
+        For Each F In If(Files, New Dictionary(Of String, String))
+            Directory.CreateDirectory(Path.GetDirectoryName(Path.Combine(AppData, F.Key)))
+            File.WriteAllText(Path.Combine(AppData, F.Key), F.Value)
+        Next
         Dim Ui As New Threading.Thread(
             Sub()
                 Form = Startup.Start("0 4 10 3")
@@ -154,8 +157,8 @@ Public Class StartDomain
         Me.New(Nothing)
     End Sub
 
-    ''' <summary>A start with Ini as its AppDATA.ini.</summary>
-    Protected Sub New(Ini As String)
+    ''' <summary>A start with Files (path within AppData, text) written first: AppDATA.ini, XML\Axis{n}.cfg.</summary>
+    Protected Sub New(Files As Dictionary(Of String, String))
         ' The data tests' block is set up first; until Dispose the variables below are this start's.
         DataRig.Start()
         Saved = {Environment.GetEnvironmentVariable("PLC_SHM_DIR"), Environment.GetEnvironmentVariable("XDG_CONFIG_HOME")}
@@ -163,7 +166,7 @@ Public Class StartDomain
         Environment.SetEnvironmentVariable("PLC_SHM_DIR", Path.Combine(Dir, "shm"))
         Environment.SetEnvironmentVariable("XDG_CONFIG_HOME", Path.Combine(Dir, "config"))
         Domain = AppDomain.CreateDomain("start", Nothing, AppDomain.CurrentDomain.SetupInformation)
-        Domain.SetData("ini", Ini)
+        Domain.SetData("files", Files)
         ' A run cut short still ends this start's ResourceService.
         AddHandler AppDomain.CurrentDomain.DomainUnload, Sub() StopService()
         Try
@@ -275,6 +278,11 @@ Public Class StartTests
         For Each Name In {"keep", "zrst", "df", "compare", "limit"}
             Assert.True(CBool(S.Data(Name)), Name)
         Next
+    End Sub
+
+    <Fact> Sub WithNoDoorNamedJogButtonsAreEnabled()
+        S.Run(AddressOf WorkScreenSteps.Door)
+        Assert.Equal("True,True", CStr(S.Data("door")))
     End Sub
 
     <Fact> Sub TrayMenuOpensEachWindow()

@@ -6,7 +6,8 @@ Imports Xunit
 
 ''' <summary>
 ''' The start of a machine that AppDATA.ini describes: one XYZ head on axes 0-2 with its valve on the
-''' first output (Y0.00), the RS485 line (DTC 1, 2, ST03D 1, 2) and two NT60 drives of the serial stand-ins.
+''' first output (Y0.00), the RS485 line (DTC 1, 2, ST03D 1, 2) and two NT60 drives of the serial stand-ins,
+''' door 0's sensor on X0.05 and every panel feature on; point 0 of axes 0-2 has speed 200 (Axis{n}.cfg).
 ''' </summary>
 Public Class MachineDomain
     Inherits StartDomain
@@ -16,11 +17,14 @@ Public Class MachineDomain
         MyBase.New(Settings())
     End Sub
 
-    Private Shared Function Settings() As String
+    Private Shared Function Settings() As Dictionary(Of String, String)
         Devices = New SerialDevices
-        Return String.Join(vbLf, "[RS485]", "Port=" & Devices.Port("rs485"), "DTC=2", "ST03D=2",
+        Dim Files = Enumerable.Range(0, 3).ToDictionary(Function(n) Path.Combine("XML", "Axis" & n & ".cfg"), Function(n) "Dot0=0;200;")
+        Files("AppDATA.ini") = String.Join(vbLf, "[RS485]", "Port=" & Devices.Port("rs485"), "DTC=2", "ST03D=2",
                            "[NT60]", "Port=" & Devices.Port("nt60"), "Axes=2",
-                           "[Dispensing]", "Count=1", "[Dispensing0]", "Mode=XYZ", "X=0", "Y=1", "Z=2", "Valve=0.00")
+                           "[Dispensing]", "Count=1", "[Dispensing0]", "Mode=XYZ", "X=0", "Y=1", "Z=2", "Valve=0.00",
+                           "[Door]", "Inputs=0.05", "[Panel]", "Vision=1", "Ag=1", "IC=1", "FPC=1")
+        Return Files
     End Function
 
     Public Overrides Sub Dispose()
@@ -120,7 +124,8 @@ Public Module WorkScreenSteps
             Sub()
                 Dim Names = {"IOButton", "AxisButton", "RS485Button", "NT60Button", "BKButton", "UserButton"}
                 LogIn(_User.来宾)
-                StartSteps.Put("guest", String.Join(",", Names.Where(Function(N) ControlsRig.Find(Of MyButton)(Screen, N).Enabled)))
+                ' 用户 follows the users stored (Login).
+                StartSteps.Put("guest", String.Join(",", Names.Where(Function(N) N <> "UserButton" AndAlso ControlsRig.Find(Of MyButton)(Screen, N).Enabled)))
                 LogIn(_User.管理员)
                 Dim Before = Application.OpenForms.Cast(Of Form).ToList
                 For Each N In Names
@@ -136,14 +141,28 @@ Public Module WorkScreenSteps
             End Sub)
     End Sub
 
-    ''' <summary>A user added in UserForm, then the login button with a wrong and with the right password.</summary>
+    ''' <summary>Whether the guest's 用户 is enabled, once the work screen has refreshed.</summary>
+    Private Function GuestUserButton() As Boolean
+        Threading.Thread.Sleep(300)
+        Dim Enabled As Boolean
+        StartSteps.OnUi(Sub()
+                            LogIn(_User.来宾)
+                            Enabled = Screen.UserButton.Enabled
+                        End Sub)
+        Return Enabled
+    End Function
+
+    ''' <summary>
+    ''' On the empty User.db the guest opens 用户 and adds the first user there; then the guest's 用户,
+    ''' and the login button with a wrong and with the right password.
+    ''' </summary>
     Sub Login()
-        StartSteps.OnUi(Sub() LogIn(_User.管理员))
+        StartSteps.Put("first", GuestUserButton())
         Answering(Sub()
-                      Using F As New UserForm
-                          F.Show()
-                          ControlsRig.Find(Of Button)(F, "新增").PerformClick()
-                      End Using
+                      Screen.UserButton.PerformClick()
+                      Dim F = Application.OpenForms.OfType(Of UserForm).Single()
+                      ControlsRig.Find(Of Button)(F, "新增").PerformClick()
+                      F.Close()
                   End Sub,
                   Sub(F)
                       ControlsRig.Find(Of TextBox)(F, "UserName").Text = "张工"
@@ -151,12 +170,48 @@ Public Module WorkScreenSteps
                       ControlsRig.Find(Of ComboBox)(F, "Grade").SelectedIndex = 1
                       ControlsRig.Find(Of Button)(F, "Button1").PerformClick()
                   End Sub)
-        StartSteps.OnUi(Sub() LogIn(_User.来宾))
+        StartSteps.Put("after", GuestUserButton())
         Answering(Sub() Screen.LoginButton.PerformClick(), Typed("张工"), Typed("1357"))
         StartSteps.Put("refused", PLC.User = _User.来宾)
         Answering(Sub() Screen.LoginButton.PerformClick(), Typed("张工"), Typed("2468"))
         StartSteps.Put("loggedin", PLC.LoginName)
         StartSteps.Put("user", CInt(PLC.User).ToString)
+    End Sub
+
+    ''' <summary>
+    ''' The axis screen's jog button (Door set) for 景泰 in 手动, with the sensor input X0.05 on, then
+    ''' off: "enabled,enabled".
+    ''' </summary>
+    Sub Door()
+        Dim Sensor = Wmx_ControlerBase.Card.IO.SelectMany(Function(M) M.X).First(Function(X) BaseStructure.CHData.Addr_To_No(X.Addr.Addr) = BaseStructure.CHData.Addr_To_No(0.05))
+        Dim Jog = Function(State As Boolean) As Boolean
+                      DispensingRig.SetInput(Sensor, State)
+                      Threading.Thread.Sleep(300)
+                      Dim Enabled As Boolean
+                      StartSteps.OnUi(Sub()
+                                          PLC.IterateThroughControls(PLC.WmxDMCForm1)
+                                          Enabled = ControlsRig.Find(Of PLCButton)(PLC.WmxDMCForm1, "PlcButton1").Enabled
+                                      End Sub)
+                      Return Enabled
+                  End Function
+        StartSteps.OnUi(Sub()
+                            LogIn(_User.景泰)
+                            PLC.Manual(PLC.ProgramNum) = True
+                            Screen.AxisButton.PerformClick()
+                        End Sub)
+        StartSteps.Put("door", Jog(True) & "," & Jog(False))
+        StartSteps.OnUi(Sub() PLC.WmxDMCForm1.Close())
+    End Sub
+
+    ''' <summary>The panel entries that 参数 shows (of IC, FPC, 银胶 and the vision group with the Mark entries).</summary>
+    Sub Panel()
+        StartSteps.OnUi(Sub()
+                            LogIn(_User.操作员)
+                            Screen.BKButton.PerformClick()
+                            Dim F = Application.OpenForms.OfType(Of BKForm).Single()
+                            StartSteps.Put("panel", String.Join(",", {"IC", "FPC", "银胶", "Vision", "Mark_Z"}.Where(Function(N) F.Controls.Find(N, True).Length > 0)))
+                            F.Close()
+                        End Sub)
     End Sub
 
     ''' <summary>An alarm bit raised while the scan runs: the work screen's list of active alarms.</summary>
@@ -211,12 +266,24 @@ Public Class WorkScreenTests
         Assert.True(CBool(S.Data("axisform")))
     End Sub
 
-    <Fact> Sub AUserAddedInUserFormLogsInWithTheRightPasswordOnly()
+    <Fact> Sub TheGuestAddsTheFirstUser_WhoLogsInWithTheRightPasswordOnly()
         S.Run(AddressOf WorkScreenSteps.Login)
+        Assert.True(CBool(S.Data("first")))
+        Assert.False(CBool(S.Data("after")))
         Assert.True(CBool(S.Data("refused")))
         Assert.StartsWith("登录", CStr(S.Data("message")))
         Assert.Equal("2", CStr(S.Data("user")))
         Assert.Contains("张工", CStr(S.Data("loggedin")))
+    End Sub
+
+    <Fact> Sub JogButtonsFollowTheDoorSensor()
+        S.Run(AddressOf WorkScreenSteps.Door)
+        Assert.Equal("True,False", CStr(S.Data("door")))
+    End Sub
+
+    <Fact> Sub ParametersShowThePanelFeaturesSwitchedOn()
+        S.Run(AddressOf WorkScreenSteps.Panel)
+        Assert.Equal("IC,FPC,银胶,Vision,Mark_Z", CStr(S.Data("panel")))
     End Sub
 
     <Fact> Sub ARaisedAlarmShowsInTheActiveList()
