@@ -19,7 +19,9 @@ runner="$packages/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe"
 # runs in a process of its own.
 for n in $(seq 90 199); do [ -e /tmp/.X$n-lock ] || break; done
 Xvfb :$n -screen 0 1280x1024x24 -nolisten tcp -noreset >/dev/null 2>&1 & xvfb=$!
-trap 'kill $xvfb 2>/dev/null' EXIT
+# The tests' private folders (AppData, shared memory, stations) lie in a temp folder of this run.
+export TMPDIR; TMPDIR=$(mktemp -d)
+trap 'kill $xvfb 2>/dev/null; rm -rf "$TMPDIR"' EXIT
 for i in $(seq 50); do [ -e /tmp/.X11-unix/X$n ] && break; sleep 0.2; done
 export DISPLAY=:$n
 # The full names of the classes that hold tests, from the sources of a test project.
@@ -32,6 +34,13 @@ test_classes() {
       /<(Fact|Theory)|\[(Fact|Theory)/{if(c!="" && !(c in s)){s[c]=1; n=root; if(ns!="") n=(n==""?ns:n"."ns); print (n==""?c:n"."c)}}' "$f"
   done
 }
+# Ends the ResourceService processes that this run's tests started: those whose working folder lies in TMPDIR.
+end_services() {
+  local p
+  for p in $(pgrep -u "$(id -u)" -f ResourceService.exe); do
+    case "$(readlink "/proc/$p/cwd")" in "$TMPDIR"/*) kill "$p" 2>/dev/null;; esac
+  done
+}
 passed=0; failed=0
 for dll in tests/*/bin/Debug/net48/*.Tests.dll; do
   for class in $(test_classes "$(dirname "$dll")/../../.."); do
@@ -42,7 +51,7 @@ for dll in tests/*/bin/Debug/net48/*.Tests.dll; do
       line=$(echo "$out" | grep -E 'Total: [0-9]+' | tail -1)
       if [ -n "$line" ] && echo "$line" | grep -q 'Errors: 0, Failed: 0'; then break; fi
       echo "$out"; echo "$class: attempt $attempt did not pass"
-      pkill -f ResourceService.exe; sleep 1
+      end_services; sleep 1
     done
     echo "$class: $line"
     if [ -z "$line" ]; then failed=$((failed+1)); continue; fi
