@@ -18,7 +18,6 @@ Public Module Startup
     ''' </summary>
     Public Sub MachineProgram()
         Dim Heads = PLC.Dis
-        PLC.DoorCount = CUShort(DoorInputs.Length)
         If DoorInputs.Length = 0 Then PLC.DoorClose(0) = True
         For i = 0 To DoorInputs.Length - 1
             PLC.DoorClose(i) = PLC.X(DoorInputs(i))
@@ -147,6 +146,7 @@ Public Module Startup
             AddHead("Dispensing" & i)
         Next
         DoorInputs = List("Door", "Inputs").Select(Function(V) Val(V)).ToArray
+        PLC.DoorCount = CUShort(DoorInputs.Length)
         PLC.NumKeyPad = New NumKeyPad
         PLC.NumKeyPadMaxMin = New NumKeyPad
         PLC.StrKeyPad = New StrKeyPad

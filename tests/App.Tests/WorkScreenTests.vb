@@ -179,8 +179,8 @@ Public Module WorkScreenSteps
     End Sub
 
     ''' <summary>
-    ''' The axis screen's jog button (Door set) for 景泰 in 手动, with the sensor input X0.05 on, then
-    ''' off: "enabled,enabled".
+    ''' The axis screen's jog button (Door set) for 景泰 in 手动: whether it is enabled with the sensor
+    ''' input X0.05 on, then with it off.
     ''' </summary>
     Sub Door()
         Dim Sensor = Wmx_ControlerBase.Card.IO.SelectMany(Function(M) M.X).First(Function(X) BaseStructure.CHData.Addr_To_No(X.Addr.Addr) = BaseStructure.CHData.Addr_To_No(0.05))
