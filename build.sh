@@ -47,7 +47,9 @@ for dll in tests/*/bin/Debug/net48/*.Tests.dll; do
     # WinForms under Mono and Xvfb now and then loses a window message: a class that fails or
     # hangs is run again, up to five times.
     for attempt in 1 2 3 4 5; do
-      out=$(timeout 120 mono "$runner" "$dll" -class "$class" 2>&1)
+      # The output goes to a file: a process the test left behind may hold an inherited pipe open.
+      timeout 120 mono "$runner" "$dll" -class "$class" >"$TMPDIR/attempt.log" 2>&1 </dev/null
+      out=$(cat "$TMPDIR/attempt.log")
       line=$(echo "$out" | grep -E 'Total: [0-9]+' | tail -1)
       if [ -n "$line" ] && echo "$line" | grep -q 'Errors: 0, Failed: 0'; then break; fi
       echo "$out"; echo "$class: attempt $attempt did not pass"
