@@ -2,9 +2,6 @@ Namespace GALVANO
 Partial Public Class BKForm
     Inherits GALVANO.PLCForm
 
-    ''' <summary>Refreshes the PLC controls (their Read) while the form is open.</summary>
-    Private WithEvents RefreshTimer As Timer
-
     Private Sub BKForm_Load(sender As Object, e As EventArgs) Handles Me.Load
 
         Dim lang As Language.LanguageEnum = Language.SysLanguage
@@ -44,11 +41,6 @@ Partial Public Class BKForm
             Me.Width = Me.Width - 338
         End If
 
-        RefreshTimer = New Timer(components) With {.Interval = 100, .Enabled = True}
-    End Sub
-
-    Private Sub RefreshTimer_Tick(sender As Object, e As EventArgs) Handles RefreshTimer.Tick
-        PLC.IterateThroughControls(Me)
     End Sub
 
     Private Sub MyComboBox1_SelectedIndexChanged(sender As Object, e As EventArgs) Handles MyComboBox1.SelectedIndexChanged

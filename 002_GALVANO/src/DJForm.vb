@@ -97,7 +97,6 @@ Public Class DJForm
         Try
             ' While no user is stored, whoever is logged in adds the first one in 用户.
             UserButton.UserNum = If(User_db.Find_ID_OrderBy.Count = 0, _User.来宾, UserForm.User)
-            PLC.IterateThroughControls(Me)
         Catch ex As Exception
             If Not RefreshFailed Then Microsoft.Extensions.Logging.LoggerExtensions.LogError(Logger, ex, "DJForm刷新")
             RefreshFailed = True

@@ -316,7 +316,6 @@ Partial Public Class IOForm
         End If
         ' Only tab index 3 is polled here.
         If Me.TabControl1.SelectedIndex <> 3 Then
-            Dim Page As Control = Me.TabControl1.SelectedTab : PLC.IterateThroughControls(Page)
             Exit Sub
         End If
 

@@ -2,7 +2,9 @@ Namespace GALVANO
 ''' <summary>
 ''' Base of the program's windows. It gives each form a logger, applies the system language when
 ''' the form loads (as MainForm does) and centres a form that starts CenterScreen on the screen that
-''' MainForm records in CurrentScreen.
+''' MainForm records in CurrentScreen. While the program runs and the form is shown, it refreshes
+''' the form's PLC controls every 100 ms (PLC.IterateThroughControls, as MainForm does for itself),
+''' which applies their user levels, doors, manual mode, EEnabled and PLC values.
 ''' </summary>
 Public Class PLCForm
     Inherits Form
@@ -20,8 +22,31 @@ Public Class PLCForm
         End Get
     End Property
 
+    Private WithEvents ControlsTimer As New Timer With {.Interval = 100}
+    Private RefreshFailed As Boolean
+
+    Private Sub ControlsTimer_Tick(sender As Object, e As EventArgs) Handles ControlsTimer.Tick
+        If Not PLC.Runing OrElse Not Visible Then Exit Sub
+        Try
+            PLC.MainSl.WaitOne()
+            PLC.IterateThroughControls(Me)
+        Catch ex As Exception
+            ' Logged once: the refresh repeats every 100 ms.
+            If Not RefreshFailed Then Microsoft.Extensions.Logging.LoggerExtensions.LogError(Logger, ex, "PLCForm刷新")
+            RefreshFailed = True
+        Finally
+            PLC.MainSl.ReleaseMutex()
+        End Try
+    End Sub
+
+    Protected Overrides Sub Dispose(disposing As Boolean)
+        If disposing Then ControlsTimer.Dispose()
+        MyBase.Dispose(disposing)
+    End Sub
+
     Protected Overrides Sub OnLoad(e As EventArgs)
         If Not DesignMode Then
+            ControlsTimer.Start()
             ' English re-applies the form's resources under the "en" culture; Chinese keeps the
             ' designer texts. Without the shared block the language cannot be read and nothing changes.
             Try

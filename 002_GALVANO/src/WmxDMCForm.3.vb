@@ -192,7 +192,6 @@ Partial Public Class WmxDMCForm
                 ActualPos.Text = ActualPos.Headlinet & Module1.Format(.ActualPos, 3) & U
                 EncoderPos.Text = EncoderPos.Headlinet & Module1.Format(.EncoderPos, 0)
             End With
-            PLC.IterateThroughControls(Me)
         Finally
             If Not IsDisposed AndAlso MyLoad Then Timer1.Start()
         End Try

@@ -20,6 +20,8 @@ Public Class ControlsRig
         If PLC.DT(1).Offset = 0 Then GetType(PLC).GetMethod("InitRegisters", BindingFlags.Static Or BindingFlags.NonPublic).Invoke(Nothing, Nothing)
         ' The RS485 line the start builds where the settings name none.
         If PLC.RS485 Is Nothing Then PLC.RS485 = New RS485("COM1", 0, 0)
+        ' The scan's lock, which the windows' refresh takes too (Startup.Prepare).
+        If PLC.MainSl Is Nothing Then PLC.MainSl = New Mutex
         Block = New ResourceService.SharedMemory
         Block.Open("PLC", ResourceService.SaveBase.SaveNum)
     End Sub

@@ -7,7 +7,7 @@ Imports Xunit
 ''' <summary>
 ''' The start of a machine that AppDATA.ini describes: one XYZ head on axes 0-2 with its valve on the
 ''' first output (Y0.00), the RS485 line (DTC 1, 2, ST03D 1, 2) and two NT60 drives of the serial stand-ins,
-''' door 0's sensor on X0.05 and every panel feature on; point 0 of axes 0-2 has speed 200 (Axis{n}.cfg).
+''' door 0's sensor on X0.05, every panel feature on and a camera; point 0 of axes 0-2 has speed 200 (Axis{n}.cfg).
 ''' </summary>
 Public Class MachineDomain
     Inherits StartDomain
@@ -23,7 +23,7 @@ Public Class MachineDomain
         Files("AppDATA.ini") = String.Join(vbLf, "[RS485]", "Port=" & Devices.Port("rs485"), "DTC=2", "ST03D=2",
                            "[NT60]", "Port=" & Devices.Port("nt60"), "Axes=2",
                            "[Dispensing]", "Count=1", "[Dispensing0]", "Mode=XYZ", "X=0", "Y=1", "Z=2", "Valve=0.00",
-                           "[Door]", "Inputs=0.05", "[Panel]", "Vision=1", "Ag=1", "IC=1", "FPC=1")
+                           "[Door]", "Inputs=0.05", "[Panel]", "Vision=1", "Ag=1", "IC=1", "FPC=1", "[Camera]", "Count=1")
         Return Files
     End Function
 
@@ -183,24 +183,94 @@ Public Module WorkScreenSteps
     ''' input X0.05 on, then with it off.
     ''' </summary>
     Sub Door()
-        Dim Sensor = Wmx_ControlerBase.Card.IO.SelectMany(Function(M) M.X).First(Function(X) BaseStructure.CHData.Addr_To_No(X.Addr.Addr) = BaseStructure.CHData.Addr_To_No(0.05))
-        Dim Jog = Function(State As Boolean) As Boolean
-                      DispensingRig.SetInput(Sensor, State)
-                      Threading.Thread.Sleep(300)
-                      Dim Enabled As Boolean
-                      StartSteps.OnUi(Sub()
-                                          PLC.IterateThroughControls(PLC.WmxDMCForm1)
-                                          Enabled = ControlsRig.Find(Of PLCButton)(PLC.WmxDMCForm1, "PlcButton1").Enabled
-                                      End Sub)
-                      Return Enabled
-                  End Function
         StartSteps.OnUi(Sub()
                             LogIn(_User.景泰)
                             PLC.Manual(PLC.ProgramNum) = True
                             Screen.AxisButton.PerformClick()
                         End Sub)
-        StartSteps.Put("door", Jog(True) & "," & Jog(False))
+        DoorClosed(True)
+        Dim Closed = Enabled(PLC.WmxDMCForm1, "PlcButton1")
+        DoorClosed(False)
+        StartSteps.Put("door", Closed & "," & Enabled(PLC.WmxDMCForm1, "PlcButton1"))
         StartSteps.OnUi(Sub() PLC.WmxDMCForm1.Close())
+    End Sub
+
+    ''' <summary>Door 0's sensor input X0.05.</summary>
+    Private Sub DoorClosed(State As Boolean)
+        DispensingRig.SetInput(Wmx_ControlerBase.Card.IO.SelectMany(Function(M) M.X).First(Function(X) BaseStructure.CHData.Addr_To_No(X.Addr.Addr) = BaseStructure.CHData.Addr_To_No(0.05)), State)
+    End Sub
+
+    ''' <summary>Whether the named controls of a window are enabled, once the scan and the window have refreshed.</summary>
+    Private Function Enabled(F As Form, ParamArray Names As String()) As String
+        Threading.Thread.Sleep(300)
+        Dim States As String = Nothing
+        StartSteps.OnUi(Sub() States = String.Join(",", Names.Select(Function(N) F.Controls.Find(N, True).Single().Enabled)))
+        Return States
+    End Function
+
+    ''' <summary>
+    ''' The levels, door, manual mode and state the windows' controls follow: NT60's jog and 使能 for an
+    ''' operator, for 景泰 with the door closed and open, its 回零/停止 while the drive jogs and after;
+    ''' the manual mark's jog for an operator with the door closed and open and for a guest; the log
+    ''' windows' clear button for an operator and an administrator.
+    ''' </summary>
+    Sub Windows()
+        Dim F As Form = Nothing
+        DoorClosed(True)
+        StartSteps.OnUi(Sub()
+                            LogIn(_User.景泰)
+                            PLC.Manual(PLC.ProgramNum) = True
+                            Screen.NT60Button.PerformClick()
+                            F = Application.OpenForms.OfType(Of NT60Form).Single()
+                            LogIn(_User.操作员)
+                        End Sub)
+        Dim Jog = {"PlcButton2", "Servo_On"}
+        Dim NT60 = Enabled(F, Jog)
+        StartSteps.OnUi(Sub() LogIn(_User.景泰))
+        NT60 &= "|" & Enabled(F, Jog)
+        DoorClosed(False)
+        StartSteps.Put("nt60", NT60 & "|" & Enabled(F, Jog))
+        DoorClosed(True)
+        Dim Drive = CType(F, NT60Form).NT60.Axis(0)
+        StartSteps.OnUi(Sub() Mouse(F.Controls.Find("Servo_On", True).Single(), "OnMouseClick"))
+        DataRig.WaitFor(Function() Drive.Servo_On)
+        StartSteps.OnUi(Sub() Mouse(F.Controls.Find("PlcButton2", True).Single(), "OnMouseDown"))
+        DataRig.WaitFor(Function() Drive.BUSY)
+        Dim Moving = Enabled(F, "回零", "Stop_")
+        StartSteps.OnUi(Sub() Mouse(F.Controls.Find("PlcButton2", True).Single(), "OnMouseUp"))
+        DataRig.WaitFor(Function() Not Drive.BUSY)
+        StartSteps.Put("nt60state", Moving & "|" & Enabled(F, "回零", "Stop_"))
+        StartSteps.OnUi(Sub() F.Close())
+
+        ' The manual mark a vision step opens.
+        StartSteps.OnUi(Sub() LogIn(_User.操作员))
+        F = Nothing
+        PLC.Cam.Man(0, False, 0, 1, False, False, "") = True
+        DataRig.WaitFor(Function()
+                            StartSteps.OnUi(Sub() F = Application.OpenForms.OfType(Of CCDForm).FirstOrDefault())
+                            Return F IsNot Nothing AndAlso F.Visible
+                        End Function)
+        Dim Mark = {"X_F", "X_R", "Y_F", "Y_R"}
+        Dim CCD = Enabled(F, Mark)
+        DoorClosed(False)
+        CCD &= "|" & Enabled(F, Mark)
+        DoorClosed(True)
+        StartSteps.OnUi(Sub() LogIn(_User.来宾))
+        StartSteps.Put("mark", CCD & "|" & Enabled(F, Mark))
+        StartSteps.OnUi(Sub() F.Close())
+
+        ' The log windows of the tray menu.
+        Dim Logs As Form() = Nothing
+        StartSteps.OnUi(Sub()
+                            LogIn(_User.操作员)
+                            PLC.MainForm.操作记录ToolStripMenuItem.PerformClick()
+                            PLC.MainForm.报警记录ToolStripMenuItem.PerformClick()
+                            Logs = {PLC.MainForm.LogForm, PLC.MainForm.AlarmLogForm}
+                        End Sub)
+        Dim Clear = Enabled(Logs(0), "Button4") & "," & Enabled(Logs(1), "Button4")
+        StartSteps.OnUi(Sub() LogIn(_User.管理员))
+        StartSteps.Put("logs", Clear & "|" & Enabled(Logs(0), "Button4") & "," & Enabled(Logs(1), "Button4"))
+        StartSteps.OnUi(Sub() Array.ForEach(Logs, Sub(L) L.Close()))
     End Sub
 
     ''' <summary>The panel entries that 参数 shows (of IC, FPC, 银胶 and the vision group with the Mark entries).</summary>
@@ -279,6 +349,14 @@ Public Class WorkScreenTests
     <Fact> Sub JogButtonsFollowTheDoorSensor()
         S.Run(AddressOf WorkScreenSteps.Door)
         Assert.Equal("True,False", CStr(S.Data("door")))
+    End Sub
+
+    <Fact> Sub EachWindowAppliesItsControlsLevelsDoorsAndStates()
+        S.Run(AddressOf WorkScreenSteps.Windows)
+        Assert.Equal("False,False|True,True|False,True", CStr(S.Data("nt60")))
+        Assert.Equal("False,True|True,False", CStr(S.Data("nt60state")))
+        Assert.Equal("True,True,True,True|False,False,False,False|False,False,False,False", CStr(S.Data("mark")))
+        Assert.Equal("False,False|True,True", CStr(S.Data("logs")))
     End Sub
 
     <Fact> Sub ParametersShowThePanelFeaturesSwitchedOn()
