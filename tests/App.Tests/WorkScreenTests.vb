@@ -204,7 +204,7 @@ Public Module WorkScreenSteps
     Private Function Enabled(F As Form, ParamArray Names As String()) As String
         Threading.Thread.Sleep(300)
         Dim States As String = Nothing
-        StartSteps.OnUi(Sub() States = String.Join(",", Names.Select(Function(N) F.Controls.Find(N, True).Single().Enabled)))
+        StartSteps.OnUi(Sub() States = String.Join(",", Names.Select(Function(N) DataRig.Find(Of Control)(F, N).Enabled)))
         Return States
     End Function
 
@@ -232,12 +232,12 @@ Public Module WorkScreenSteps
         StartSteps.Put("nt60", NT60 & "|" & Enabled(F, Jog))
         DoorClosed(True)
         Dim Drive = CType(F, NT60Form).NT60.Axis(0)
-        StartSteps.OnUi(Sub() Mouse(F.Controls.Find("Servo_On", True).Single(), "OnMouseClick"))
+        StartSteps.OnUi(Sub() Mouse(DataRig.Find(Of Control)(F, "Servo_On"), "OnMouseClick"))
         DataRig.WaitFor(Function() Drive.Servo_On)
-        StartSteps.OnUi(Sub() Mouse(F.Controls.Find("PlcButton2", True).Single(), "OnMouseDown"))
+        StartSteps.OnUi(Sub() Mouse(DataRig.Find(Of Control)(F, "PlcButton2"), "OnMouseDown"))
         DataRig.WaitFor(Function() Drive.BUSY)
         Dim Moving = Enabled(F, "回零", "Stop_")
-        StartSteps.OnUi(Sub() Mouse(F.Controls.Find("PlcButton2", True).Single(), "OnMouseUp"))
+        StartSteps.OnUi(Sub() Mouse(DataRig.Find(Of Control)(F, "PlcButton2"), "OnMouseUp"))
         DataRig.WaitFor(Function() Not Drive.BUSY)
         StartSteps.Put("nt60state", Moving & "|" & Enabled(F, "回零", "Stop_"))
         StartSteps.OnUi(Sub() F.Close())
