@@ -1,7 +1,7 @@
 Namespace GALVANO
 ''' <summary>
 ''' Numeric text box: a left click opens the numeric keypad limited to MinNum..MaxNum and shows the
-''' accepted value with DecimalPlaces decimals.
+''' accepted value with DecimalPlaces decimals. ReadOnly keeps direct typing out, not the keypad.
 ''' </summary>
 Public Class MyTextBox
     Inherits TextBox
@@ -22,7 +22,7 @@ Public Class MyTextBox
     End Sub
     Protected Overrides Sub OnMouseDown(e As MouseEventArgs)
         MyBase.OnMouseDown(e)
-        If e.Button <> MouseButtons.Left OrElse [ReadOnly] Then Exit Sub
+        If e.Button <> MouseButtons.Left Then Exit Sub
         Dim v As Double
         Double.TryParse(Text, v)
         With PLC.NumKeyPad

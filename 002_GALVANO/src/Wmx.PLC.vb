@@ -126,7 +126,7 @@ Partial Public Class NT60Form
     ''' <summary>
     ''' Clicking the Busy indicator also stops the axis.
     ''' </summary>
-    Private Sub Stop__Click(sender As Object, e As System.Windows.Forms.MouseEventArgs) Handles Busy.MouseClick, Stop_.MouseClick, Stop_.Click
+    Private Sub Stop__Click(sender As Object, e As EventArgs) Handles Busy.MouseClick, Stop_.MouseClick, Stop_.Click
         ' Stop also drops a pending homing request, and BUSY is cleared here rather than left for
         ' the next poll.
         NT60.Axis(Z).Homeing = False

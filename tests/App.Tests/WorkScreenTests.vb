@@ -71,7 +71,7 @@ Public Module WorkScreenSteps
                                                     For Each F As Form In Application.OpenForms
                                                         If F.Visible AndAlso F.Modal AndAlso Answered.Add(F) Then
                                                             If Not Hooked.Contains(F) Then Hooked.Add(F) : AddHandler F.VisibleChanged, Reshown
-                                                            If TypeOf F Is StrKeyPad OrElse TypeOf F Is NewUserForm Then
+                                                            If TypeOf F Is StrKeyPad OrElse TypeOf F Is NumKeyPad OrElse TypeOf F Is NewUserForm Then
                                                                 Queue.Dequeue()(F)
                                                             Else
                                                                 StartSteps.Put("message", F.Text)
@@ -208,6 +208,19 @@ Public Module WorkScreenSteps
         Return States
     End Function
 
+    ''' <summary>NT60's screen, opened through the work screen by 景泰 in 手动 with door 0 closed.</summary>
+    Private Function OpenNT60() As NT60Form
+        Dim F As NT60Form = Nothing
+        DoorClosed(True)
+        StartSteps.OnUi(Sub()
+                            LogIn(_User.景泰)
+                            PLC.Manual(PLC.ProgramNum) = True
+                            Screen.NT60Button.PerformClick()
+                            F = Application.OpenForms.OfType(Of NT60Form).Single()
+                        End Sub)
+        Return F
+    End Function
+
     ''' <summary>
     ''' The levels, door, manual mode and state the windows' controls follow: NT60's jog and 使能 for an
     ''' operator, for 景泰 with the door closed and open, its 回零/停止 while the drive jogs and after;
@@ -215,15 +228,8 @@ Public Module WorkScreenSteps
     ''' windows' clear button for an operator and an administrator.
     ''' </summary>
     Sub Windows()
-        Dim F As Form = Nothing
-        DoorClosed(True)
-        StartSteps.OnUi(Sub()
-                            LogIn(_User.景泰)
-                            PLC.Manual(PLC.ProgramNum) = True
-                            Screen.NT60Button.PerformClick()
-                            F = Application.OpenForms.OfType(Of NT60Form).Single()
-                            LogIn(_User.操作员)
-                        End Sub)
+        Dim F As Form = OpenNT60()
+        StartSteps.OnUi(Sub() LogIn(_User.操作员))
         Dim Jog = {"PlcButton2", "Servo_On"}
         Dim NT60 = Enabled(F, Jog)
         StartSteps.OnUi(Sub() LogIn(_User.景泰))
@@ -271,6 +277,55 @@ Public Module WorkScreenSteps
         StartSteps.OnUi(Sub() LogIn(_User.管理员))
         StartSteps.Put("logs", Clear & "|" & Enabled(Logs(0), "Button4") & "," & Enabled(Logs(1), "Button4"))
         StartSteps.OnUi(Sub() Array.ForEach(Logs, Sub(L) L.Close()))
+    End Sub
+
+    ''' <summary>
+    ''' NT60's first drive for 景泰 in 手动: a click on 停止 while 回零 homes it from a jog away; 最大速度's
+    ''' keypad range and 0, 2000, 500 typed there, each with the box and the drive's MaxVel after it; 保存
+    ''' and the drive's max vel register (&amp;H42-43, pulses); the box for an operator.
+    ''' </summary>
+    Sub Drive()
+        Dim F = OpenNT60()
+        Dim A = F.NT60.Axis(0)
+        A.Servo_On = True
+        DataRig.WaitFor(Function() A.Servo_On)
+        StartSteps.OnUi(Sub() Mouse(F.PlcButton2, "OnMouseDown"))
+        Threading.Thread.Sleep(3000)
+        StartSteps.OnUi(Sub() Mouse(F.PlcButton2, "OnMouseUp"))
+        DataRig.WaitFor(Function() Not A.BUSY)
+        StartSteps.OnUi(Sub() Mouse(F.回零, "OnMouseClick"))
+        DataRig.WaitFor(Function() A.Homeing AndAlso Enabled(F, "Stop_") = "True")
+        StartSteps.OnUi(Sub()
+                            ' A click: the button holds the mouse from press to release.
+                            Mouse(F.Stop_, "OnMouseDown")
+                            F.Stop_.Capture = True
+                            Mouse(F.Stop_, "OnMouseUp")
+                        End Sub)
+        DataRig.WaitFor(Function() A.Current_Speed = 0)
+        Dim Stopped = A.Position
+        StartSteps.Put("stopped", (Stopped > 1 AndAlso Not A.Home_OK) & "," & Enabled(F, "Stop_") & "," & (A.Position = Stopped))
+
+        Dim Keyed As New List(Of String)
+        Dim Typed = Function(Value As String) CType(Sub(K As Form)
+                                                         Dim Pad = CType(K, NumKeyPad)
+                                                         Keyed.Add(Pad.MIN & ".." & Pad.MAX)
+                                                         ControlsRig.Enter(Pad, Value)
+                                                         If Pad.DialogResult <> DialogResult.OK Then ControlsRig.Find(Of Button)(Pad, "KeyCancel").PerformClick()
+                                                     End Sub, Action(Of Form))
+        Answering(Sub()
+                      For i = 1 To 3
+                          Mouse(F.MaxVel, "OnMouseDown")
+                          Keyed.Add(F.MaxVel.Text & "," & A.MaxVel)
+                      Next
+                      Mouse(F.Save, "OnMouseClick")
+                  End Sub, Typed("0"), Typed("2000"), Typed("500"))
+        StartSteps.Put("keyed", String.Join("|", Keyed))
+        Dim R() As UShort = Nothing
+        DataRig.WaitFor(Function() F.NT60.Send_Data(1, Modbus.Command_FUN.读字, &H42, 2, R) AndAlso (CInt(R(0)) << 16 Or R(1)) = 200000)
+        StartSteps.Put("saved", CInt(R(0)) << 16 Or R(1))
+        StartSteps.OnUi(Sub() LogIn(_User.操作员))
+        StartSteps.Put("operator", Enabled(F, "MaxVel"))
+        StartSteps.OnUi(Sub() F.Close())
     End Sub
 
     ''' <summary>The panel entries that 参数 shows (of IC, FPC, 银胶 and the vision group with the Mark entries).</summary>
@@ -357,6 +412,14 @@ Public Class WorkScreenTests
         Assert.Equal("False,True|True,False", CStr(S.Data("nt60state")))
         Assert.Equal("True,True,True,True|False,False,False,False|False,False,False,False", CStr(S.Data("mark")))
         Assert.Equal("False,False|True,True", CStr(S.Data("logs")))
+    End Sub
+
+    <Fact> Sub TheNT60ScreenStopsItsDriveAndTakesItsSettings()
+        S.Run(AddressOf WorkScreenSteps.Drive)
+        Assert.Equal("True,False,True", CStr(S.Data("stopped")))
+        Assert.Equal("1..1000|100.000,100|1..1000|100.000,100|1..1000|500,500", CStr(S.Data("keyed")))
+        Assert.Equal(200000, CInt(S.Data("saved")))
+        Assert.Equal("False", CStr(S.Data("operator")))
     End Sub
 
     <Fact> Sub ParametersShowThePanelFeaturesSwitchedOn()
