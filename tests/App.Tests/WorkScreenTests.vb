@@ -46,8 +46,10 @@ Public Module WorkScreenSteps
         GetType(Control).GetMethod(Name, BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(B, {New MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0)})
     End Sub
 
+    ''' <summary>A left click: pressed, then released with the mouse held by the control, as it is in between.</summary>
     Private Sub Press(B As Control)
         Mouse(B, "OnMouseDown")
+        B.Capture = True
         Mouse(B, "OnMouseUp")
     End Sub
 
@@ -295,12 +297,7 @@ Public Module WorkScreenSteps
         DataRig.WaitFor(Function() Not A.BUSY)
         StartSteps.OnUi(Sub() Mouse(F.回零, "OnMouseClick"))
         DataRig.WaitFor(Function() A.Homeing AndAlso Enabled(F, "Stop_") = "True")
-        StartSteps.OnUi(Sub()
-                            ' A click: the button holds the mouse from press to release.
-                            Mouse(F.Stop_, "OnMouseDown")
-                            F.Stop_.Capture = True
-                            Mouse(F.Stop_, "OnMouseUp")
-                        End Sub)
+        StartSteps.OnUi(Sub() Press(F.Stop_))
         DataRig.WaitFor(Function() A.Current_Speed = 0)
         Dim Stopped = A.Position
         StartSteps.Put("stopped", (Stopped > 1 AndAlso Not A.Home_OK) & "," & Enabled(F, "Stop_") & "," & (A.Position = Stopped))
