@@ -168,6 +168,7 @@ Partial Public Class WmxDMCForm
                 Dim B As Boolean = .Busy
                 Stop_.EEnabled = B OrElse .Homeing OrElse .JOG_P OrElse .JOG_N
                 回零.EEnabled = Not B
+                ZERO.EEnabled = Not B
                 Servo_On.Checked = .Servo_On
                 Homeing.Checked = .Homeing
                 Busy.Checked = B

@@ -554,13 +554,14 @@ namespace WMX3ApiCLR.Simulation
         }
     }
 
-    /// <summary>Search for a switch (machine position), shift, then the position becomes HomePosition.</summary>
+    /// <summary>Search for a switch (machine position), shift, then the position becomes HomePosition; a stop ends it where the axis comes to rest, not homed.</summary>
     internal class HomeMove : Move
     {
         readonly SimAxis a;
         readonly double home, shift, shiftVel, shiftAcc;
         PathMove phase;
         int stage;
+        bool stopping;
         public HomeMove(SimAxis a, double? target, double vel, double acc, double shift, double shiftVel, double shiftAcc, double home)
         {
             this.a = a; Axes = new[] { a }; Kind = OperationState.Home;
@@ -569,9 +570,10 @@ namespace WMX3ApiCLR.Simulation
             else stage = 1;
             a.Target = home;
         }
-        public override void RequestStop() => phase?.RequestStop();
+        public override void RequestStop() { stopping = true; phase?.RequestStop(); }
         public override bool Step(double dt)
         {
+            if (stopping) return phase == null || phase.Step(dt);
             if (stage == 0) { if (phase.Step(dt)) { stage = 1; phase = null; } return false; }
             if (stage == 1)
             {

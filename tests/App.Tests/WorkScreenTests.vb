@@ -325,6 +325,73 @@ Public Module WorkScreenSteps
         StartSteps.OnUi(Sub() F.Close())
     End Sub
 
+    ''' <summary>
+    ''' The axis screen's axis 0 for 景泰 in 手动: 清零 when idle after a jog, at once and as shown, and
+    ''' while a jog of the same length moves it; 清零 in 自动 and for an operator; 回零 stopped by 停止
+    ''' while it moves, the position and 回零完成 after it, then 回零 left to run.
+    ''' </summary>
+    Sub AxisZero()
+        DoorClosed(True)
+        Dim F As WmxDMCForm = Nothing
+        StartSteps.OnUi(Sub()
+                            LogIn(_User.景泰)
+                            PLC.Manual(PLC.ProgramNum) = True
+                            Screen.AxisButton.PerformClick()
+                            F = PLC.WmxDMCForm1
+                        End Sub)
+        Dim A = Wmx_ControlerBase.Card.Axis(0)
+        StartSteps.OnUi(Sub() Press(F.Servo_On))
+        DataRig.WaitFor(Function() A.Servo_On)
+        Dim Moving As String = Nothing
+        Dim Jog = Function() As Double
+                      Dim From = A.Position
+                      StartSteps.OnUi(Sub() Mouse(F.PlcButton2, "OnMouseDown"))
+                      Threading.Thread.Sleep(2000)
+                      Moving = Enabled(F, "ZERO")
+                      StartSteps.OnUi(Sub() Mouse(F.PlcButton2, "OnMouseUp"))
+                      DataRig.WaitFor(Function() Not A.Busy AndAlso A.Current_Speed = 0)
+                      Return A.Position - From
+                  End Function
+        Dim Length = Jog()
+        Dim Zero = Enabled(F, "ZERO")
+        StartSteps.OnUi(Sub()
+                            Press(F.ZERO)
+                            Wmx_Axis.GetAxisStatus(True)
+                            Zero &= "," & (A.Position = 0 AndAlso Not A.Busy)
+                        End Sub)
+        Zero &= "," & Shown(F)
+        Dim Again = Jog()
+        StartSteps.Put("zero", Zero & "," & (Math.Abs(Again - Length) < Length / 4 AndAlso Math.Abs(A.Position - Again) < 0.001) & "," & Moving)
+        StartSteps.OnUi(Sub() Press(Screen.AutoButton))
+        Dim Others = Enabled(F, "ZERO")
+        StartSteps.OnUi(Sub()
+                            Press(Screen.ManualButton)
+                            LogIn(_User.操作员)
+                        End Sub)
+        StartSteps.Put("others", Others & "," & Enabled(F, "ZERO"))
+        StartSteps.OnUi(Sub() LogIn(_User.景泰))
+
+        StartSteps.OnUi(Sub() Press(F.回零))
+        DataRig.WaitFor(Function() A.Homeing AndAlso A.Current_Speed <> 0)
+        StartSteps.OnUi(Sub() Press(F.Stop_))
+        DataRig.WaitFor(Function() Not A.Homeing AndAlso A.Current_Speed = 0)
+        Dim Stopped = A.Position
+        Dim Homes = Shown(F) & "," & (Stopped <> 0 AndAlso A.Position = Stopped)
+        StartSteps.OnUi(Sub() Press(F.回零))
+        DataRig.WaitFor(Function() A.Homeing)
+        DataRig.WaitFor(Function() Not A.Homeing, 30)
+        StartSteps.Put("homes", Homes & "|" & Shown(F))
+        StartSteps.OnUi(Sub() F.Close())
+    End Sub
+
+    ''' <summary>The axis screen's position and 回零完成, once the screen has refreshed.</summary>
+    Private Function Shown(F As WmxDMCForm) As String
+        Threading.Thread.Sleep(300)
+        Dim Text As String = Nothing
+        StartSteps.OnUi(Sub() Text = F.Position.Text.Substring(F.Position.Headlinet.Length) & "," & F.Home_OK.Checked)
+        Return Text
+    End Function
+
     ''' <summary>The panel entries that 参数 shows (of IC, FPC, 银胶 and the vision group with the Mark entries).</summary>
     Sub Panel()
         StartSteps.OnUi(Sub()
@@ -409,6 +476,16 @@ Public Class WorkScreenTests
         Assert.Equal("False,True|True,False", CStr(S.Data("nt60state")))
         Assert.Equal("True,True,True,True|False,False,False,False|False,False,False,False", CStr(S.Data("mark")))
         Assert.Equal("False,False|True,True", CStr(S.Data("logs")))
+    End Sub
+
+    <Fact> Sub TheAxisScreenZeroesAnIdleAxisAndAStoppedHomingLeavesItUnhomed()
+        S.Run(AddressOf WorkScreenSteps.AxisZero)
+        Assert.Equal("True,True,0.000 mm,False,True,False", CStr(S.Data("zero")))
+        Assert.Equal("False,False", CStr(S.Data("others")))
+        Dim Homes = CStr(S.Data("homes")).Split("|"c)
+        Assert.EndsWith(",False,True", Homes(0))
+        Assert.DoesNotContain("0.000 mm", Homes(0))
+        Assert.Equal("0.000 mm,True", Homes(1))
     End Sub
 
     <Fact> Sub TheNT60ScreenStopsItsDriveAndTakesItsSettings()
