@@ -185,16 +185,11 @@ Public Module WorkScreenSteps
     ''' input X0.05 on, then with it off.
     ''' </summary>
     Sub Door()
-        StartSteps.OnUi(Sub()
-                            LogIn(_User.景泰)
-                            PLC.Manual(PLC.ProgramNum) = True
-                            Screen.AxisButton.PerformClick()
-                        End Sub)
-        DoorClosed(True)
-        Dim Closed = Enabled(PLC.WmxDMCForm1, "PlcButton1")
+        Dim F = OpenInManual(Of WmxDMCForm)("AxisButton")
+        Dim Closed = Enabled(F, "PlcButton1")
         DoorClosed(False)
-        StartSteps.Put("door", Closed & "," & Enabled(PLC.WmxDMCForm1, "PlcButton1"))
-        StartSteps.OnUi(Sub() PLC.WmxDMCForm1.Close())
+        StartSteps.Put("door", Closed & "," & Enabled(F, "PlcButton1"))
+        StartSteps.OnUi(Sub() F.Close())
     End Sub
 
     ''' <summary>Door 0's sensor input X0.05.</summary>
@@ -210,15 +205,15 @@ Public Module WorkScreenSteps
         Return States
     End Function
 
-    ''' <summary>NT60's screen, opened through the work screen by 景泰 in 手动 with door 0 closed.</summary>
-    Private Function OpenNT60() As NT60Form
-        Dim F As NT60Form = Nothing
+    ''' <summary>The screen a work screen button opens, clicked by 景泰 in 手动 with door 0 closed.</summary>
+    Private Function OpenInManual(Of T As Form)(Button As String) As T
+        Dim F As T = Nothing
         DoorClosed(True)
         StartSteps.OnUi(Sub()
                             LogIn(_User.景泰)
                             PLC.Manual(PLC.ProgramNum) = True
-                            Screen.NT60Button.PerformClick()
-                            F = Application.OpenForms.OfType(Of NT60Form).Single()
+                            ControlsRig.Find(Of MyButton)(Screen, Button).PerformClick()
+                            F = Application.OpenForms.OfType(Of T).Single()
                         End Sub)
         Return F
     End Function
@@ -230,7 +225,7 @@ Public Module WorkScreenSteps
     ''' windows' clear button for an operator and an administrator.
     ''' </summary>
     Sub Windows()
-        Dim F As Form = OpenNT60()
+        Dim F As Form = OpenInManual(Of NT60Form)("NT60Button")
         StartSteps.OnUi(Sub() LogIn(_User.操作员))
         Dim Jog = {"PlcButton2", "Servo_On"}
         Dim NT60 = Enabled(F, Jog)
@@ -287,7 +282,7 @@ Public Module WorkScreenSteps
     ''' and the drive's max vel register (&amp;H42-43, pulses); the box for an operator.
     ''' </summary>
     Sub Drive()
-        Dim F = OpenNT60()
+        Dim F = OpenInManual(Of NT60Form)("NT60Button")
         Dim A = F.NT60.Axis(0)
         A.Servo_On = True
         DataRig.WaitFor(Function() A.Servo_On)
@@ -331,14 +326,7 @@ Public Module WorkScreenSteps
     ''' while it moves, the position and 回零完成 after it, then 回零 left to run.
     ''' </summary>
     Sub AxisZero()
-        DoorClosed(True)
-        Dim F As WmxDMCForm = Nothing
-        StartSteps.OnUi(Sub()
-                            LogIn(_User.景泰)
-                            PLC.Manual(PLC.ProgramNum) = True
-                            Screen.AxisButton.PerformClick()
-                            F = PLC.WmxDMCForm1
-                        End Sub)
+        Dim F = OpenInManual(Of WmxDMCForm)("AxisButton")
         Dim A = Wmx_ControlerBase.Card.Axis(0)
         StartSteps.OnUi(Sub() Press(F.Servo_On))
         DataRig.WaitFor(Function() A.Servo_On)
