@@ -34,10 +34,10 @@ Public Class PLC_Timer
     Private Enabled As Boolean
 
     Public Sub Start()
-        T.Start()
         T.AutoReset = False
         st.Restart()
         Enabled = True
+        T.Start()
     End Sub
 
     Public Sub [Stop]()
