@@ -126,16 +126,22 @@ Public Class SharedMemory
         ' After Close, Mu is disposed and SharePoint still holds the old address, so no accessor
         ' may be used.
         UnmapViewOfFile(SharePoint)
+        If Environment.Is64BitProcess Then
+            CloseHandle(FileHandle_x64)
+        Else
+            CloseHandle(FileHandle_x86)
+        End If
         If Not IsNothing(Mu) Then Mu.Dispose()
     End Sub
 
     Public Sub ResetMemory()
 
-        If Environment.Is64BitProcess Then
-            WriteInt64(SharePoint, 0)
-        Else
+        Try
+            Mu.WaitOne()
             WriteInt32(SharePoint, 0)
-        End If
+        Finally
+            Mu.ReleaseMutex()
+        End Try
 
     End Sub
 
@@ -453,7 +459,6 @@ Public Class SharedMemory
     End Function
 
     Public Function ReadBitmap(startIndex As Integer) As Bitmap
-        Dim ImageMs As New IO.MemoryStream
         Dim width As Integer
         Dim height As Integer
         Dim ImageByte As Byte()
@@ -479,12 +484,20 @@ Public Class SharedMemory
             End Select
 
             ImageByte = ReadBytes(startIndex + 8, width * height)
-            ImageMs = New IO.MemoryStream(ImageByte)
-            Return System.Drawing.Image.FromStream(ImageMs)
+            Dim bmp As New Bitmap(width, height, System.Drawing.Imaging.PixelFormat.Format8bppIndexed)
+            Dim pal As System.Drawing.Imaging.ColorPalette = bmp.Palette
+            For i As Integer = 0 To 255
+                pal.Entries(i) = System.Drawing.Color.FromArgb(i, i, i)
+            Next
+            bmp.Palette = pal
+            Dim bd As System.Drawing.Imaging.BitmapData = bmp.LockBits(New System.Drawing.Rectangle(0, 0, width, height), System.Drawing.Imaging.ImageLockMode.WriteOnly, bmp.PixelFormat)
+            For y As Integer = 0 To height - 1
+                Marshal.Copy(ImageByte, y * width, New IntPtr(bd.Scan0.ToInt64 + CLng(y) * bd.Stride), width)
+            Next
+            bmp.UnlockBits(bd)
+            Return bmp
         Catch ex As Exception
             Return Nothing
-        Finally
-            ImageMs.Dispose()
         End Try
     End Function
 
