@@ -57,11 +57,11 @@ Partial Public Class BKForm
         PlcNumInput23.Addr = 60000 + MyComboBox1.SelectedIndex * 8 + 108
 
         ' Log names use the same one-based number as the group title, so index 0 logs as 点位1.
-        PlcNumInput9.LogName = "点位" & MyComboBox1.SelectedIndex + 1 & "-" & "夹爪宽度"
-        PlcNumInput10.LogName = "点位" & MyComboBox1.SelectedIndex + 1 & "-" & "最小夹持高度值"
-        PlcNumInput11.LogName = "点位" & MyComboBox1.SelectedIndex + 1 & "-" & "Pitch值"
-        PlcNumInput12.LogName = "点位" & MyComboBox1.SelectedIndex + 1 & "-" & "相机小图对准结果倍率"
-        PlcNumInput23.LogName = "点位" & MyComboBox1.SelectedIndex + 1 & "-" & "Z值"
+        PlcNumInput9.LogName = "点位" & MyComboBox1.SelectedIndex + 1 & "-" & "IC X"
+        PlcNumInput10.LogName = "点位" & MyComboBox1.SelectedIndex + 1 & "-" & "IC Y"
+        PlcNumInput11.LogName = "点位" & MyComboBox1.SelectedIndex + 1 & "-" & "IC宽"
+        PlcNumInput12.LogName = "点位" & MyComboBox1.SelectedIndex + 1 & "-" & "IC长"
+        PlcNumInput23.LogName = "点位" & MyComboBox1.SelectedIndex + 1 & "-" & "IC高"
 
     End Sub
 
@@ -76,11 +76,11 @@ Partial Public Class BKForm
         PlcNumInput16.Addr = 60000 + MyComboBox2.SelectedIndex * 8 + 207
         PlcComboBox6.Addr = 60000 + MyComboBox2.SelectedIndex * 8 + 208
 
-        PlcNumInput13.LogName = "点位" & MyComboBox2.SelectedIndex + 1 & "-" & "夹爪宽度"
-        PlcNumInput14.LogName = "点位" & MyComboBox2.SelectedIndex + 1 & "-" & "最小夹持高度值"
-        PlcNumInput15.LogName = "点位" & MyComboBox2.SelectedIndex + 1 & "-" & "Pitch值"
-        PlcNumInput16.LogName = "点位" & MyComboBox2.SelectedIndex + 1 & "-" & "相机小图对准结果倍率"
-        PlcComboBox6.LogName = "点位" & MyComboBox2.SelectedIndex + 1 & "-" & "等待时间"
+        PlcNumInput13.LogName = "点位" & MyComboBox2.SelectedIndex + 1 & "-" & "FPC X"
+        PlcNumInput14.LogName = "点位" & MyComboBox2.SelectedIndex + 1 & "-" & "FPC Y"
+        PlcNumInput15.LogName = "点位" & MyComboBox2.SelectedIndex + 1 & "-" & "FPC宽"
+        PlcNumInput16.LogName = "点位" & MyComboBox2.SelectedIndex + 1 & "-" & "FPC长"
+        PlcComboBox6.LogName = "点位" & MyComboBox2.SelectedIndex + 1 & "-" & "FPC方向"
 
     End Sub
 
@@ -93,8 +93,8 @@ Partial Public Class BKForm
         PlcNumInput18.Addr = 60000 + MyComboBox3.SelectedIndex * 8 + 302
         PlcNumInput19.Addr = 60000 + MyComboBox3.SelectedIndex * 8 + 304
 
-        PlcNumInput18.LogName = "点位" & MyComboBox3.SelectedIndex + 1 & "-" & "夹爪宽度"
-        PlcNumInput19.LogName = "点位" & MyComboBox3.SelectedIndex + 1 & "-" & "最小夹持高度值"
+        PlcNumInput18.LogName = "点位" & MyComboBox3.SelectedIndex + 1 & "-" & "银胶点X"
+        PlcNumInput19.LogName = "点位" & MyComboBox3.SelectedIndex + 1 & "-" & "银胶点Y"
 
     End Sub
 
@@ -108,8 +108,8 @@ Partial Public Class BKForm
         Mark_Y.Addr = 60000 + MyComboBox4.SelectedIndex * 6 + 402
         Mark_Z.Addr = 60000 + MyComboBox4.SelectedIndex * 6 + 404
 
-        Mark_X.LogName = "点位" & MyComboBox4.SelectedIndex + 1 & "-" & "夹爪宽度"
-        Mark_Y.LogName = "点位" & MyComboBox4.SelectedIndex + 1 & "-" & "最小夹持高度值"
+        Mark_X.LogName = "点位" & MyComboBox4.SelectedIndex + 1 & "-" & "Mark点X值"
+        Mark_Y.LogName = "点位" & MyComboBox4.SelectedIndex + 1 & "-" & "Mark点Y值"
         Mark_Z.LogName = "点位" & MyComboBox4.SelectedIndex + 1 & "-" & "Mark点Z值"
 
     End Sub
