@@ -579,7 +579,7 @@ Partial Class BKForm
         '
         'PlcNumInput12
         '
-        Me.PlcNumInput12.Addr = 60108
+        Me.PlcNumInput12.Addr = 60107
         Me.PlcNumInput12.AddrMaxMin = GALVANO.PLCNumInput.AddrMaxMinEnum.非连续
         resources.ApplyResources(Me.PlcNumInput12, "PlcNumInput12")
         Me.PlcNumInput12.BackColor = System.Drawing.Color.Maroon
