@@ -161,7 +161,9 @@ Public Class BKForm1
 
         Draw_MK(Scale, Pos, Bitmap)
 
+        Dim OldImage As Image = PictureBox1.Image
         PictureBox1.Image = Bitmap
+        If OldImage IsNot Nothing Then OldImage.Dispose()
     End Sub
 
 
