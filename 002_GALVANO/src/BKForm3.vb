@@ -164,7 +164,9 @@ Public Class BKForm3
         Windos.X = (Me.PictureBox1.Width / Scale - Panle.Width) / 2
         Windos.Y = (Me.PictureBox1.Height / Scale - Panle.Length) / 2
         Draw_MK(Scale, Windos, Bitmap1)
+        Dim OldImage As Image = Me.PictureBox1.Image
         Me.PictureBox1.Image = Bitmap1
+        If OldImage IsNot Nothing Then OldImage.Dispose()
     End Sub
     Private Sub Draw_MK(ByVal scale As Double, ByVal Pos As PointF, ByRef Bitmap As Bitmap)
         Dim Rect As New Rectangle                   '当前矩形位置和大小
