@@ -197,7 +197,11 @@ Public Class CADForm
         Dim pfPos As PointF
         Dim TempList As New Collections.Generic.List(Of PointF)
         Dim tempList1 As New Collections.Generic.List(Of PointF)
-        ' A new bitmap is created on every redraw. The previous one is not disposed here.
+        ' A new bitmap is created on every redraw. The previous one is released first.
+        If Bitmap IsNot Nothing Then
+            PictureBox1.Image = Nothing
+            Bitmap.Dispose()
+        End If
         Bitmap = New Bitmap(ImageWidth, ImageHeight)
         Dim rect As New Rectangle
         rect.X = 0
@@ -494,7 +498,7 @@ Public Class CADForm
         fd.RestoreDirectory = True
         If (fd.ShowDialog() = DialogResult.OK) Then
             Select Case SysLanguage
-                Case LanguageEnum.英文
+                Case Is <> LanguageEnum.英文
                     Try
                         ' Lod stays False while the combo boxes are refilled. This keeps
                         ' ComboBox2's handler from overwriting StartSelected and stops redraws
@@ -554,7 +558,7 @@ Public Class CADForm
                         ' and scale.
                         DrawScale()
                         PictureBox1.Image = DrawMain()
-                        线段.Text = "线段数量：​" & pDrawing.nCount
+                        线段.Text = "线段数量：​" & pDrawing.nCount & "条"
                         Me.Text = "CAD图纸｜" & fd.FileName
                     Catch ex As Exception
                         MessageBox.Show("打开文件错误：" & ex.Message, "警告")
@@ -608,7 +612,7 @@ Public Class CADForm
 
                         DrawScale()
                         PictureBox1.Image = DrawMain()
-                        线段.Text = "线段数量：​" & pDrawing.nCount & "条"
+                        线段.Text = "线段数量：​" & pDrawing.nCount
                         Me.Text = "CAD图纸｜" & fd.FileName
                     Catch ex As Exception
                         MessageBox.Show("打开文件错误：" & ex.Message, "警告")
@@ -629,6 +633,7 @@ Public Class CADForm
         Dim Att As New ABCPosition
         Dim Formula As DJ_End
         Dim CurvePos As New DJ_Curve
+        CurvePos.Init()
 
         Select Case SysLanguage
             Case LanguageEnum.英文
@@ -736,6 +741,7 @@ Public Class CADForm
                                 CurvePos.Speed = 50
                                 CurvePos.EndVel = 0
                                 Result.Add(CurvePos)                       '添加画曲线指令
+                                CurvePos.Init()
 
                                 Formula.Slow = 3                '减速值
                                 Formula.Slow_L = 2                      '减速时间
@@ -752,6 +758,7 @@ Public Class CADForm
                                 CurvePos.Speed = 50
                                 CurvePos.EndVel = 0
                                 Result.Add(CurvePos)                       '添加画曲线指令
+                                CurvePos.Init()
                             Case k > 0
                                 '喷胶操作指令
                                 CurvePos.Position.Add(Pos)          '添加到一段曲线
@@ -800,15 +807,30 @@ Public Class CADForm
                 OrderSelected(ComboBox1.SelectedIndex) = ComboBox3.SelectedIndex
                 pDrawing = XT_CADTranslateDll.CombHeadTrail(pDrawing1, CombDistance.Value)
                 Drawing = XT_CADTranslateDll.ExtractContinueDrawings(pDrawing)
+                ' A new join distance can change the number of contours. The per-contour lists and
+                ' the contour list are then rebuilt with default choices.
+                Dim CountChanged As Boolean = Drawing.Count <> StartSelected.Count
+                If CountChanged Then
+                    ResetContours()
+                End If
                 For i As Integer = 0 To Drawing.Count - 1
                     For j As Integer = 0 To Drawing(i).pgCurve.Count - 1
-                        Drawing(i).pgCurve(j) = XT_CADTranslateDll.ChangeDir(Drawing(i).pgCurve(j), OrderSelected(ComboBox1.SelectedIndex))
+                        Drawing(i).pgCurve(j) = XT_CADTranslateDll.ChangeDir(Drawing(i).pgCurve(j), OrderSelected(i))
                     Next
-                    If ComboBox3.SelectedIndex = 1 Then
+                    If OrderSelected(i) = 1 Then
                         Drawing(i).pgCurve = Drawing(i).pgCurve.Reverse.ToArray
                     End If
                 Next
                 PictureBox1.Image = DrawMain()
+                If CountChanged Then
+                    Lod = False
+                    If Drawing.Count > 0 Then
+                        ComboBox1.SelectedIndex = 0
+                    Else
+                        ComboBox1.SelectedIndex = -1
+                    End If
+                    Lod = True
+                End If
             End If
         Catch ex As Exception
 
@@ -817,6 +839,25 @@ Public Class CADForm
         End Try
 
 
+    End Sub
+    Private Sub ResetContours()
+        ' One zero entry per contour and a fresh label, as when a file is opened.
+        Dim Names() As String = {" 其他颜色 ", " 红色 ", " 黄色 ", " 绿色 ", " 青色 ", " 蓝色 ", " 紫红色 ", " 白色 （黑色）", " 褐色 (土黄色) "}
+        If SysLanguage = LanguageEnum.英文 Then
+            Names = {" 其他 ", " Red ", " Yellow ", " Green ", " Cyan ", " Blue ", " Magenta ", " White ", " Brown "}
+        End If
+        StartSelected.Clear()
+        OrderSelected.Clear()
+        ComboBox1.Items.Clear()
+        For i As Integer = 0 To Drawing.Count - 1
+            StartSelected.Add(0)
+            OrderSelected.Add(0)
+            Dim Pen As Integer = CInt(Drawing(i).pgCurve(0).iPen)
+            If Pen < 1 Or Pen > 8 Then
+                Pen = 0
+            End If
+            ComboBox1.Items.Add(i & Names(Pen) & ">>>>>")
+        Next
     End Sub
 End Class
 End Namespace
