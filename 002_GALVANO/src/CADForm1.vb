@@ -565,8 +565,8 @@ Public Class CADForm1
                                 ' Test is True, so a branch matches when its colour matches and
                                 ' that colour's box is checked, and the entity is kept. Only an
                                 ' entity that no branch claims reaches RemoveAt. The Other branch
-                                ' tests the box alone. With Other checked, every entity is kept,
-                                ' including colours whose own box is clear.
+                                ' matches only colours without their own box, so a colour whose
+                                ' own box is clear is removed even with Other checked.
                                 If Test = (EntitiesAreas(i).Entities(j).color.Index = DxfColor.Red AndAlso Red.Checked) Then
                                 ElseIf Test = (EntitiesAreas(i).Entities(j).color.Index = DxfColor.Yellow AndAlso Yellow.Checked) Then
                                 ElseIf Test = (EntitiesAreas(i).Entities(j).color.Index = DxfColor.Green AndAlso Green.Checked) Then
@@ -574,7 +574,7 @@ Public Class CADForm1
                                 ElseIf Test = (EntitiesAreas(i).Entities(j).color.Index = DxfColor.Blue AndAlso Blue.Checked) Then
                                 ElseIf Test = (EntitiesAreas(i).Entities(j).color.Index = DxfColor.Magenta AndAlso Magenta.Checked) Then
                                 ElseIf Test = (EntitiesAreas(i).Entities(j).color.IsByLayer AndAlso White.Checked) Then
-                                ElseIf Test = Other.Checked Then
+                                ElseIf Test = ((EntitiesAreas(i).Entities(j).color.Index < DxfColor.Red OrElse EntitiesAreas(i).Entities(j).color.Index > DxfColor.Magenta) AndAlso Not EntitiesAreas(i).Entities(j).color.IsByLayer AndAlso Other.Checked) Then
                                 Else
                                     EntitiesAreas(i).Entities.RemoveAt(j)
                                     Continue For
@@ -672,13 +672,13 @@ Public Class CADForm1
                 Dim iIndex As Integer
                 For j As Integer = 0 To EntitiesAreas(i).Entities.Count - 1
                     ' Same ordering rule as the preview: closed areas wrap from the start index,
-                    ' open areas skip entities before it. The single ComboBox2.SelectedIndex is
-                    ' applied to every area i, not the per-area StartSelected value.
+                    ' open areas skip entities before it. Each area i uses its own
+                    ' StartSelected value.
                     If EntitiesAreas(i).IsClose Then
-                        iIndex = j + ComboBox2.SelectedIndex
+                        iIndex = j + StartSelected(i)
                         If iIndex >= EntitiesAreas(i).Entities.Count Then iIndex -= EntitiesAreas(i).Entities.Count
                     Else
-                        If j < ComboBox2.SelectedIndex Then j = ComboBox2.SelectedIndex
+                        If j < StartSelected(i) Then j = StartSelected(i)
                         iIndex = j
                     End If
                     Select Case EntitiesAreas(i).Entities(iIndex).type
@@ -687,7 +687,7 @@ Public Class CADForm1
                             ' area, j = start for an open one after the skip above. Only then are
                             ' a start move to points(0) and an actuate with Value 1 written. Each
                             ' area therefore reads Start, Actuate, segments, End.
-                            If j = 0 AndAlso EntitiesAreas(i).IsClose OrElse j = ComboBox2.SelectedIndex AndAlso Not EntitiesAreas(i).IsClose Then
+                            If j = 0 AndAlso EntitiesAreas(i).IsClose OrElse j = StartSelected(i) AndAlso Not EntitiesAreas(i).IsClose Then
                                 DT_01.Init()
                                 DT_01.X = EntitiesAreas(i).Entities(iIndex).points(0).X + Offset_X.Value
                                 DT_01.Y = -EntitiesAreas(i).Entities(iIndex).points(0).Y + Offset_Y.Value
@@ -713,7 +713,7 @@ Public Class CADForm1
                             End If
                             Result.Add(DT_03.ToStr(DisControl.Dis))
                         Case DXFWork.Type.CIRCLE
-                            If j = 0 AndAlso EntitiesAreas(i).IsClose OrElse j = ComboBox2.SelectedIndex AndAlso Not EntitiesAreas(i).IsClose Then
+                            If j = 0 AndAlso EntitiesAreas(i).IsClose OrElse j = StartSelected(i) AndAlso Not EntitiesAreas(i).IsClose Then
                                 DT_01.X = EntitiesAreas(i).Entities(iIndex).points(0).X + Offset_X.Value
                                 DT_01.Y = -EntitiesAreas(i).Entities(iIndex).points(0).Y + Offset_Y.Value
                                 DT_01.Speed = 100
@@ -740,7 +740,7 @@ Public Class CADForm1
                             End If
                             Result.Add(DT_08.ToStr(DisControl.Dis))
                         Case DXFWork.Type.ARC
-                            If j = 0 AndAlso EntitiesAreas(i).IsClose OrElse j = ComboBox2.SelectedIndex AndAlso Not EntitiesAreas(i).IsClose Then
+                            If j = 0 AndAlso EntitiesAreas(i).IsClose OrElse j = StartSelected(i) AndAlso Not EntitiesAreas(i).IsClose Then
                                 DT_01.Init()
                                 DT_01.X = EntitiesAreas(i).Entities(iIndex).points(0).X + Offset_X.Value
                                 DT_01.Y = -EntitiesAreas(i).Entities(iIndex).points(0).Y + Offset_Y.Value
@@ -768,7 +768,7 @@ Public Class CADForm1
                             End If
                             Result.Add(DT_04.ToStr(DisControl.Dis))
                         Case DXFWork.Type.SPLINE
-                            If j = 0 AndAlso EntitiesAreas(i).IsClose OrElse j = ComboBox2.SelectedIndex AndAlso Not EntitiesAreas(i).IsClose Then
+                            If j = 0 AndAlso EntitiesAreas(i).IsClose OrElse j = StartSelected(i) AndAlso Not EntitiesAreas(i).IsClose Then
                                 DT_01.Init()
                                 fst.X = EntitiesAreas(i).Entities(iIndex).points(0).X + Offset_X.Value
                                 fst.Y = -EntitiesAreas(i).Entities(iIndex).points(0).Y + Offset_Y.Value
@@ -807,7 +807,7 @@ Public Class CADForm1
                             End If
                             Result.Add(DT_05.ToStr(DisControl.Dis))
                         Case DXFWork.Type.LWPOLYLINE
-                            If j = 0 AndAlso EntitiesAreas(i).IsClose OrElse j = ComboBox2.SelectedIndex AndAlso Not EntitiesAreas(i).IsClose Then
+                            If j = 0 AndAlso EntitiesAreas(i).IsClose OrElse j = StartSelected(i) AndAlso Not EntitiesAreas(i).IsClose Then
                                 DT_01.Init()
                                 DT_01.X = EntitiesAreas(i).Entities(iIndex).points(0).X + Offset_X.Value
                                 DT_01.Y = -EntitiesAreas(i).Entities(iIndex).points(0).Y + Offset_Y.Value
@@ -872,7 +872,7 @@ Public Class CADForm1
         Next
         ' Restores this area's saved start and direction. With Lod True, the ComboBox3 handler
         ' finds OrderSelected equal to the new index, so nothing is reversed again.
-        ComboBox2.SelectedIndex = StartSelected(ComboBox1.SelectedIndex)
+        If ComboBox2.Items.Count > 0 Then ComboBox2.SelectedIndex = StartSelected(ComboBox1.SelectedIndex)
         ComboBox3.SelectedIndex = OrderSelected(ComboBox1.SelectedIndex)
 
     End Sub
