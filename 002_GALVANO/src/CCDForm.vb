@@ -320,6 +320,7 @@ Public Class CCDForm
     End Sub
 
     Private Sub X_F_MouseDown(sender As Object, e As EventArgs) Handles X_F.MouseDown, X_R.MouseDown, Y_F.MouseDown, Y_R.MouseDown
+        Timer2.Stop()
         ImageUpdata = True
         Timer1.Start()
     End Sub
