@@ -650,7 +650,7 @@ Partial Public Class DJ_Edit_Form
                             End If
                         Case TypeOf (Obj) Is Dispensing.DJ_Goto
                             For i = 0 To ComboBox1.Items.Count - 1
-                                If ComboBox1.Items(i) = CmdStrE(27) Then
+                                If ComboBox1.Items(i) = CmdStr(27) Then
                                     ComboBox1.SelectedIndex = i
                                     Exit For
                                 End If
@@ -660,7 +660,7 @@ Partial Public Class DJ_Edit_Form
                             End If
                         Case TypeOf (Obj) Is Dispensing.DJ_Pause
                             For i = 0 To ComboBox1.Items.Count - 1
-                                If ComboBox1.Items(i) = CmdStrE(28) Then
+                                If ComboBox1.Items(i) = CmdStr(28) Then
                                     ComboBox1.SelectedIndex = i
                                     Exit For
                                 End If
@@ -670,7 +670,7 @@ Partial Public Class DJ_Edit_Form
                             End If
                         Case TypeOf (Obj) Is Dispensing.DJ_Counter
                             For i = 0 To ComboBox1.Items.Count - 1
-                                If ComboBox1.Items(i) = CmdStrE(29) Then
+                                If ComboBox1.Items(i) = CmdStr(29) Then
                                     ComboBox1.SelectedIndex = i
                                     Exit For
                                 End If
@@ -680,7 +680,7 @@ Partial Public Class DJ_Edit_Form
                             End If
                         Case TypeOf (Obj) Is Dispensing.DJ_Judge
                             For i = 0 To ComboBox1.Items.Count - 1
-                                If ComboBox1.Items(i) = CmdStrE(30) Then
+                                If ComboBox1.Items(i) = CmdStr(30) Then
                                     ComboBox1.SelectedIndex = i
                                     Exit For
                                 End If
@@ -690,7 +690,7 @@ Partial Public Class DJ_Edit_Form
                             End If
                         Case TypeOf (Obj) Is Dispensing.DJ_ProEnd
                             For i = 0 To ComboBox1.Items.Count - 1
-                                If ComboBox1.Items(i) = CmdStrE(31) Then
+                                If ComboBox1.Items(i) = CmdStr(31) Then
                                     ComboBox1.SelectedIndex = i
                                     Exit For
                                 End If
