@@ -273,7 +273,7 @@ Partial Public Class DisControl
     ''' </summary>
     ''' <param name="Dis"></param>
     Private Sub OnRunComplete(Dis As Dispensing, ALM_Code As Dispensing.DJ_ALM)
-        BeginInvoke(New Action(AddressOf RunUpdateEx))
+        BeginInvoke(New Action(AddressOf RunCompleteEx))
     End Sub
     ''' <summary>
     ''' 运行开始事件
