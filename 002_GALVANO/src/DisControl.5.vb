@@ -479,9 +479,11 @@ Partial Class DisControl
                                 Dim SSP As Vision.PointContour3D = View3D1.Roi.Item(0).Shape
                                 SSP.ShowDirArrow = IsShowDirArrow
                                 SSP.CanRotate = View3D1.CanRotate
-                                ' A point already tagged with this LineNum is kept as it is. Only
-                                ' a point from another step is replaced.
-                                If SSP.LineNum <> LineNum Then
+                                ' A point already tagged with this LineNum is moved to the stored
+                                ' values. Only a point from another step is replaced.
+                                If SSP.LineNum = LineNum Then
+                                    SSP.Point.UpdataPosition(P.X, P.Y, P.Z, P.B, P.C + Vision.TransformPoint.C_ShowCorrection)
+                                Else
                                     View3D1.Roi.Clear()
                                     SSP = New Vision.PointContour3D(P.X, P.Y, P.Z, P.A, P.B, P.C + Vision.TransformPoint.C_ShowCorrection)
                                     SSP.ShowDirArrow = IsShowDirArrow
@@ -539,8 +541,7 @@ Partial Class DisControl
                 Dis.Go_Type = MachineSetValue.GoTypeInfor.Move
                 Dis.Go_Num = 0
             ElseIf TypeOf Obj Is Dispensing.DJ_Start Then
-                ' Start step. This branch is handled like Move, except that an ROI point from the
-                ' same line is moved to the stored values.
+                ' Start step. This branch is handled like Move.
                 For i = 0 To Panel3.Controls.Count - 1
                     Panel3.Controls(i).Visible = TypeOf Panel3.Controls(i) Is InterfaceStart
                 Next
@@ -1029,8 +1030,7 @@ Partial Class DisControl
                 InterfaceDot.Init(Obj, Me)
 
                 Dim P As Dispensing.DJ_Dot = Obj
-                ' SSP is declared outside the branches because the code after the mode check uses
-                ' it again.
+                ' SSP is declared once, before the mode check, and each branch below assigns it.
                 Dim SSP As Vision.PointContour3D
 
                 If PLC.Manual(Dis.ProgramNum) Then      '手动编程
@@ -1076,13 +1076,6 @@ Partial Class DisControl
                 Else
                     SSP = New Vision.PointContour3D(P.X, P.Y, P.Z, 0.0, 0.0, Vision.TransformPoint.C_ShowCorrection)
                     SSP.ShowDirArrow = False
-                    View3D1.Roi.Clear()
-                    View3D1.Overlays(Common.OverlayNames_Points).AddPoint(SSP)
-                End If
-
-                If PLC.Manual(Dis.ProgramNum) Then      '手动编程
-                    View3D1.Roi.Add(SSP)
-                Else
                     View3D1.Roi.Clear()
                     View3D1.Overlays(Common.OverlayNames_Points).AddPoint(SSP)
                 End If
