@@ -140,9 +140,11 @@ Partial Public Class DisControl
 
                     End If
 
-                    contour = New RectangleContour3D(-jz.X + Panle.ITO_L + 0.2, -jz.Y + Panle.ITO_U + 0.2, Panle.DownThickness, Panle.Width - Panle.ITO_L - Panle.ITO_R - 0.4, Panle.Length - Panle.ITO_U - Panle.ITO_D - 0.4, ITO_Thickness)
-                    contour.Fill = Media.Brushes.LightBlue
-                    PanleModel.Children.Add(contour)
+                    If Panle.Thickness > Panle.DownThickness + Panle.UpThickness Then
+                        contour = New RectangleContour3D(-jz.X + Panle.ITO_L + 0.2, -jz.Y + Panle.ITO_U + 0.2, Panle.DownThickness, Panle.Width - Panle.ITO_L - Panle.ITO_R - 0.4, Panle.Length - Panle.ITO_U - Panle.ITO_D - 0.4, ITO_Thickness)
+                        contour.Fill = Media.Brushes.LightBlue
+                        PanleModel.Children.Add(contour)
+                    End If
 
                     contour = New RectangleContour3D(-jz.X, -jz.Y, 0, Panle.Width, Panle.Length, Panle.DownThickness)
                     contour.Fill = New Media.SolidColorBrush(Media.Color.FromArgb(200, 100, 100, 100))
@@ -305,6 +307,7 @@ Partial Public Class DisControl
                         Case TypeOf StrArray(i) Is DJ_Lines
                             If PolylineList.Count <= PolylineX Then PolylineList.Add(New PolylineContour3D)
                             lines = CType(StrArray(i), DJ_Lines)
+                            PolylineList(PolylineX).KeyPoints.Clear()
                             PolylineList(PolylineX).KeyPoints.Add(New PointContour3D(pos.X, pos.Y, pos.Z, pos.A, 0, pos.C))
                             For j As Integer = 0 To lines.Position.Count - 1
                                 PolylineList(PolylineX).KeyPoints.Add(New PointContour3D(lines.Position(j).X + ArrayX() + SubPosOffset.X, lines.Position(j).Y + ArrayY() + SubPosOffset.Y, lines.Position(j).Z + ArrayZ() + SubPosOffset.Z, lines.Attitude(j).A, lines.Attitude(j).B, lines.Attitude(j).C))
