@@ -40,11 +40,11 @@ Partial Public Class DisControl
             If CosA <= -0.99999 Then
                 CosA = -0.99999
             End If
-            Dim StartAngle As Double = Math.Acos(CosA) / 3.14 * 180
+            Dim StartAngle As Double = Math.Acos(CosA) / Math.PI * 180
 
             ' Acos only yields 0 to 180 degrees, so points with a negative sine are mirrored into
             ' 180 to 360.
-            If (SingA < -0.05) Then
+            If (SingA < 0) Then
                 StartAngle = 360 - StartAngle
             End If
 
@@ -58,9 +58,9 @@ Partial Public Class DisControl
             If CosB <= -0.99999 Then
                 CosB = -0.99999
             End If
-            Dim PassAngle As Double = Math.Acos(CosB) / 3.14 * 180
+            Dim PassAngle As Double = Math.Acos(CosB) / Math.PI * 180
 
-            If (SingB < -0.05) Then
+            If (SingB < 0) Then
                 PassAngle = 360 - PassAngle
             End If
 
@@ -73,9 +73,9 @@ Partial Public Class DisControl
             If CosC <= -0.99999 Then
                 CosC = -0.99999
             End If
-            Dim EndAngle As Double = Math.Acos(CosC) / 3.14 * 180
+            Dim EndAngle As Double = Math.Acos(CosC) / Math.PI * 180
 
-            If (SingC < -0.05) Then
+            If (SingC < 0) Then
                 EndAngle = 360 - EndAngle
             End If
 
