@@ -192,10 +192,10 @@ Partial Public Class DisControl
                             ' overwrites it. With no DJ_ProEnd it stays 0, and the "i <= endc"
                             ' test below can then never fire because i starts at 1.
                             Dim endc As Integer
-                            For i = 1 To Dis.Continue_Obj.Count - 1
+                            For i = 1 To obj.Count - 1
                                 Dim flag As Boolean = True
-                                If flag = (TypeOf Dis.Continue_Obj(i) Is Dispensing.DJ_SubEnd) Then
-                                    Dim DJ_SubEnd1 As Dispensing.DJ_SubEnd = DirectCast(Dis.Continue_Obj(i), Dispensing.DJ_SubEnd)
+                                If flag = (TypeOf obj(i) Is Dispensing.DJ_SubEnd) Then
+                                    Dim DJ_SubEnd1 As Dispensing.DJ_SubEnd = DirectCast(obj(i), Dispensing.DJ_SubEnd)
                                     DJ_SubEnd1.PosNum = i
                                     Old_DJSubEnd.Add(DJ_SubEnd1)
                                 ElseIf flag = (TypeOf obj(i) Is Dispensing.DJ_ProEnd) Then
@@ -207,10 +207,10 @@ Partial Public Class DisControl
                             ' after the last DJ_ProEnd and cannot hold another DJ_Sub. It needs a
                             ' DJ_SubEnd before the next DJ_Sub.
                             Dim Rs As Boolean
-                            For i = 1 To Dis.Continue_Obj.Count - 1
+                            For i = 1 To obj.Count - 1
                                 Dim flag As Boolean = True
-                                If flag = (TypeOf Dis.Continue_Obj(i) Is Dispensing.DJ_Sub) Then
-                                    Dim DJ_Sub1 As Dispensing.DJ_Sub = DirectCast(Dis.Continue_Obj(i), Dispensing.DJ_Sub)
+                                If flag = (TypeOf obj(i) Is Dispensing.DJ_Sub) Then
+                                    Dim DJ_Sub1 As Dispensing.DJ_Sub = DirectCast(obj(i), Dispensing.DJ_Sub)
                                     ' A subroutine start on or before the last DJ_ProEnd row is
                                     ' rejected.
                                     If i <= endc Then
@@ -220,20 +220,20 @@ Partial Public Class DisControl
                                         Throw New ArgumentException($"Line{i} Exist Sub In Sub")
                                     End If
                                     Rs = True
-                                    For j = 0 To Dis.DJSub.Count - 1
-                                        If Dis.DJSub(j).Num = DJ_Sub1.Num Then
+                                    For j = 0 To Old_DJSub.Count - 1
+                                        If Old_DJSub(j).Num = DJ_Sub1.Num Then
                                             Throw New ArgumentException($"Line{i} Sub Overlap")
                                         End If
                                     Next
                                     ' As with arrays, there may be no more subroutine starts than
                                     ' DJ_SubEnd rows.
-                                    If Dis.DJSub.Count >= Old_DJSubEnd.Count Then
+                                    If Old_DJSub.Count >= Old_DJSubEnd.Count Then
                                         Throw New ArgumentException($"Line{i} Redundant Sub Points")
                                     End If
                                     DJ_Sub1.PosNum = i
-                                    Dis.DJSub.Add(DJ_Sub1)
-                                ElseIf flag = (TypeOf Dis.Continue_Obj(i) Is Dispensing.DJ_SubEnd) Then
-                                    Dim DJ_SubEnd1 As Dispensing.DJ_SubEnd = DirectCast(Dis.Continue_Obj(i), Dispensing.DJ_SubEnd)
+                                    Old_DJSub.Add(DJ_Sub1)
+                                ElseIf flag = (TypeOf obj(i) Is Dispensing.DJ_SubEnd) Then
+                                    Dim DJ_SubEnd1 As Dispensing.DJ_SubEnd = DirectCast(obj(i), Dispensing.DJ_SubEnd)
                                     If Rs = True Then
                                         Rs = False
                                     Else
