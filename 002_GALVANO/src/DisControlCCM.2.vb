@@ -97,6 +97,7 @@ Partial Public Class DisControlCCM
         If Not TypeOf TreeView1.Nodes(0)?.Nodes(0)?.Tag Is DispensingCCM.DJ_Init Then Exit Sub
         ' Only Start, Pass, End and Corner steps carry a position; any other selected step is
         ' ignored. The four branches differ only in the tag type they cast to.
+        If TreeView1.SelectedNode Is Nothing Then Exit Sub
         If TypeOf TreeView1.SelectedNode.Tag Is DispensingCCM.DJ_Start Then
             Dim a = CType(TreeView1.Nodes(0).Nodes(0).Tag, DispensingCCM.DJ_Init)
             Dim b = CType(TreeView1.SelectedNode.Tag, DispensingCCM.DJ_Start)
