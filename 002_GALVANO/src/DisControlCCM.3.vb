@@ -106,6 +106,7 @@ Partial Public Class DisControlCCM
                Dis.Go = True
          End Select
       Catch ex As Exception
+         MsgBox(ex.ToString)
       Finally
          ' Finally also runs on the early Returns, so EnabledChangeEN is always set back to True.
          EnabledChangeEN = True
@@ -119,9 +120,9 @@ Partial Public Class DisControlCCM
          If Not TypeOf TreeView1.Nodes(0)?.Nodes(0)?.Tag Is DispensingCCM.DJ_Init Then
             Return
          End If
-         ' If nothing is selected, the comparison yields Nothing, which If treats as False, so the
-         ' click does nothing.
-         If TreeView1.SelectedNode?.Index < TreeView1.Nodes(0)?.Nodes.Count - 1 Then
+         ' Only a step row (level 1) above the last one starts the walk; with nothing, the root or a
+         ' parameter row selected the click does nothing.
+         If TreeView1.SelectedNode IsNot Nothing AndAlso TreeView1.SelectedNode.Level = 1 AndAlso TreeView1.SelectedNode.Index < TreeView1.Nodes(0).Nodes.Count - 1 Then
             ' There is no DJ_Init stop here. If the walk reaches the last row without finding a
             ' point, that row stays selected, matches no case below, and no move is started.
             While TreeView1.SelectedNode.Index < TreeView1.Nodes(0).Nodes.Count - 1
