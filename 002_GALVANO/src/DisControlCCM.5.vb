@@ -119,8 +119,8 @@ Partial Public Class DisControlCCM
         If CurrentID = 0 Then Exit Sub
         If CType(User, _User) < UserDJ Then Exit Sub
         If Not Manual(Dis.ProgramNum) Then Exit Sub
-        ' The modifier state is read late-bound through sender.
-        If (sender.modifiers And Keys.Control) = Keys.Control Then
+        ' The modifier state is read from the key event arguments.
+        If (e.Modifiers And Keys.Control) = Keys.Control Then
             Select Case e.KeyCode
                 Case Keys.N
                     ContextMenuStrip1.Show()
@@ -166,7 +166,7 @@ Partial Public Class DisControlCCM
         End If
         ' This is checked separately from the Ctrl block, so Ctrl and Shift held together are both
         ' tested.
-        If (sender.modifiers And Keys.Shift) = Keys.Shift Then
+        If (e.Modifiers And Keys.Shift) = Keys.Shift Then
             Select Case e.KeyCode
                 Case Keys.Up
                     If Not 上移.Enabled Then Exit Select
