@@ -33,9 +33,9 @@ Partial Public Class DisControlCCM
             Select Case True
                 ' The step object is read from the Tag of the node just before the clicked one
                 ' among its siblings, not from its parent. Whatever builds the tree must keep the
-                ' step object on that preceding sibling. The clicked node also needs a preceding
-                ' sibling at all, because PrevNode is Nothing for a first child and .Tag is read
-                ' straight from it.
+                ' step object on that preceding sibling. A first child has no preceding sibling,
+                ' so PrevNode is Nothing and the double-click changes nothing.
+                Case e.Node.PrevNode Is Nothing
                 Case TypeOf e.Node.PrevNode.Tag Is DJ_Init
                     Dim param As DJ_Init = CType(e.Node.PrevNode.Tag, DJ_Init)
                     '展开控制
