@@ -101,8 +101,7 @@ Partial Public Class Dispensing
                         '添加输出指令
                         Dim temp As Integer
                         ' temp has no initializer, so VB keeps its value between loop passes. It
-                        ' carries the last matched toggle index from one point to the next, and
-                        ' OutEx resumes its search there.
+                        ' carries the last matched toggle index from one point to the next.
                         OutEx(m, z, temp, outputParam)
                     Next
                     AddPath(H)
@@ -191,9 +190,9 @@ Partial Public Class Dispensing
 
                 If Not PLCRun Or Not AxisX.Servo_On Or Not AxisY.Servo_On Or Not AxisZ.Servo_On Or Not AxisC.Servo_On Then Throw New ArgumentException("该轴未使能")
                 If Not Axis_List(0).Home_OK Or Not Axis_List(1).Home_OK Or Not Axis_List(2).Home_OK Or Not Axis_List(3).Home_OK Then Throw New ArgumentException("有轴未归零")
-                ' Only EndDot.Vel is checked here. The last Dot's Vel is still used as the running
-                ' speed below.
-                If EndDot.Vel <= 0 Then Throw New ArgumentException("请检查速度是否为正值")
+                ' The last Dot's Vel is checked here, since it is used as the running speed
+                ' below.
+                If Dot(Dot.Count - 1).Vel <= 0 Then Throw New ArgumentException("请检查速度是否为正值")
                 ' 轨迹规划
                 Dim inputParam As New TrajectoryPlanning.InputParam
                 Dim outputParam As New TrajectoryPlanning.OutputParam
@@ -236,7 +235,10 @@ Partial Public Class Dispensing
                     Next
                 End If
 
-                TrajectoryPlanning.RobotTrajectoryPlanningFunc(iDMC, inputParam, outputParam, TrajectoryPlanning.MachineType.XYCZCRotate)
+                Dim rotateValue As TrajectoryPlanning.ErrorCode = TrajectoryPlanning.RobotTrajectoryPlanningFunc(iDMC, inputParam, outputParam, TrajectoryPlanning.MachineType.XYCZCRotate)
+                If rotateValue < -1 Then
+                    Throw New ArgumentException("TrajectoryPlanning.RobotTrajectoryPlanningFunc Fail " + rotateValue.ToString())
+                End If
 
                 Dim count As Integer = outputParam.motionData.Count \ 1000, remainder As Integer = outputParam.motionData.Count Mod 1000
                 For m As Integer = 0 To count Step 1
@@ -418,7 +420,7 @@ Partial Public Class Dispensing
                         ' value in H, and Conti_SpaceArc passes that value to AddPath. Each
                         ' Output_Chang entry has PulseNum * 2 toggle indexes. With PulseNum = 2
                         ' they are 0 to 3, and the written state alternates at each.
-                        For H = HH To OutList(L).PulseNum * 2 - 1 Step 1
+                        For H = 0 To OutList(L).PulseNum * 2 - 1 Step 1
                             ' GetControlPointOutput gives the motion-data index of a toggle. The
                             ' current index is the block number times 1000 plus the position in
                             ' the block, so block 2, point 37 is index 2037.
@@ -443,8 +445,7 @@ Partial Public Class Dispensing
                                 ' Write the changed entry back into the list so the flipped state
                                 ' is read at the next point.
                                 OutList(L) = temp
-                                ' Remember where the match was found, so the search for later
-                                ' points starts here and not at index 0.
+                                ' Remember where the match was found.
                                 HH = H
                                 Exit For
                             End If
