@@ -273,12 +273,12 @@ Partial Public Class Dispensing
             Data9 = 0
         End Sub
         Friend Function Run(ByVal i As Integer, ByRef Dis As Dispensing) As Boolean
-            If Num >= 0 AndAlso Dis.Action.Count > 0 Then
-                ' Num must be below Action.Count, or the index throws. The chosen action's flag is
+            If Num >= 0 AndAlso Dis.Action.Count > 0 AndAlso Num < Dis.Action.Count Then
+                ' Num is below Action.Count here, so the index is in range. The chosen action's flag is
                 ' reset to 无效 and FlagNum records which one.
                 Dis.FlagNum = Num : Dis.Action(Num).Flag = State.无效 : Dis.H = i + 1 : Return True
             End If
-            ' With a negative Num or an empty Action list, Temp_Obj is cleared and False is
+            ' With a Num outside the Action list or an empty Action list, Temp_Obj is cleared and False is
             ' returned. H still advances, so execution goes on either way.
             Dis.Temp_Obj = Nothing : Dis.H = i + 1 : Return False
         End Function
