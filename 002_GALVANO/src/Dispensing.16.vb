@@ -438,12 +438,12 @@ Partial Public Class Dispensing
         End Function
 
         ''' <summary>
-        ''' A positive SubAddr holds the step of the calling DJ_CallSub. Execution resumes on the
+        ''' A SubAddr of 0 or more holds the step of the calling DJ_CallSub. Execution resumes on the
         ''' step after it, the call offset goes back to zero, and SubAddr is set to -1 to mark that
         ''' no call is active.
         ''' </summary>
         Friend Sub Run(ByRef i As Integer, ByRef Dis As Dispensing)
-            If Dis.SubAddr > 0 Then
+            If Dis.SubAddr >= 0 Then
                 Dis.SubXYZ.X = 0
                 Dis.SubXYZ.Y = 0
                 Dis.SubXYZ.Z = 0
