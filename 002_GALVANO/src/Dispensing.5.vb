@@ -105,7 +105,6 @@ Partial Public Class Dispensing
                 Next
                 Dis_db.AddRange(Datas)
             End If
-        Catch ex As Exception
         Finally
             Datas.Clear()
             ReadMu.ReleaseMutex()
