@@ -35,7 +35,7 @@ Partial Public Class Dispensing
                 ' In these modes the triggers are only stored in OutList. Conti_Lines later hands
                 ' them to the planner as control points in the planned modes, and it clears the
                 ' list in every mode. Other modes set the trigger on the current curve right away.
-                Case TableMode.XY, TableMode.XYZ, TableMode.XYZC_Needle, TableMode.XYZC_Platform
+                Case TableMode.XYZC_Needle, TableMode.XYZC_Platform, TableMode.XYZCA
                     If num <= 1 Then   '输出数量小于等于1，仅输出一个事件，事件前端直接执行
                         Select Case Me.Actuate.Mode
                             Case OutMode.DistanceOut
@@ -237,7 +237,10 @@ Partial Public Class Dispensing
                 End If
 
                 '计算
-                TrajectoryPlanning.RobotTrajectoryPlanningFunc(Me.iDMC, LinePoint, LineResult, TrajectoryPlanning.MachineType.四轴)
+                Dim ret As TrajectoryPlanning.ErrorCode = TrajectoryPlanning.RobotTrajectoryPlanningFunc(Me.iDMC, LinePoint, LineResult, TrajectoryPlanning.MachineType.四轴)
+                If ret < -1 Then
+                    Throw New ArgumentException("直线段轨迹规划失败，返回值是：" & ret.ToString())
+                End If
 
                 '下发点位
                 Dim DotNum As Integer = LineResult.motionData.Count \ 1000
