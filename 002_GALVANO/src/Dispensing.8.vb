@@ -122,9 +122,9 @@ Partial Public Class Dispensing
 
                 Dim pathIntplInfo As New TrajectoryPlanning.InputParam
                 Dim info As New TrajectoryPlanning.OutputParam
-                pathIntplInfo.keyPoints.Add(New TrajectoryPlanning.XYZABC(StartDot.Position.X, StartDot.Position.Y, StartDot.Position.Z, StartDot.A, StartDot.B, StartDot.C,
+                pathIntplInfo.keyPoints.Add(New TrajectoryPlanning.XYZABC(StartDot.Position.X, -StartDot.Position.Y, -StartDot.Position.Z, StartDot.A, StartDot.B, StartDot.C,
                                        0))
-                ' The pass and end key points go to the planner with Y and Z negated. Keep the
+                ' The start, pass and end key points go to the planner with Y and Z negated. Keep the
                 ' sign convention consistent with the planner's output frame.
                 pathIntplInfo.keyPoints.Add(New TrajectoryPlanning.XYZABC(PassDot.Position.X, -PassDot.Position.Y, -PassDot.Position.Z, PassDot.A, PassDot.B, PassDot.C, 0))
                 pathIntplInfo.keyPoints.Add(New TrajectoryPlanning.XYZABC(EndDot.Position.X, -EndDot.Position.Y, -EndDot.Position.Z, EndDot.A, EndDot.B, EndDot.C, 0))
@@ -174,6 +174,9 @@ Partial Public Class Dispensing
                 End If
 
                 Dim RRes As TrajectoryPlanning.ErrorCode = TrajectoryPlanning.RobotTrajectoryPlanningFunc(iDMC, pathIntplInfo, info, TrajectoryPlanning.MachineType.XYZCE)
+                If CInt(RRes) < -1 Then
+                    Throw New ArgumentException("轨迹规划出错，错误码" + RRes.ToString())
+                End If
 
 
                 Dim size As Integer = info.motionData.Count()
