@@ -189,9 +189,9 @@ Partial Public Class Dispensing
                     Throw New ArgumentException("Axis Home is Not OK,Please Axis Home First!")
                 End If
 
-                ' This mode checks EndDot.Vel, but the running velocity still comes from the last
-                ' entry of Dot. An empty Dot therefore fails later, when that velocity is read.
-                If EndDot.Vel <= 0 Then
+                ' This mode checks the last entry of Dot, because it becomes the running velocity.
+                ' An empty Dot therefore throws here, when that velocity is read.
+                If Dot.Item(Dot.Count - 1).Vel <= 0 Then
                     Throw New ArgumentException("EndDot Velocity Must > 0!")
                 End If
 
@@ -238,7 +238,10 @@ Partial Public Class Dispensing
                         intput.controlPointsInput.Add(New TrajectoryPlanning.ControlPoint(OutList.Item(i).Mode, OutList.Item(i).Value, OutList.Item(i).PulseNum, OutList.Item(i).OnValue, OutList.Item(i).OffValue))
                     Next
                 End If
-                TrajectoryPlanning.RobotTrajectoryPlanningFunc(iDMC, intput, output, TrajectoryPlanning.MachineType.XY_ROTATION)
+                Dim RotateRe As TrajectoryPlanning.ErrorCode = TrajectoryPlanning.RobotTrajectoryPlanningFunc(iDMC, intput, output, TrajectoryPlanning.MachineType.XY_ROTATION)
+                If RotateRe < -1 Then
+                    Throw New ArgumentException("Conti_Curve Compute Fail! The Error Code is" + RotateRe.ToString)
+                End If
                 Dim Seg1 As Integer = output.motionData.Count \ 1000
                 Dim Seg1Remainder As Integer = output.motionData.Count Mod 1000
                 Dim TempSegCount As Integer
