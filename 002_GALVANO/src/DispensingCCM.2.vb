@@ -100,11 +100,12 @@ Partial Public Class DispensingCCM
                     ' A stop during the list leaves the While at once, without the final Execute.
                     If MyBusy Then Execute() Else Exit While
 
+                    ChangePageMove = Obj.Count
                     S(1) = 0 : S(2) = 1
                 End If
-                ' o holds the last command issued. The run moves on only when that command was a
-                ' DJ_End and CheckBufferOK reports true.
-                If S(2) AndAlso Me.CheckBufferOK AndAlso TypeOf o Is DJ_End Then
+                ' o holds the last command issued. The run moves on only when CheckBufferOK
+                ' reports true.
+                If S(2) AndAlso Me.CheckBufferOK Then
                     S(2) = 0
                     ' The run ends when ChangePageMove equals Obj.Count. Otherwise S(1) is set and
                     ' the list is issued again from ChangePageMove.
