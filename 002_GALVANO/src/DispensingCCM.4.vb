@@ -313,8 +313,8 @@ Partial Public Class DispensingCCM
         ''' 将结构体的信息转换为字符串
         ''' </summary>
         Public Function ToStr(ByVal Dis As DispensingCCM) As String
-            ' Each value follows its field name with no separator. Radius is not written.
-            Return "X" & Module1.Format(X, 3) & ",Y" & Module1.Format(Y, 3) & ",Z" & Module1.Format(Z, 3) & ",C" & Module1.Format(C, 3) & ",Vel" & Module1.Format(Vel, 3) & ",EndVel" & Module1.Format(EndVel, 3) & ",MaxVel" & Module1.Format(MaxVel, 3) & ",MoveDelay" & Module1.Format(MoveDelay, 3) & ",OnValvAngle" & OnValvAngle & ",OffValvAngle" & OffValvAngle & ",Valve" & Valve.ToString & ",GapPosNum" & GapPosNum & ",GapVelNum" & GapVelNum & ",Side" & Side.ToString
+            ' The text starts with the "J" tag, and each value follows its field name and a colon. Radius is not written.
+            Return "J,X:" & Module1.Format(X, 3) & ",Y:" & Module1.Format(Y, 3) & ",Z:" & Module1.Format(Z, 3) & ",C:" & Module1.Format(C, 3) & ",Vel:" & Module1.Format(Vel, 3) & ",EndVel:" & Module1.Format(EndVel, 3) & ",MaxVel:" & Module1.Format(MaxVel, 3) & ",MoveDelay:" & Module1.Format(MoveDelay, 3) & ",OnValvAngle:" & OnValvAngle & ",OffValvAngle:" & OffValvAngle & ",Valve:" & Valve.ToString & ",GapPosNum:" & GapPosNum & ",GapVelNum:" & GapVelNum & ",Side:" & Side.ToString
         End Function
     End Structure
 End Class
