@@ -106,6 +106,7 @@ Partial Public Class DispensingCCM
             Valve = False
             GapPosNum = -1
             GapVelNum = -1
+            Radius = 0
             Side = DisSideType.Null
         End Sub
 
