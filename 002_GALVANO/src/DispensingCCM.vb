@@ -511,7 +511,7 @@ Partial Public Class DispensingCCM
         Try
             ' The lock is shared, so no two heads read or create the path file at the same time.
             SyncLock ReadLock
-                If Update Or Update Then
+                If Update Or DispensingCCM.UpDate Then
                     Obj.Clear()
                     If File.Exists(FilePath) Then
                         Table.ReadXml(FilePath)
@@ -524,7 +524,7 @@ Partial Public Class DispensingCCM
                         ' aligned with the table rows.
                         Obj.Add(DJ_SetStr(CStr(Table.Rows(i)("")), Me))
                     Next
-                    Update = False
+                    DispensingCCM.UpDate = False
                 End If
             End SyncLock
         Catch ex As Exception
