@@ -9,12 +9,14 @@ Public Class DispensingCXZ
     Private ReadOnly PathCommandPoint As List(Of PathIntplLookaheadCommandPoint)
 
     Public Shared Property AdvancedMotion As AdvancedMotion
+    Private Shared instanceCount As Integer
 
     ''' <summary>
-    ''' AdvancedMotion is Shared, so every new instance replaces the one used by all others.
+    ''' AdvancedMotion is Shared: the first instance creates it and every later one uses it.
     ''' </summary>
     Public Sub New(AxisC As Wmx_Axis, AxisX As Wmx_Axis, AxisZ As Wmx_Axis, ByVal iDMC As Integer, Optional points As UInt32 = 10000)
-        AdvancedMotion = New AdvancedMotion(Wmx_ControlerBase.Wmx3Lib)
+        If AdvancedMotion Is Nothing Then AdvancedMotion = New AdvancedMotion(Wmx_ControlerBase.Wmx3Lib)
+        Threading.Interlocked.Increment(instanceCount)
         Me.AxisC = AxisC
         Me.AxisX = AxisX
         Me.AxisZ = AxisZ
@@ -41,8 +43,11 @@ Public Class DispensingCXZ
 
     Public Sub Close()
         ClearPath()
-        ' This disposes the Shared AdvancedMotion that every instance uses.
-        AdvancedMotion.Dispose()
+        ' The Shared AdvancedMotion that every instance uses is disposed only when the last instance closes.
+        If Threading.Interlocked.Decrement(instanceCount) = 0 Then
+            AdvancedMotion.Dispose()
+            AdvancedMotion = Nothing
+        End If
     End Sub
 
     ''' <summary>
@@ -169,10 +174,10 @@ Public Class DispensingCXZ
             For i As Long = 0 To pathIntplCMD.NumPoints - 1
                 pathIntplCMD.Point(i) = PathCommandPoint(i)
             Next
+            ret = AdvancedMotion.AdvMotion.AddPathIntplLookaheadCommand(iDMC, pathIntplCMD)
+            If Not Wmx_ControlerBase.ErrProcess(Wmx_ControlerBase.ErrModule.AdvancedMotion, EncodedText.Get(65658), ret, False, EncodedText.Get(65640), EncodedText.Get(66158), 179) Then Return
             '全部运动结束时，清空运动列表
             PathCommandPoint.Clear()
-            ret = AdvancedMotion.AdvMotion.AddPathIntplLookaheadCommand(iDMC, pathIntplCMD)
-            Wmx_ControlerBase.ErrProcess(Wmx_ControlerBase.ErrModule.AdvancedMotion, EncodedText.Get(65658), ret, False, EncodedText.Get(65640), EncodedText.Get(66158), 179)
         End If
         ret = AdvancedMotion.AdvMotion.StartPathIntplLookahead(iDMC)
         Wmx_ControlerBase.ErrProcess(Wmx_ControlerBase.ErrModule.AdvancedMotion, EncodedText.Get(63242), ret, False, EncodedText.Get(65640), EncodedText.Get(66158), 184)
@@ -199,7 +204,7 @@ Public Class DispensingCXZ
             ' executing.
             Return PathIntplState.RemainCommandCount = 0 AndAlso AxisFree() AndAlso GetState() <> PathIntplLookaheadState.Executing
         End If
-        Return True
+        Return False
     End Function
 
     Private Function AxisFree() As Boolean
