@@ -16,13 +16,16 @@ Public Class DispensingXY
 	Private ReadOnly PathCommandPoint As List(Of AdvMotion.PathIntplLookaheadCommandPoint)
 
 	''' <summary>
-	''' Shared by all instances: each constructor replaces it and Close disposes it, so the instance
-	''' created last sets the object every instance uses.
+	''' Shared by all instances: the first constructor creates it and the last Close disposes it, so
+	''' every instance uses the same object.
 	''' </summary>
 	Public Shared Property AdvancedMotion As AdvancedMotion
 
+	Private Shared InstanceCount As Integer
+
 	Public Sub New(AxisX As Wmx_Axis, AxisY As Wmx_Axis, iDMC As Integer, Optional points As UInteger = 10000)
-		AdvancedMotion = New AdvancedMotion(Wmx_ControlerBase.Wmx3Lib)
+		If AdvancedMotion Is Nothing Then AdvancedMotion = New AdvancedMotion(Wmx_ControlerBase.Wmx3Lib)
+		Interlocked.Increment(InstanceCount)
 		Me.AxisX = AxisX
 		Me.AxisY = AxisY
 		Me.iDMC = iDMC
@@ -50,7 +53,10 @@ Public Class DispensingXY
 
 	Public Sub Close()
 		Call ClearPath()
-		AdvancedMotion.Dispose()
+		If Interlocked.Decrement(InstanceCount) = 0 Then
+			AdvancedMotion.Dispose()
+			AdvancedMotion = Nothing
+		End If
 	End Sub
 
 
@@ -65,7 +71,7 @@ Public Class DispensingXY
 
 		Call ClearPath()
 
-		config.AxisCount = 3
+		config.AxisCount = 2
 		config.Axis(0) = AxisX.Num
 		config.Axis(1) = AxisY.Num
 
@@ -168,12 +174,11 @@ Public Class DispensingXY
 			For i = 0 To command.NumPoints - 1
 				command.Point(i) = PathCommandPoint(i)
 			Next
-			' The local list is emptied before the add, so points are not kept if
-			' AddPathIntplLookaheadCommand fails.
-			PathCommandPoint.Clear()
-
+			' The local list is emptied only after a successful add, so points are kept and nothing
+			' starts if AddPathIntplLookaheadCommand fails.
 			ret = AdvancedMotion.AdvMotion.AddPathIntplLookaheadCommand(iDMC, command)
-			Wmx_ControlerBase.ErrProcess(Wmx_ControlerBase.ErrModule.AdvancedMotion, "AddPathIntplLookaheadCommand", ret, False)
+			If Not Wmx_ControlerBase.ErrProcess(Wmx_ControlerBase.ErrModule.AdvancedMotion, "AddPathIntplLookaheadCommand", ret, False) Then Return
+			PathCommandPoint.Clear()
 		End If
 
 		ret = AdvancedMotion.AdvMotion.StartPathIntplLookahead(iDMC)
