@@ -21,7 +21,8 @@ Public Class DispensingXYZ
     ''' points is the look-ahead buffer capacity used when the buffer is created.
     ''' </summary>
     Public Sub New(AxisX As GALVANO.Wmx_Axis, AxisY As GALVANO.Wmx_Axis, AxisZ As GALVANO.Wmx_Axis, iDMC As Integer, Optional points As UInt32 = 10000)
-        AdvancedMotion = New WMX3ApiCLR.AdvancedMotion(Wmx_ControlerBase.Wmx3Lib)
+        If AdvancedMotion Is Nothing Then AdvancedMotion = New WMX3ApiCLR.AdvancedMotion(Wmx_ControlerBase.Wmx3Lib)
+        System.Threading.Interlocked.Increment(InstanceCount)
 
         Me.AxisX = AxisX
         Me.AxisY = AxisY
@@ -54,15 +55,19 @@ Public Class DispensingXYZ
     End Sub
 
     ''' <summary>
-    ''' Shared, so every instance uses the AdvancedMotion made by the most recent constructor, and
-    ''' Close on any instance disposes it for all of them.
+    ''' Shared: the first constructor creates it and the last Close disposes it, so every instance
+    ''' uses the same object.
     ''' </summary>
     Public Shared Property AdvancedMotion As WMX3ApiCLR.AdvancedMotion
+    Private Shared InstanceCount As Integer
 
     Public Sub Close()
         ClearPath()
 
-        AdvancedMotion.Dispose()
+        If System.Threading.Interlocked.Decrement(InstanceCount) = 0 Then
+            AdvancedMotion.Dispose()
+            AdvancedMotion = Nothing
+        End If
 
     End Sub
 
@@ -212,12 +217,11 @@ Public Class DispensingXYZ
                 pathCmd.Point(i) = PathCommandPoint(i)
             Next
 
-            ' The local list is emptied before the add call, so points are not resent even if the
-            ' add fails.
-            PathCommandPoint.Clear()
-
+            ' The local list is emptied only after a successful add, so points are kept and nothing
+            ' starts if the add fails.
             ret = AdvancedMotion.AdvMotion.AddPathIntplLookaheadCommand(Me.iDMC, pathCmd)
-            Wmx_ControlerBase.ErrProcess(Wmx_ControlerBase.ErrModule.AdvancedMotion, "AddPathIntplLookaheadCommand", ret, False)
+            If Not Wmx_ControlerBase.ErrProcess(Wmx_ControlerBase.ErrModule.AdvancedMotion, "AddPathIntplLookaheadCommand", ret, False) Then Return
+            PathCommandPoint.Clear()
 
         End If
 
