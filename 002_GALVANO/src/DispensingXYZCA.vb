@@ -14,12 +14,15 @@ Public Class DispensingXYZCA
     Public ReadOnly iDMC As Integer
     Private ReadOnly PathCommandPoint As List(Of PathIntplLookaheadCommandPoint)
     Public Shared Property AdvancedMotion As AdvancedMotion
+    Private Shared InstanceCount As Integer
 
 
     Public Sub New(ByVal AxisX As Wmx_Axis, ByVal AxisY As Wmx_Axis, ByVal AxisZ As Wmx_Axis, ByVal AxisC As Wmx_Axis, ByVal AxisA As Wmx_Axis, ByVal iDMC As Integer, Optional ByVal points As UInteger = 10000)
-        ' AdvancedMotion is Shared, so each new instance replaces the object that every instance
-        ' uses.
-        AdvancedMotion = New AdvancedMotion(Wmx_ControlerBase.Wmx3Lib)
+        ' AdvancedMotion is Shared, so it is created once and used by every instance.
+        If AdvancedMotion Is Nothing Then
+            AdvancedMotion = New AdvancedMotion(Wmx_ControlerBase.Wmx3Lib)
+        End If
+        InstanceCount += 1
         Me.AxisX = AxisX
         Me.AxisY = AxisY
         Me.AxisZ = AxisZ
@@ -45,11 +48,16 @@ Public Class DispensingXYZCA
     End Sub
 
     ''' <summary>
-    ''' Disposes the shared AdvancedMotion, so no later call in this class can use it.
+    ''' Disposes the shared AdvancedMotion when the last instance closes, so no later call in this class can use it.
     ''' </summary>
     Public Sub Close()
         ClearPath()
-        AdvancedMotion.Dispose()
+        InstanceCount -= 1
+        If InstanceCount <= 0 Then
+            AdvancedMotion.Dispose()
+            AdvancedMotion = Nothing
+            InstanceCount = 0
+        End If
     End Sub
 
     Public Function Curve_Param(Optional MaxVel As Double = 0, Optional SampleDistance As Double = 0.1, Optional AngleToleranceDegrees As Double = 1) As Boolean
@@ -172,12 +180,14 @@ Public Class DispensingXYZCA
             For i As Long = 0 To SendCommand.NumPoints - 1
                 SendCommand.Point(i) = PathCommandPoint(i)
             Next
-            ' The local queue is emptied before the send, so points are not kept if
+            ' The local queue is emptied only after a successful send, so points are kept if
             ' AddPathIntplLookaheadCommand fails.
-            PathCommandPoint.Clear()
             ret = AdvancedMotion.AdvMotion.AddPathIntplLookaheadCommand(Me.iDMC, SendCommand)
-            Wmx_ControlerBase.ErrProcess(Wmx_ControlerBase.ErrModule.AdvancedMotion, "Send Cmd Failure", ret, False, "Execute", "DispensingXYZCA", 201)
-            ' Start is called on every Execute, including while the path is already executing.
+            If Not Wmx_ControlerBase.ErrProcess(Wmx_ControlerBase.ErrModule.AdvancedMotion, "Send Cmd Failure", ret, False, "Execute", "DispensingXYZCA", 201) Then
+                Return
+            End If
+            PathCommandPoint.Clear()
+            ' Start is called after every successful send, including while the path is already executing.
             ret = AdvancedMotion.AdvMotion.StartPathIntplLookahead(Me.iDMC)
             Wmx_ControlerBase.ErrProcess(Wmx_ControlerBase.ErrModule.AdvancedMotion, "Start Lookahead Failure", ret, False, "Execute", "DispensingXYZCA", 205)
         End If
