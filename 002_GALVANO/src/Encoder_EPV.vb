@@ -79,8 +79,13 @@ Public Class Encoder_EPV
     End Sub
     Private Sub EncodeEx()
         If [IsOpen] AndAlso EncodeCount > 0 Then
+            Dim PollFailed As Boolean = False
             For Index = 0 To EncodeCount - 1
-                Dim EncoderNow As UShort = EncodeValue(Index).GetValue()
+                Dim EncoderNow As UShort
+                If Not TryReadEncoderValue1(CUShort(Index), EncoderNow) Then
+                    PollFailed = True
+                    Continue For
+                End If
                 ' A jump of more than half a turn between two samples is taken as a pass through
                 ' zero, not as real motion. With PPR 1024, going from 1000 to 20 counts as a
                 ' forward wrap (Circle +1), and going from 20 to 1000 as a backward wrap (Circle
@@ -106,6 +111,10 @@ Public Class Encoder_EPV
                 EncodeValue(Index).SingleValue = EncoderNow
                 RaiseEvent EncoderUpdate(Index)
             Next
+            If PollFailed AndAlso Not _pollReadFailed Then
+                MessageBox.Show("编码器值读取失败", "编码器值读取失败")
+            End If
+            _pollReadFailed = PollFailed
         End If
     End Sub
     Private ReadOnly _balanceLock As New Object
@@ -191,6 +200,20 @@ Public Class Encoder_EPV
             Return ret
         End Try
     End Function
+    Private _pollReadFailed As Boolean = False
+    Private Function TryReadEncoderValue1(ByVal EncoderNo As UShort, ByRef value As UInt16) As Boolean
+        Try
+            SyncLock _balanceLock
+                If Not [IsOpen] Then Return False
+                BaudRate = EncoderBaudRate
+                value = ReadHoldingRegisters(EncoderNo + 1, 0, 1)(0)
+                Thread.Sleep(1)
+            End SyncLock
+            Return True
+        Catch ex As Exception
+            Return False
+        End Try
+    End Function
     Public Function ReadEncoderValue2(ByVal EncoderNo As UShort) As UInt16
         Dim ret As UInt16 = 0
         Try
@@ -261,7 +284,7 @@ Public Class Encoder_EPV
     ''' </summary>
     Public Sub ZeroSet(ByRef EPVID As UInt16)
         ' Valves are addressed by EPVID as given, without the +1 used for encoders. Failures here
-        ' are swallowed without a message.
+        ' are reported in a message box.
         Try
             SyncLock (_balanceLock)
                 BaudRate = ValveEPVBaudRate
@@ -270,7 +293,7 @@ Public Class Encoder_EPV
             End SyncLock
 
         Catch ex As Exception
-
+            MessageBox.Show(ex.ToString(), "电磁阀归零")
         End Try
     End Sub
 
@@ -286,7 +309,7 @@ Public Class Encoder_EPV
             End SyncLock
 
         Catch ex As Exception
-
+            MessageBox.Show(ex.ToString(), "电磁阀写压力")
         End Try
     End Sub
     ''' <summary>
