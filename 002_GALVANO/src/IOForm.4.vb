@@ -12,9 +12,9 @@ Partial Public Class IOForm
     ''' </summary>
     Private Sub RadioButton1_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DT_ULng.CheckedChanged, DT_U.CheckedChanged, DT_S.CheckedChanged, DT_Lng.CheckedChanged, DT_L.CheckedChanged, DT_F.CheckedChanged, DT_DF.CheckedChanged, DT_D.CheckedChanged
 
-        ' Decimal places are kept only in decimal mode (RadioButton2). Other modes force 0 before
-        ' the limits below are scaled.
-        If RadioButton2.Checked = False Then
+        ' Decimal places are kept only in decimal mode (RadioButton2) or when NumericUpDown4 itself
+        ' sets them. Other modes force 0 before the limits below are scaled.
+        If RadioButton2.Checked = False AndAlso sender IsNot NumericUpDown4 Then
             NumericUpDown4.Value = 0
         End If
         PlcNumShow1.DecimalPlaces = NumericUpDown4.Value
@@ -165,12 +165,13 @@ Partial Public Class IOForm
 
     Private Sub NumericUpDown4_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles NumericUpDown4.ValueChanged
 
-        ' Only the decimal places change here. MinNum and MaxNum keep the values set when a data
-        ' type was last chosen.
+        ' The decimal places change here, then MinNum and MaxNum are scaled again for the data
+        ' type currently chosen.
         PlcNumShow1.DecimalPlaces = NumericUpDown4.Value
         For i As Integer = 0 To 15
             Me.DT_Lamp(i).DecimalPlaces = NumericUpDown4.Value
         Next
+        RadioButton1_CheckedChanged(sender, e)
 
 
     End Sub
