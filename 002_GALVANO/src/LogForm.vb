@@ -172,7 +172,7 @@ Public Class LogForm
                     End If
             End Select
         Catch ex As Exception
-
+            MsgBox(ex.ToString)
         End Try
 
 
