@@ -296,8 +296,8 @@ Module Module2
         End If
         ' This overwrites the caller's offset for mark 0 before mark 1 is checked. A 同一位置 return
         ' below therefore leaves mark 0 already rewritten.
-        CCD_Pos.Xp(0) = rotatePos.X - CCD_Pos.X(0)
-        CCD_Pos.Yp(0) = rotatePos.Y - CCD_Pos.Y(0)
+        CCD_Pos.Xp(0) = rotatePos.X + RotateCenPos.X - CCD_Pos.X(0)
+        CCD_Pos.Yp(0) = rotatePos.Y + RotateCenPos.Y - CCD_Pos.Y(0)
 
         deltaPos.X = CCD_Pos.X(1) + CCD_Pos.Xp(1) - RotateCenPos.X
         deltaPos.Y = CCD_Pos.Y(1) + CCD_Pos.Yp(1) - RotateCenPos.Y
@@ -312,8 +312,8 @@ Module Module2
         Else
             Return ResultType.同一位置
         End If
-        CCD_Pos.Xp(1) = rotatePos.X - CCD_Pos.X(1)
-        CCD_Pos.Yp(1) = rotatePos.Y - CCD_Pos.Y(1)
+        CCD_Pos.Xp(1) = rotatePos.X + RotateCenPos.X - CCD_Pos.X(1)
+        CCD_Pos.Yp(1) = rotatePos.Y + RotateCenPos.Y - CCD_Pos.Y(1)
 
         ' Midpoint of the rewritten offsets, not of the mark positions.
         centerPos.X = (CCD_Pos.Xp(0) + CCD_Pos.Xp(1)) / 2
