@@ -85,9 +85,9 @@ Partial Public Class PLC
             Return WR(908 + ProgramNum * 10).U
         End Get
         Set(value As UInt16)
-            ' Only 0 to 31 are accepted; 32 and above are ignored and the register keeps its old
+            ' Only 0 to 32 are accepted; values above 32 are ignored and the register keeps its old
             ' value.
-            If value >= 0 AndAlso value < 32 Then WR(908 + ProgramNum * 10).U = value
+            If value >= 0 AndAlso value <= 32 Then WR(908 + ProgramNum * 10).U = value
         End Set
     End Property
 
