@@ -137,21 +137,21 @@ Partial Public Class PLC
                                 Form.Speed.Text = Form.Speed.Headlinet & Format(.Axis(Form.AxisNum).Current_Speed, 2) & " pls/S"
                                 Form.TargetEndPos.Text = Form.TargetEndPos.Headlinet & Format(.Axis(Form.AxisNum).TargetPos, 3) & " pls"
                                 Form.Position.Text = Form.Position.Headlinet & Format(.Axis(Form.AxisNum).Position, 3) & " pls"
-                                Form.ActualPos.Text = Form.Position.Headlinet & Format(.Axis(Form.AxisNum).ActualPos, 3) & " pls"
+                                Form.ActualPos.Text = Form.ActualPos.Headlinet & Format(.Axis(Form.AxisNum).ActualPos, 3) & " pls"
                             Case 1
                                 Form.TurnDistance_pls.Text = "转速(mm/min) 特速(mm/min)："
                                 Form.AccLabel.Text = "加速度(mm/min2):"
                                 Form.Speed.Text = Form.Speed.Headlinet & Format(.Axis(Form.AxisNum).Current_Speed, 2) & " mm/M"
                                 Form.TargetEndPos.Text = Form.TargetEndPos.Headlinet & Format(.Axis(Form.AxisNum).TargetPos, 3) & " mm"
                                 Form.Position.Text = Form.Position.Headlinet & Format(.Axis(Form.AxisNum).Position, 3) & " mm"
-                                Form.ActualPos.Text = Form.Position.Headlinet & Format(.Axis(Form.AxisNum).ActualPos, 3) & " mm"
+                                Form.ActualPos.Text = Form.ActualPos.Headlinet & Format(.Axis(Form.AxisNum).ActualPos, 3) & " mm"
                             Case 2
                                 Form.TurnDistance_pls.Text = "转速(度/s) 特速(度/s)："
                                 Form.AccLabel.Text = "加速度(度/s2):"
                                 Form.Speed.Text = Form.Speed.Headlinet & Format(.Axis(Form.AxisNum).Current_Speed, 2) & " 度/S"
                                 Form.TargetEndPos.Text = Form.TargetEndPos.Headlinet & Format(.Axis(Form.AxisNum).TargetPos, 3) & " 度"
                                 Form.Position.Text = Form.Position.Headlinet & Format(.Axis(Form.AxisNum).Position, 3) & " 度"
-                                Form.ActualPos.Text = Form.Position.Headlinet & Format(.Axis(Form.AxisNum).ActualPos, 3) & " 度"
+                                Form.ActualPos.Text = Form.ActualPos.Headlinet & Format(.Axis(Form.AxisNum).ActualPos, 3) & " 度"
                         End Select
                 End Select
             End With
