@@ -24,6 +24,7 @@ Partial Public Class PLC
             If (Not WMX3CheckUtils.CheckPackageVersion(Simulation = False)) Then
                 MsgBox("WMX3相关包版本号匹配失败")
                 Application.Exit()
+                Exit Sub
             End If
 
             ' The databases are opened only after the data folder is set and the package check has
