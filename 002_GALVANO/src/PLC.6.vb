@@ -264,7 +264,8 @@ Partial Public Class PLC
                                        "DoWork",
                                        MessageBoxButtons.RetryCancel
                                       ) = DialogResult.Cancel Then
-                        Colse()
+                        DoWork.Stop()
+                        Task.Run(Sub() Colse())
                         Return
                     End If
                 End If
@@ -463,7 +464,9 @@ Partial Public Class PLC
             End If
 
         Catch ex As Exception
-
+            For i As Integer = 0 To ST03D.Count - 1
+                ST03D(i).St.Reset()
+            Next
         End Try
 
     End Sub
@@ -492,7 +495,9 @@ Partial Public Class PLC
             End If
 
         Catch ex As Exception
-
+            For i As Integer = 0 To ST06D.Count - 1
+                ST06D(i).St.Reset()
+            Next
         End Try
     End Sub
 #End Region
