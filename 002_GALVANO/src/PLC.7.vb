@@ -41,7 +41,7 @@ Partial Public Class PLC
                 End If
             Case Bit_Type.DT
                 If AddrCheck(value) <= DT.Length + 0.15 Then
-                    Return value
+                    Return AddrCheck(value)
                 Else
                     Return 0
                 End If
