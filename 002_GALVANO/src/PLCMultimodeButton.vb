@@ -293,7 +293,7 @@ Public Class PLCMultimodeButton
         End Get
         Set(ByVal value As UShort)
             If value < MyMin Then
-                value = MyMin
+                MyMax = MyMin
             Else
                 MyMax = value
             End If
@@ -587,16 +587,18 @@ Public Class PLCMultimodeButton
             ' A register outside MinNum..MaxNum is written back to the nearer limit on every Read.
             ' For example, with MaxNum 100 and DecimalPlaces 10, a register of 1200 gives 120 and
             ' is reset to 1000.
-            If PLC.DT(Myaddr).U / DecimalPlaces > MyMax Then
-                PLC.DT(Myaddr).U = MyMax * DecimalPlaces
+            If DecimalPlaces > 0 Then
+                If PLC.DT(Myaddr).U / DecimalPlaces > MyMax Then
+                    PLC.DT(Myaddr).U = MyMax * DecimalPlaces
+                End If
+                If PLC.DT(Myaddr).U / DecimalPlaces < MyMin Then
+                    PLC.DT(Myaddr).U = MyMin * DecimalPlaces
+                End If
+                ' Division yields a Double that is rounded into the UShort. With DecimalPlaces 10, a
+                ' register of 57 gives 5.7 and a working value of 6. Steps start from this cached
+                ' value, so a change made elsewhere to the register is seen only after the next Read.
+                Myvalue = PLC.DT(Myaddr).U / DecimalPlaces
             End If
-            If PLC.DT(Myaddr).U / DecimalPlaces < MyMin Then
-                PLC.DT(Myaddr).U = MyMin * DecimalPlaces
-            End If
-            ' Division yields a Double that is rounded into the UShort. With DecimalPlaces 10, a
-            ' register of 57 gives 5.7 and a working value of 6. Steps start from this cached
-            ' value, so a change made elsewhere to the register is seen only after the next Read.
-            Myvalue = PLC.DT(Myaddr).U / DecimalPlaces
         End If
     End Sub
 #End Region
@@ -718,7 +720,7 @@ Public Class PLCMultimodeButton
 
                                 df(0).R_EN = Remarks
                                 df(0).E_EN = Explain
-                                PLC.IO_db._repository.UpdateAsync(df(0), Nothing)
+                                PLC.IO_db._repository.UpdateAsync(df(0), Nothing).Wait()
 
                             Else
                                 ' A new row gets the text in the positions used for English, and
@@ -731,7 +733,7 @@ Public Class PLCMultimodeButton
 
                                 df(0).R_CN = Remarks
                                 df(0).E_CN = Explain
-                                PLC.IO_db._repository.UpdateAsync(df(0), Nothing)
+                                PLC.IO_db._repository.UpdateAsync(df(0), Nothing).Wait()
 
                             Else
                                 ' A new row gets the text in the positions used for Chinese, and
@@ -751,7 +753,7 @@ Public Class PLCMultimodeButton
 
                                 df(0).R_EN = Remarks
                                 df(0).E_EN = Explain
-                                PLC.IO_db._repository.UpdateAsync(df(0), Nothing)
+                                PLC.IO_db._repository.UpdateAsync(df(0), Nothing).Wait()
 
                             Else
                                 PLC.IO_db.Add(a, Bit_Type.Y.ToString, "", Remarks, Explain, "")
@@ -762,7 +764,7 @@ Public Class PLCMultimodeButton
 
                                 df(0).R_CN = Remarks
                                 df(0).E_CN = Explain
-                                PLC.IO_db._repository.UpdateAsync(df(0), Nothing)
+                                PLC.IO_db._repository.UpdateAsync(df(0), Nothing).Wait()
 
                             Else
                                 PLC.IO_db.Add(a, Bit_Type.Y.ToString, Remarks, Explain, "", "")
@@ -781,7 +783,7 @@ Public Class PLCMultimodeButton
 
                                 df(0).R_EN = Remarks
                                 df(0).E_EN = Explain
-                                PLC.IO_db._repository.UpdateAsync(df(0), Nothing)
+                                PLC.IO_db._repository.UpdateAsync(df(0), Nothing).Wait()
 
                             Else
                                 PLC.IO_db.Add(a, Bit_Type.R.ToString, "", Remarks, Explain, "")
@@ -792,7 +794,7 @@ Public Class PLCMultimodeButton
 
                                 df(0).R_CN = Remarks
                                 df(0).E_CN = Explain
-                                PLC.IO_db._repository.UpdateAsync(df(0), Nothing)
+                                PLC.IO_db._repository.UpdateAsync(df(0), Nothing).Wait()
 
                             Else
                                 PLC.IO_db.Add(a, Bit_Type.R.ToString, Remarks, Explain, "", "")
@@ -811,7 +813,7 @@ Public Class PLCMultimodeButton
 
                                 df(0).R_EN = Remarks
                                 df(0).E_EN = Explain
-                                PLC.IO_db._repository.UpdateAsync(df(0), Nothing)
+                                PLC.IO_db._repository.UpdateAsync(df(0), Nothing).Wait()
 
                             Else
                                 PLC.IO_db.Add(a, Bit_Type.HR.ToString, "", Remarks, Explain, "")
@@ -822,7 +824,7 @@ Public Class PLCMultimodeButton
 
                                 df(0).R_CN = Remarks
                                 df(0).E_CN = Explain
-                                PLC.IO_db._repository.UpdateAsync(df(0), Nothing)
+                                PLC.IO_db._repository.UpdateAsync(df(0), Nothing).Wait()
 
                             Else
                                 PLC.IO_db.Add(a, Bit_Type.HR.ToString, Remarks, Explain, "", "")
@@ -841,7 +843,7 @@ Public Class PLCMultimodeButton
 
                                 df(0).R_EN = Remarks
                                 df(0).E_EN = Explain
-                                PLC.IO_db._repository.UpdateAsync(df(0), Nothing)
+                                PLC.IO_db._repository.UpdateAsync(df(0), Nothing).Wait()
 
                             Else
                                 PLC.IO_db.Add(a, Bit_Type.S.ToString, "", Remarks, Explain, "")
@@ -852,7 +854,7 @@ Public Class PLCMultimodeButton
 
                                 df(0).R_CN = Remarks
                                 df(0).E_CN = Explain
-                                PLC.IO_db._repository.UpdateAsync(df(0), Nothing)
+                                PLC.IO_db._repository.UpdateAsync(df(0), Nothing).Wait()
 
                             Else
                                 PLC.IO_db.Add(a, Bit_Type.S.ToString, Remarks, Explain, "", "")
@@ -869,7 +871,7 @@ Public Class PLCMultimodeButton
 
                                 df(0).R_EN = Remarks
                                 df(0).E_EN = Explain
-                                PLC.IO_db._repository.UpdateAsync(df(0), Nothing)
+                                PLC.IO_db._repository.UpdateAsync(df(0), Nothing).Wait()
 
                             Else
                                 PLC.IO_db.Add(a, Bit_Type.L.ToString, "", Remarks, Explain, "")
@@ -880,7 +882,7 @@ Public Class PLCMultimodeButton
 
                                 df(0).R_CN = Remarks
                                 df(0).E_CN = Explain
-                                PLC.IO_db._repository.UpdateAsync(df(0), Nothing)
+                                PLC.IO_db._repository.UpdateAsync(df(0), Nothing).Wait()
 
                             Else
                                 PLC.IO_db.Add(a, Bit_Type.L.ToString, Remarks, Explain, "", "")
@@ -900,7 +902,7 @@ Public Class PLCMultimodeButton
 
                                 df(0).R_EN = Remarks
                                 df(0).E_EN = Explain
-                                PLC.IO_db._repository.UpdateAsync(df(0), Nothing)
+                                PLC.IO_db._repository.UpdateAsync(df(0), Nothing).Wait()
 
                             Else
                                 PLC.IO_db.Add(a, Bit_Type.DT.ToString, "", Remarks, Explain, "")
@@ -911,7 +913,7 @@ Public Class PLCMultimodeButton
 
                                 df(0).R_CN = Remarks
                                 df(0).E_CN = Explain
-                                PLC.IO_db._repository.UpdateAsync(df(0), Nothing)
+                                PLC.IO_db._repository.UpdateAsync(df(0), Nothing).Wait()
 
                             Else
                                 PLC.IO_db.Add(a, Bit_Type.DT.ToString, Remarks, Explain, "", "")
@@ -929,7 +931,7 @@ Public Class PLCMultimodeButton
 
                                 df(0).R_EN = Remarks
                                 df(0).E_EN = Explain
-                                PLC.IO_db._repository.UpdateAsync(df(0), Nothing)
+                                PLC.IO_db._repository.UpdateAsync(df(0), Nothing).Wait()
 
                             Else
                                 PLC.IO_db.Add(a, Bit_Type.LW.ToString, "", Remarks, Explain, "")
@@ -940,7 +942,7 @@ Public Class PLCMultimodeButton
 
                                 df(0).R_CN = Remarks
                                 df(0).E_CN = Explain
-                                PLC.IO_db._repository.UpdateAsync(df(0), Nothing)
+                                PLC.IO_db._repository.UpdateAsync(df(0), Nothing).Wait()
 
                             Else
                                 PLC.IO_db.Add(a, Bit_Type.LW.ToString, Remarks, Explain, "", "")
@@ -959,7 +961,7 @@ Public Class PLCMultimodeButton
 
                                 df(0).R_EN = Remarks
                                 df(0).E_EN = Explain
-                                PLC.IO_db._repository.UpdateAsync(df(0), Nothing)
+                                PLC.IO_db._repository.UpdateAsync(df(0), Nothing).Wait()
 
                             Else
                                 PLC.IO_db.Add(a, Bit_Type.T.ToString, "", Remarks, Explain, "")
@@ -970,7 +972,7 @@ Public Class PLCMultimodeButton
 
                                 df(0).R_CN = Remarks
                                 df(0).E_CN = Explain
-                                PLC.IO_db._repository.UpdateAsync(df(0), Nothing)
+                                PLC.IO_db._repository.UpdateAsync(df(0), Nothing).Wait()
 
                             Else
                                 PLC.IO_db.Add(a, Bit_Type.T.ToString, Remarks, Explain, "", "")
@@ -988,7 +990,7 @@ Public Class PLCMultimodeButton
 
                                 df(0).R_EN = Remarks
                                 df(0).E_EN = Explain
-                                PLC.IO_db._repository.UpdateAsync(df(0), Nothing)
+                                PLC.IO_db._repository.UpdateAsync(df(0), Nothing).Wait()
 
                             Else
                                 PLC.IO_db.Add(a, Bit_Type.CT.ToString, "", Remarks, Explain, "")
@@ -999,7 +1001,7 @@ Public Class PLCMultimodeButton
 
                                 df(0).R_CN = Remarks
                                 df(0).E_CN = Explain
-                                PLC.IO_db._repository.UpdateAsync(df(0), Nothing)
+                                PLC.IO_db._repository.UpdateAsync(df(0), Nothing).Wait()
 
                             Else
                                 PLC.IO_db.Add(a, Bit_Type.CT.ToString, Remarks, Explain, "", "")
