@@ -647,18 +647,18 @@ Partial Public Class PLCNumInput
                                 ' The old value here is formatted with MyDecimalPlaces and the new
                                 ' one with DecimalPlaces.
                                 AddLog(LoginName & "修改" & LogName & "。原因：" & NumKeyPad.CauseString & "，" & ShowText & "地址[MA" & Addr & "]最大设定值由" & Format(nn, MyDecimalPlaces) & "变更为" & Format(NumKeyPad.NumOutput, DecimalPlaces), ProgramNum)
-                                SaveBase.Write(Addr, 13, NumKeyPad.NumOutput <> 0)
+                                SaveBase.Write(323164 + Addr * 8, NumKeyPad.NumOutput)
                                 ' As in the other cases, listeners get the entered value.
                                 OnDataUpdate(NumKeyPad.NumOutput)
                             End If
                         ' This mirrors the Max case: same 8-byte slot layout per Addr, but its own
-                        ' base offset and 14 as the second argument to Write.
+                        ' base offset.
                         Case Data_Type.Min
                             Dim nn As Double = SaveBase.ReadDouble(847444 + Addr * 8)
                             NumKeyPad.SourceValue = FormatDbl(nn, MyDecimalPlaces)
                             If NumKeyPad.ShowDialog(FindForm()) = Windows.Forms.DialogResult.OK Then
                                 AddLog(LoginName & "修改" & LogName & "。原因：" & NumKeyPad.CauseString & "，" & ShowText & "地址[MA" & Addr & "]最小设定值由" & Format(nn, MyDecimalPlaces) & "变更为" & Format(NumKeyPad.NumOutput, DecimalPlaces), ProgramNum)
-                                SaveBase.Write(Addr, 14, NumKeyPad.NumOutput <> 0)
+                                SaveBase.Write(847444 + Addr * 8, NumKeyPad.NumOutput)
                                 OnDataUpdate(NumKeyPad.NumOutput)
                             End If
                     End Select
