@@ -31,10 +31,9 @@ Partial Public Class PLCNumInput
                             If list1.Count > 0 Then
                                 list1(0).R_EN = Remarks
                                 list1(0).E_EN = Explain
-                                ' The returned task is not awaited. The method returns before the
-                                ' write finishes, and an error from the update does not reach the
-                                ' Catch below.
-                                IO_db._repository.UpdateAsync(list1(0), Nothing)
+                                ' The call blocks until the write finishes, and an error from the
+                                ' update reaches the Catch below.
+                                IO_db._repository.UpdateAsync(list1(0), Nothing).Wait()
                             Else
                                 ' The two language branches pass Remarks and Explain in different
                                 ' argument positions of Add. Keep them in step with Add's
@@ -45,7 +44,7 @@ Partial Public Class PLCNumInput
                             If list1.Count > 0 Then
                                 list1(0).R_CN = Remarks
                                 list1(0).E_CN = Explain
-                                IO_db._repository.UpdateAsync(list1(0), Nothing)
+                                IO_db._repository.UpdateAsync(list1(0), Nothing).Wait()
                             Else
                                 IO_db.Add(Addr, Bit_Type.X.ToString, Remarks, Explain, "", "")
                             End If
@@ -59,7 +58,7 @@ Partial Public Class PLCNumInput
                             If list1.Count > 0 Then
                                 list1(0).R_EN = Remarks
                                 list1(0).E_EN = Explain
-                                IO_db._repository.UpdateAsync(list1(0), Nothing)
+                                IO_db._repository.UpdateAsync(list1(0), Nothing).Wait()
                             Else
                                 IO_db.Add(Addr, Bit_Type.Y.ToString, "", Remarks, Explain, "")
                             End If
@@ -67,7 +66,7 @@ Partial Public Class PLCNumInput
                             If list1.Count > 0 Then
                                 list1(0).R_CN = Remarks
                                 list1(0).E_CN = Explain
-                                IO_db._repository.UpdateAsync(list1(0), Nothing)
+                                IO_db._repository.UpdateAsync(list1(0), Nothing).Wait()
                             Else
                                 IO_db.Add(Addr, Bit_Type.Y.ToString, Remarks, Explain, "", "")
                             End If
@@ -82,7 +81,7 @@ Partial Public Class PLCNumInput
                             If list1.Count > 0 Then
                                 list1(0).R_EN = Remarks
                                 list1(0).E_EN = Explain
-                                IO_db._repository.UpdateAsync(list1(0), Nothing)
+                                IO_db._repository.UpdateAsync(list1(0), Nothing).Wait()
                             Else
                                 IO_db.Add(Addr, Bit_Type.R.ToString, "", Remarks, Explain, "")
                             End If
@@ -90,7 +89,7 @@ Partial Public Class PLCNumInput
                             If list1.Count > 0 Then
                                 list1(0).R_CN = Remarks
                                 list1(0).E_CN = Explain
-                                IO_db._repository.UpdateAsync(list1(0), Nothing)
+                                IO_db._repository.UpdateAsync(list1(0), Nothing).Wait()
                             Else
                                 IO_db.Add(Addr, Bit_Type.R.ToString, Remarks, Explain, "", "")
                             End If
@@ -103,7 +102,7 @@ Partial Public Class PLCNumInput
                             If list1.Count > 0 Then
                                 list1(0).R_EN = Remarks
                                 list1(0).E_EN = Explain
-                                IO_db._repository.UpdateAsync(list1(0), Nothing)
+                                IO_db._repository.UpdateAsync(list1(0), Nothing).Wait()
                             Else
                                 IO_db.Add(Addr, Bit_Type.HR.ToString, "", Remarks, Explain, "")
                             End If
@@ -111,7 +110,7 @@ Partial Public Class PLCNumInput
                             If list1.Count > 0 Then
                                 list1(0).R_CN = Remarks
                                 list1(0).E_CN = Explain
-                                IO_db._repository.UpdateAsync(list1(0), Nothing)
+                                IO_db._repository.UpdateAsync(list1(0), Nothing).Wait()
                             Else
                                 IO_db.Add(Addr, Bit_Type.HR.ToString, Remarks, Explain, "", "")
                             End If
@@ -124,7 +123,7 @@ Partial Public Class PLCNumInput
                             If list1.Count > 0 Then
                                 list1(0).R_EN = Remarks
                                 list1(0).E_EN = Explain
-                                IO_db._repository.UpdateAsync(list1(0), Nothing)
+                                IO_db._repository.UpdateAsync(list1(0), Nothing).Wait()
                             Else
                                 IO_db.Add(Addr, Bit_Type.S.ToString, "", Remarks, Explain, "")
                             End If
@@ -132,7 +131,7 @@ Partial Public Class PLCNumInput
                             If list1.Count > 0 Then
                                 list1(0).R_CN = Remarks
                                 list1(0).E_CN = Explain
-                                IO_db._repository.UpdateAsync(list1(0), Nothing)
+                                IO_db._repository.UpdateAsync(list1(0), Nothing).Wait()
                             Else
                                 IO_db.Add(Addr, Bit_Type.S.ToString, Remarks, Explain, "", "")
                             End If
@@ -145,7 +144,7 @@ Partial Public Class PLCNumInput
                             If list1.Count > 0 Then
                                 list1(0).R_EN = Remarks
                                 list1(0).E_EN = Explain
-                                IO_db._repository.UpdateAsync(list1(0), Nothing)
+                                IO_db._repository.UpdateAsync(list1(0), Nothing).Wait()
                             Else
                                 IO_db.Add(Addr, Bit_Type.L.ToString, "", Remarks, Explain, "")
                             End If
@@ -153,7 +152,7 @@ Partial Public Class PLCNumInput
                             If list1.Count > 0 Then
                                 list1(0).R_CN = Remarks
                                 list1(0).E_CN = Explain
-                                IO_db._repository.UpdateAsync(list1(0), Nothing)
+                                IO_db._repository.UpdateAsync(list1(0), Nothing).Wait()
                             Else
                                 IO_db.Add(Addr, Bit_Type.L.ToString, Remarks, Explain, "", "")
                             End If
@@ -170,7 +169,7 @@ Partial Public Class PLCNumInput
                             If list1.Count > 0 Then
                                 list1(0).R_EN = Remarks
                                 list1(0).E_EN = Explain
-                                IO_db._repository.UpdateAsync(list1(0), Nothing)
+                                IO_db._repository.UpdateAsync(list1(0), Nothing).Wait()
                             Else
                                 IO_db.Add(addrInt, Bit_Type.DT.ToString, "", Remarks, Explain, "")
                             End If
@@ -178,7 +177,7 @@ Partial Public Class PLCNumInput
                             If list1.Count > 0 Then
                                 list1(0).R_CN = Remarks
                                 list1(0).E_CN = Explain
-                                IO_db._repository.UpdateAsync(list1(0), Nothing)
+                                IO_db._repository.UpdateAsync(list1(0), Nothing).Wait()
                             Else
                                 IO_db.Add(addrInt, Bit_Type.DT.ToString, Remarks, Explain, "", "")
                             End If
@@ -192,7 +191,7 @@ Partial Public Class PLCNumInput
                             If list1.Count > 0 Then
                                 list1(0).R_EN = Remarks
                                 list1(0).E_EN = Explain
-                                IO_db._repository.UpdateAsync(list1(0), Nothing)
+                                IO_db._repository.UpdateAsync(list1(0), Nothing).Wait()
                             Else
                                 IO_db.Add(addrInt, Bit_Type.LW.ToString, "", Remarks, Explain, "")
                             End If
@@ -200,7 +199,7 @@ Partial Public Class PLCNumInput
                             If list1.Count > 0 Then
                                 list1(0).R_CN = Remarks
                                 list1(0).E_CN = Explain
-                                IO_db._repository.UpdateAsync(list1(0), Nothing)
+                                IO_db._repository.UpdateAsync(list1(0), Nothing).Wait()
                             Else
                                 IO_db.Add(addrInt, Bit_Type.LW.ToString, Remarks, Explain, "", "")
                             End If
@@ -216,7 +215,7 @@ Partial Public Class PLCNumInput
                             If list1.Count > 0 Then
                                 list1(0).R_EN = Remarks
                                 list1(0).E_EN = Explain
-                                IO_db._repository.UpdateAsync(list1(0), Nothing)
+                                IO_db._repository.UpdateAsync(list1(0), Nothing).Wait()
                             Else
                                 IO_db.Add(addrInt, Bit_Type.T.ToString, "", Remarks, Explain, "")
                             End If
@@ -224,7 +223,7 @@ Partial Public Class PLCNumInput
                             If list1.Count > 0 Then
                                 list1(0).R_CN = Remarks
                                 list1(0).E_CN = Explain
-                                IO_db._repository.UpdateAsync(list1(0), Nothing)
+                                IO_db._repository.UpdateAsync(list1(0), Nothing).Wait()
                             Else
                                 IO_db.Add(addrInt, Bit_Type.T.ToString, Remarks, Explain, "", "")
                             End If
@@ -240,7 +239,7 @@ Partial Public Class PLCNumInput
                             If list1.Count > 0 Then
                                 list1(0).R_EN = Remarks
                                 list1(0).E_EN = Explain
-                                IO_db._repository.UpdateAsync(list1(0), Nothing)
+                                IO_db._repository.UpdateAsync(list1(0), Nothing).Wait()
                             Else
                                 IO_db.Add(addrInt, Bit_Type.CT.ToString, "", Remarks, Explain, "")
                             End If
@@ -248,7 +247,7 @@ Partial Public Class PLCNumInput
                             If list1.Count > 0 Then
                                 list1(0).R_CN = Remarks
                                 list1(0).E_CN = Explain
-                                IO_db._repository.UpdateAsync(list1(0), Nothing)
+                                IO_db._repository.UpdateAsync(list1(0), Nothing).Wait()
                             Else
                                 IO_db.Add(addrInt, Bit_Type.CT.ToString, Remarks, Explain, "", "")
                             End If
