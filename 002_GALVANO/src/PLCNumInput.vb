@@ -267,7 +267,7 @@ Partial Public Class PLCNumInput
                 ' For these types a value above 65535 is stored as 65535.
                 Case Data_Type.T_SV, Data_Type.T_EV, Data_Type.C_SV, Data_Type.C_EV
                     If Value < 0 Then
-                        MyMax = 0
+                        Value = 0
                     Else
                         MyMax = Value
                     End If
@@ -281,7 +281,7 @@ Partial Public Class PLCNumInput
                     Select Case MyDtType
                         Case DT_Type.U
                             If Value < 0 Then
-                                MyMax = 0
+                                Value = 0
                             Else
                                 MyMax = Value
                             End If
@@ -294,7 +294,7 @@ Partial Public Class PLCNumInput
                             End If
                         Case DT_Type.S
                             If Value < -32768 Then
-                                MyMax = -32768
+                                Value = -32768
                             Else
                                 MyMax = Value
                             End If
@@ -307,7 +307,7 @@ Partial Public Class PLCNumInput
                             End If
                         Case DT_Type.D
                             If Value < 0 Then
-                                MyMax = 0
+                                Value = 0
                             Else
                                 MyMax = Value
                             End If
@@ -319,7 +319,7 @@ Partial Public Class PLCNumInput
                             End If
                         Case DT_Type.L
                             If Value < -2147483648 Then
-                                MyMax = -2147483648
+                                Value = -2147483648
                             Else
                                 MyMax = Value
                             End If
@@ -332,7 +332,7 @@ Partial Public Class PLCNumInput
                         Case DT_Type.F
                             ' These bounds are Single.MaxValue widened to Double.
                             If Value < -3.4028234663852886E+38 Then
-                                MyMax = -3.4028234663852886E+38
+                                Value = -3.4028234663852886E+38
                             Else
                                 MyMax = Value
                             End If
@@ -357,7 +357,7 @@ Partial Public Class PLCNumInput
                             End If
                         Case DT_Type.ULng
                             If Value < 0 Then
-                                MyMax = 0
+                                Value = 0
                             Else
                                 MyMax = Value
                             End If
@@ -371,7 +371,7 @@ Partial Public Class PLCNumInput
                             ' These bounds are the nearest Doubles to Long.MinValue and
                             ' Long.MaxValue. The upper one equals 2^63, one above Long.MaxValue.
                             If Value < -9.223372036854776E+18 Then
-                                MyMax = -9.223372036854776E+18
+                                Value = -9.223372036854776E+18
                             Else
                                 MyMax = Value
                             End If
@@ -453,7 +453,7 @@ Partial Public Class PLCNumInput
                 ' Same ranges as MaxNum, applied to the minimum.
                 Case Data_Type.T_SV, Data_Type.T_EV, Data_Type.C_SV, Data_Type.C_EV
                     If Value < 0 Then
-                        MyMin = 0
+                        Value = 0
                     Else
                         MyMin = Value
                     End If
@@ -467,7 +467,7 @@ Partial Public Class PLCNumInput
                     Select Case MyDtType
                         Case DT_Type.U
                             If Value < 0 Then
-                                MyMin = 0
+                                Value = 0
                             Else
                                 MyMin = Value
                             End If
@@ -478,7 +478,7 @@ Partial Public Class PLCNumInput
                             End If
                         Case DT_Type.S
                             If Value < -32768 Then
-                                MyMin = -32768
+                                Value = -32768
                             Else
                                 MyMin = Value
                             End If
@@ -489,7 +489,7 @@ Partial Public Class PLCNumInput
                             End If
                         Case DT_Type.D
                             If Value < 0 Then
-                                MyMin = 0
+                                Value = 0
                             Else
                                 MyMin = Value
                             End If
@@ -500,7 +500,7 @@ Partial Public Class PLCNumInput
                             End If
                         Case DT_Type.L
                             If Value < -2147483648 Then
-                                MyMin = -2147483648
+                                Value = -2147483648
                             Else
                                 MyMin = Value
                             End If
@@ -512,7 +512,7 @@ Partial Public Class PLCNumInput
                         ' These bounds are Single.MaxValue widened to Double.
                         Case DT_Type.F
                             If Value < -3.4028234663852886E+38 Then
-                                MyMin = -3.4028234663852886E+38
+                                Value = -3.4028234663852886E+38
                             Else
                                 MyMin = Value
                             End If
@@ -535,7 +535,7 @@ Partial Public Class PLCNumInput
                             End If
                         Case DT_Type.ULng
                             If Value < 0 Then
-                                MyMin = 0
+                                Value = 0
                             Else
                                 MyMin = Value
                             End If
@@ -546,7 +546,7 @@ Partial Public Class PLCNumInput
                             End If
                         Case DT_Type.Lng
                             If Value < -9.223372036854776E+18 Then
-                                MyMin = -9.223372036854776E+18
+                                Value = -9.223372036854776E+18
                             Else
                                 MyMin = Value
                             End If
