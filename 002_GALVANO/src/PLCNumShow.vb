@@ -274,13 +274,13 @@ Public Class PLCNumShow
                     ' the _CN fields. The other language's text is kept as it is.
                     Select Case SysLanguage
                         Case Language.LanguageEnum.英文
-                            ' UpdateAsync is started and not awaited. The method returns before it
-                            ' completes, and its failures do not reach the Catch. If no row
+                            ' UpdateAsync is waited for, so the method returns only after it
+                            ' completes, and its failures reach the Catch. If no row
                             ' exists, a new row is added with text only in the current language's
                             ' slots.
-                            If Tem.Count > 0 Then Tem(0).R_EN = Remarks : Tem(0).E_EN = Explain : IO_db._repository.UpdateAsync(Tem(0), Nothing) Else IO_db.Add(AddrValue, Bit_Type.X.ToString, "", Remarks, Explain, "")
+                            If Tem.Count > 0 Then Tem(0).R_EN = Remarks : Tem(0).E_EN = Explain : IO_db._repository.UpdateAsync(Tem(0), Nothing).Wait() Else IO_db.Add(AddrValue, Bit_Type.X.ToString, "", Remarks, Explain, "")
                         Case Else
-                            If Tem.Count > 0 Then Tem(0).R_CN = Remarks : Tem(0).E_CN = Explain : IO_db._repository.UpdateAsync(Tem(0), Nothing) Else IO_db.Add(AddrValue, Bit_Type.X.ToString, Remarks, Explain, "", "")
+                            If Tem.Count > 0 Then Tem(0).R_CN = Remarks : Tem(0).E_CN = Explain : IO_db._repository.UpdateAsync(Tem(0), Nothing).Wait() Else IO_db.Add(AddrValue, Bit_Type.X.ToString, Remarks, Explain, "", "")
                     End Select
 
                 Case Data_Type.WY
@@ -288,9 +288,9 @@ Public Class PLCNumShow
                     Dim Tem = IO_db._repository.GetListAsync(Of Io_row)(Function(s) s.Addr = AddrValue AndAlso s.Type = "Y", 0, 50, False, Nothing).Result.Item1.OrderBy(Function(s) s.Addr).ToList
                     Select Case SysLanguage
                         Case Language.LanguageEnum.英文
-                            If Tem.Count > 0 Then Tem(0).R_EN = Remarks : Tem(0).E_EN = Explain : IO_db._repository.UpdateAsync(Tem(0), Nothing) Else IO_db.Add(AddrValue, Bit_Type.Y.ToString, "", Remarks, Explain, "")
+                            If Tem.Count > 0 Then Tem(0).R_EN = Remarks : Tem(0).E_EN = Explain : IO_db._repository.UpdateAsync(Tem(0), Nothing).Wait() Else IO_db.Add(AddrValue, Bit_Type.Y.ToString, "", Remarks, Explain, "")
                         Case Else
-                            If Tem.Count > 0 Then Tem(0).R_CN = Remarks : Tem(0).E_CN = Explain : IO_db._repository.UpdateAsync(Tem(0), Nothing) Else IO_db.Add(AddrValue, Bit_Type.Y.ToString, Remarks, Explain, "", "")
+                            If Tem.Count > 0 Then Tem(0).R_CN = Remarks : Tem(0).E_CN = Explain : IO_db._repository.UpdateAsync(Tem(0), Nothing).Wait() Else IO_db.Add(AddrValue, Bit_Type.Y.ToString, Remarks, Explain, "", "")
                     End Select
 
                 Case Data_Type.WR
@@ -298,9 +298,9 @@ Public Class PLCNumShow
                     Dim Tem = IO_db._repository.GetListAsync(Of Io_row)(Function(s) s.Addr = AddrValue AndAlso s.Type = "R", 0, 50, False, Nothing).Result.Item1.OrderBy(Function(s) s.Addr).ToList
                     Select Case SysLanguage
                         Case Language.LanguageEnum.英文
-                            If Tem.Count > 0 Then Tem(0).R_EN = Remarks : Tem(0).E_EN = Explain : IO_db._repository.UpdateAsync(Tem(0), Nothing) Else IO_db.Add(AddrValue, Bit_Type.R.ToString, "", Remarks, Explain, "")
+                            If Tem.Count > 0 Then Tem(0).R_EN = Remarks : Tem(0).E_EN = Explain : IO_db._repository.UpdateAsync(Tem(0), Nothing).Wait() Else IO_db.Add(AddrValue, Bit_Type.R.ToString, "", Remarks, Explain, "")
                         Case Else
-                            If Tem.Count > 0 Then Tem(0).R_CN = Remarks : Tem(0).E_CN = Explain : IO_db._repository.UpdateAsync(Tem(0), Nothing) Else IO_db.Add(AddrValue, Bit_Type.R.ToString, Remarks, Explain, "", "")
+                            If Tem.Count > 0 Then Tem(0).R_CN = Remarks : Tem(0).E_CN = Explain : IO_db._repository.UpdateAsync(Tem(0), Nothing).Wait() Else IO_db.Add(AddrValue, Bit_Type.R.ToString, Remarks, Explain, "", "")
                     End Select
 
                 Case Data_Type.WHR
@@ -309,9 +309,9 @@ Public Class PLCNumShow
                     Dim Tem = IO_db._repository.GetListAsync(Of Io_row)(Function(s) s.Addr = AddrValue AndAlso s.Type = "HR", 0, 50, False, Nothing).Result.Item1.OrderBy(Function(s) s.Addr).ToList
                     Select Case SysLanguage
                         Case Language.LanguageEnum.英文
-                            If Tem.Count > 0 Then Tem(0).R_EN = Remarks : Tem(0).E_EN = Explain : IO_db._repository.UpdateAsync(Tem(0), Nothing) Else IO_db.Add(AddrValue, Bit_Type.HR.ToString, "", Remarks, Explain, "")
+                            If Tem.Count > 0 Then Tem(0).R_EN = Remarks : Tem(0).E_EN = Explain : IO_db._repository.UpdateAsync(Tem(0), Nothing).Wait() Else IO_db.Add(AddrValue, Bit_Type.HR.ToString, "", Remarks, Explain, "")
                         Case Else
-                            If Tem.Count > 0 Then Tem(0).R_CN = Remarks : Tem(0).E_CN = Explain : IO_db._repository.UpdateAsync(Tem(0), Nothing) Else IO_db.Add(AddrValue, Bit_Type.HR.ToString, Remarks, Explain, "", "")
+                            If Tem.Count > 0 Then Tem(0).R_CN = Remarks : Tem(0).E_CN = Explain : IO_db._repository.UpdateAsync(Tem(0), Nothing).Wait() Else IO_db.Add(AddrValue, Bit_Type.HR.ToString, Remarks, Explain, "", "")
                     End Select
 
                 Case Data_Type.WS
@@ -319,9 +319,9 @@ Public Class PLCNumShow
                     Dim Tem = IO_db._repository.GetListAsync(Of Io_row)(Function(s) s.Addr = AddrValue AndAlso s.Type = "S", 0, 50, False, Nothing).Result.Item1.OrderBy(Function(s) s.Addr).ToList
                     Select Case SysLanguage
                         Case Language.LanguageEnum.英文
-                            If Tem.Count > 0 Then Tem(0).R_EN = Remarks : Tem(0).E_EN = Explain : IO_db._repository.UpdateAsync(Tem(0), Nothing) Else IO_db.Add(AddrValue, Bit_Type.S.ToString, "", Remarks, Explain, "")
+                            If Tem.Count > 0 Then Tem(0).R_EN = Remarks : Tem(0).E_EN = Explain : IO_db._repository.UpdateAsync(Tem(0), Nothing).Wait() Else IO_db.Add(AddrValue, Bit_Type.S.ToString, "", Remarks, Explain, "")
                         Case Else
-                            If Tem.Count > 0 Then Tem(0).R_CN = Remarks : Tem(0).E_CN = Explain : IO_db._repository.UpdateAsync(Tem(0), Nothing) Else IO_db.Add(AddrValue, Bit_Type.S.ToString, Remarks, Explain, "", "")
+                            If Tem.Count > 0 Then Tem(0).R_CN = Remarks : Tem(0).E_CN = Explain : IO_db._repository.UpdateAsync(Tem(0), Nothing).Wait() Else IO_db.Add(AddrValue, Bit_Type.S.ToString, Remarks, Explain, "", "")
                     End Select
 
                 Case Data_Type.WL
@@ -329,9 +329,9 @@ Public Class PLCNumShow
                     Dim Tem = IO_db._repository.GetListAsync(Of Io_row)(Function(s) s.Addr = AddrValue AndAlso s.Type = "L", 0, 50, False, Nothing).Result.Item1.OrderBy(Function(s) s.Addr).ToList
                     Select Case SysLanguage
                         Case Language.LanguageEnum.英文
-                            If Tem.Count > 0 Then Tem(0).R_EN = Remarks : Tem(0).E_EN = Explain : IO_db._repository.UpdateAsync(Tem(0), Nothing) Else IO_db.Add(AddrValue, Bit_Type.L.ToString, "", Remarks, Explain, "")
+                            If Tem.Count > 0 Then Tem(0).R_EN = Remarks : Tem(0).E_EN = Explain : IO_db._repository.UpdateAsync(Tem(0), Nothing).Wait() Else IO_db.Add(AddrValue, Bit_Type.L.ToString, "", Remarks, Explain, "")
                         Case Else
-                            If Tem.Count > 0 Then Tem(0).R_CN = Remarks : Tem(0).E_CN = Explain : IO_db._repository.UpdateAsync(Tem(0), Nothing) Else IO_db.Add(AddrValue, Bit_Type.L.ToString, Remarks, Explain, "", "")
+                            If Tem.Count > 0 Then Tem(0).R_CN = Remarks : Tem(0).E_CN = Explain : IO_db._repository.UpdateAsync(Tem(0), Nothing).Wait() Else IO_db.Add(AddrValue, Bit_Type.L.ToString, Remarks, Explain, "", "")
                     End Select
 
                 Case Data_Type.DT
@@ -339,9 +339,9 @@ Public Class PLCNumShow
                     Dim Tem = IO_db._repository.GetListAsync(Of Io_row)(Function(s) s.Addr = AddrValue AndAlso s.Type = "DT", 0, 50, False, Nothing).Result.Item1.OrderBy(Function(s) s.Addr).ToList
                     Select Case SysLanguage
                         Case Language.LanguageEnum.英文
-                            If Tem.Count > 0 Then Tem(0).R_EN = Remarks : Tem(0).E_EN = Explain : IO_db._repository.UpdateAsync(Tem(0), Nothing) Else IO_db.Add(AddrValue, Bit_Type.DT.ToString, "", Remarks, Explain, "")
+                            If Tem.Count > 0 Then Tem(0).R_EN = Remarks : Tem(0).E_EN = Explain : IO_db._repository.UpdateAsync(Tem(0), Nothing).Wait() Else IO_db.Add(AddrValue, Bit_Type.DT.ToString, "", Remarks, Explain, "")
                         Case Else
-                            If Tem.Count > 0 Then Tem(0).R_CN = Remarks : Tem(0).E_CN = Explain : IO_db._repository.UpdateAsync(Tem(0), Nothing) Else IO_db.Add(AddrValue, Bit_Type.DT.ToString, Remarks, Explain, "", "")
+                            If Tem.Count > 0 Then Tem(0).R_CN = Remarks : Tem(0).E_CN = Explain : IO_db._repository.UpdateAsync(Tem(0), Nothing).Wait() Else IO_db.Add(AddrValue, Bit_Type.DT.ToString, Remarks, Explain, "", "")
                     End Select
 
                 Case Data_Type.LW
@@ -349,9 +349,9 @@ Public Class PLCNumShow
                     Dim Tem = IO_db._repository.GetListAsync(Of Io_row)(Function(s) s.Addr = AddrValue AndAlso s.Type = "LW", 0, 50, False, Nothing).Result.Item1.OrderBy(Function(s) s.Addr).ToList
                     Select Case SysLanguage
                         Case Language.LanguageEnum.英文
-                            If Tem.Count > 0 Then Tem(0).R_EN = Remarks : Tem(0).E_EN = Explain : IO_db._repository.UpdateAsync(Tem(0), Nothing) Else IO_db.Add(AddrValue, Bit_Type.LW.ToString, "", Remarks, Explain, "")
+                            If Tem.Count > 0 Then Tem(0).R_EN = Remarks : Tem(0).E_EN = Explain : IO_db._repository.UpdateAsync(Tem(0), Nothing).Wait() Else IO_db.Add(AddrValue, Bit_Type.LW.ToString, "", Remarks, Explain, "")
                         Case Else
-                            If Tem.Count > 0 Then Tem(0).R_CN = Remarks : Tem(0).E_CN = Explain : IO_db._repository.UpdateAsync(Tem(0), Nothing) Else IO_db.Add(AddrValue, Bit_Type.LW.ToString, Remarks, Explain, "", "")
+                            If Tem.Count > 0 Then Tem(0).R_CN = Remarks : Tem(0).E_CN = Explain : IO_db._repository.UpdateAsync(Tem(0), Nothing).Wait() Else IO_db.Add(AddrValue, Bit_Type.LW.ToString, Remarks, Explain, "", "")
                     End Select
 
                 ' Timer setpoint, T_SV1 and elapsed value all share one "T" row per address, so
@@ -361,9 +361,9 @@ Public Class PLCNumShow
                     Dim Tem = IO_db._repository.GetListAsync(Of Io_row)(Function(s) s.Addr = AddrValue AndAlso s.Type = "T", 0, 50, False, Nothing).Result.Item1.OrderBy(Function(s) s.Addr).ToList
                     Select Case SysLanguage
                         Case Language.LanguageEnum.英文
-                            If Tem.Count > 0 Then Tem(0).R_EN = Remarks : Tem(0).E_EN = Explain : IO_db._repository.UpdateAsync(Tem(0), Nothing) Else IO_db.Add(AddrValue, Bit_Type.T.ToString, "", Remarks, Explain, "")
+                            If Tem.Count > 0 Then Tem(0).R_EN = Remarks : Tem(0).E_EN = Explain : IO_db._repository.UpdateAsync(Tem(0), Nothing).Wait() Else IO_db.Add(AddrValue, Bit_Type.T.ToString, "", Remarks, Explain, "")
                         Case Else
-                            If Tem.Count > 0 Then Tem(0).R_CN = Remarks : Tem(0).E_CN = Explain : IO_db._repository.UpdateAsync(Tem(0), Nothing) Else IO_db.Add(AddrValue, Bit_Type.T.ToString, Remarks, Explain, "", "")
+                            If Tem.Count > 0 Then Tem(0).R_CN = Remarks : Tem(0).E_CN = Explain : IO_db._repository.UpdateAsync(Tem(0), Nothing).Wait() Else IO_db.Add(AddrValue, Bit_Type.T.ToString, Remarks, Explain, "", "")
                     End Select
 
                 ' Counter setpoint and count share one "CT" row per address, so editing either
@@ -373,9 +373,9 @@ Public Class PLCNumShow
                     Dim Tem = IO_db._repository.GetListAsync(Of Io_row)(Function(s) s.Addr = AddrValue AndAlso s.Type = "CT", 0, 50, False, Nothing).Result.Item1.OrderBy(Function(s) s.Addr).ToList
                     Select Case SysLanguage
                         Case Language.LanguageEnum.英文
-                            If Tem.Count > 0 Then Tem(0).R_EN = Remarks : Tem(0).E_EN = Explain : IO_db._repository.UpdateAsync(Tem(0), Nothing) Else IO_db.Add(AddrValue, Bit_Type.CT.ToString, "", Remarks, Explain, "")
+                            If Tem.Count > 0 Then Tem(0).R_EN = Remarks : Tem(0).E_EN = Explain : IO_db._repository.UpdateAsync(Tem(0), Nothing).Wait() Else IO_db.Add(AddrValue, Bit_Type.CT.ToString, "", Remarks, Explain, "")
                         Case Else
-                            If Tem.Count > 0 Then Tem(0).R_CN = Remarks : Tem(0).E_CN = Explain : IO_db._repository.UpdateAsync(Tem(0), Nothing) Else IO_db.Add(AddrValue, Bit_Type.CT.ToString, Remarks, Explain, "", "")
+                            If Tem.Count > 0 Then Tem(0).R_CN = Remarks : Tem(0).E_CN = Explain : IO_db._repository.UpdateAsync(Tem(0), Nothing).Wait() Else IO_db.Add(AddrValue, Bit_Type.CT.ToString, Remarks, Explain, "", "")
                     End Select
 
             End Select
