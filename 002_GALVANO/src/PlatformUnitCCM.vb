@@ -158,8 +158,8 @@ Public Class PlatformUnitCCM
         ' value derived from the slope between the two laser points. Example: points (0, 0) and
         ' (10, 0.1) with angle 0 give a slope of 0.01 and theta ≈ 0.0100. At X = 50 that yields
         ' about 0.5.
-        Dim theta = Math.Tan((laser1.Y - laser.Y) / (laser1.X - laser.X)) + angle / (180.0 / Math.PI)
-        Dim DistY = laser.Y + (X - laser.X) * Math.Atan(theta)
+        Dim theta = Math.Atan((laser1.Y - laser.Y) / (laser1.X - laser.X)) + angle / (180.0 / Math.PI)
+        Dim DistY = laser.Y + (X - laser.X) * Math.Tan(theta)
         ' A correction beyond ±2.0 is set to 0, not clamped. An out-of-range laser pair therefore
         ' removes the tilt correction entirely instead of moving the head by a large amount.
         If Math.Abs(DistY) > 2.0 Then
@@ -483,14 +483,14 @@ Public Class PlatformUnitCCM
                             Pos0.Pos.Y = Pos.Pos.Y + OffsetDisXYZ(2).Y + NeedleOffsetY(2).Value
                             Pos0.Pos.Z = Pos.Pos.Z + OffsetDisXYZ(2).Z
                             Pos0.Pos.X += PR(SideType.SideN, SideDirType.Right).Z
-                            Pos0.Pos.Y += (PR(SideType.SideW, SideDirType.Left).Z + PR(SideType.SideW, SideDirType.Right).Z) / 2 + GapEx(Gap(SideType.SideW, Pos.GapPosNum), Pos0.Pos.A).X
+                            Pos0.Pos.Y += (PR(SideType.SideW, SideDirType.Left).Z + PR(SideType.SideW, SideDirType.Right).Z) / 2 + GapEx(Gap(SideType.SideW, Pos.GapPosNum), Pos0.Pos.A).Y
                             Pos0.Pos.Z += TiltCorrect(PR(SideType.SideW, SideDirType.Left), PR(SideType.SideW, SideDirType.Right), Pos0.Pos.X, AngleOffset3D.Value) - GapEx(Gap(SideType.SideW, Pos.GapPosNum), Pos0.Pos.A).X
                         Case Else
                             Pos0.Pos.X = Pos.Pos.X
                             Pos0.Pos.Y = Pos.Pos.Y
                             Pos0.Pos.Z = Pos.Pos.Z
                             Pos0.Pos.X += PR(SideType.SideN, SideDirType.Right).Z
-                            Pos0.Pos.Y += (PR(SideType.SideW, SideDirType.Left).Z + PR(SideType.SideW, SideDirType.Right).Z) / 2 + GapEx(Gap(SideType.SideW, Pos.GapPosNum), Pos0.Pos.A).X
+                            Pos0.Pos.Y += (PR(SideType.SideW, SideDirType.Left).Z + PR(SideType.SideW, SideDirType.Right).Z) / 2 + GapEx(Gap(SideType.SideW, Pos.GapPosNum), Pos0.Pos.A).Y
                             Pos0.Pos.Z += TiltCorrect(PR(SideType.SideW, SideDirType.Left), PR(SideType.SideW, SideDirType.Right), Pos0.Pos.X, AngleOffset3D.Value) - GapEx(Gap(SideType.SideW, Pos.GapPosNum), Pos0.Pos.A).X
                     End Select
 
@@ -655,7 +655,7 @@ Public Class PlatformUnitCCM
                     Select Case GetMode
                         Case GetPosType._2D
                             Pos0.Pos.X = Pos.Pos.X + (Offset2D_XYZ_L(3).X + Offset2D_XYZ_R(3).X) / 2
-                            Pos0.Pos.Y = Pos.Pos.Y + Offset2D_XYZ_L(3).Y
+                            Pos0.Pos.Y = Pos.Pos.Y + Offset2D_XYZ_R(3).Y
                             Pos0.Pos.Z = Pos.Pos.Z + (Offset2D_XYZ_L(3).Z + Offset2D_XYZ_R(3).Z) / 2
                             Pos0.Pos.X += -PR(SideType.SideS, SideDirType.Right).Z
                             Pos0.Pos.Y += PR(SideType.SideE, SideDirType.Left).Z
@@ -680,6 +680,9 @@ Public Class PlatformUnitCCM
                 ' gap slot 9 of one side and slot 0 of the other, scaled by the sine of Pos.Pos.A
                 ' in degrees. Example: a gap of 0.3 with A = 30° adds 0.15.
                 Case DispensingCCM.DisSideType.SideEN_Corner
+                    Pos0.Pos.X = Pos.Pos.X
+                    Pos0.Pos.Y = Pos.Pos.Y
+                    Pos0.Pos.Z = Pos.Pos.Z
 
                     Pos0.Pos.X += PR(SideType.SideN, SideDirType.Left).Z + Gap(SideType.SideN, 9) * Math.Sin(Pos.Pos.A / (180.0 / Math.PI))
                     Pos0.Pos.Y += -PR(SideType.SideE, SideDirType.Right).Z - Gap(SideType.SideE, 0) * Math.Sin(Pos.Pos.A / (180.0 / Math.PI))
@@ -688,6 +691,9 @@ Public Class PlatformUnitCCM
                     ' and 0.5 their average; the default is 0.
                     Pos0.Pos.Z += TiltCorrect(PR(SideType.SideE, SideDirType.Left), PR(SideType.SideE, SideDirType.Right), Pos0.Pos.X, AngleOffset3D.Value) + (TiltCorrect(PR(SideType.SideN, SideDirType.Left), PR(SideType.SideN, SideDirType.Right), Pos0.Pos.Y, AngleOffset3D.Value) - TiltCorrect(PR(SideType.SideE, SideDirType.Left), PR(SideType.SideE, SideDirType.Right), Pos0.Pos.X, AngleOffset3D.Value)) * A
                 Case DispensingCCM.DisSideType.SideWN_Corner
+                    Pos0.Pos.X = Pos.Pos.X
+                    Pos0.Pos.Y = Pos.Pos.Y
+                    Pos0.Pos.Z = Pos.Pos.Z
                     Pos0.Pos.X += PR(SideType.SideN, SideDirType.Right).Z + Gap(SideType.SideN, 0) * Math.Sin(Pos.Pos.A / (180.0 / Math.PI))
                     Pos0.Pos.Y += PR(SideType.SideW, SideDirType.Left).Z + Gap(SideType.SideW, 9) * Math.Sin(Pos.Pos.A / (180.0 / Math.PI))
                     ' Same blend as the East-North corner: A = 0 keeps the North correction and A
