@@ -97,7 +97,7 @@ Public Class Wmx_AD
     Default Public ReadOnly Property [SByte](Num As Byte) As SByte
         Get
             Dim Temp As SByte
-            Wmx_ControlerBase.InOut.GetOutAnalogDataChar(InputAddr + Index + Num * 2, Temp)
+            Wmx_ControlerBase.InOut.GetInAnalogDataChar(InputAddr + Index + Num * 2, Temp)
             Return Temp
         End Get
     End Property
@@ -105,7 +105,7 @@ Public Class Wmx_AD
     Public ReadOnly Property [Byte](Num As Byte) As Byte
         Get
             Dim Temp As Byte
-            Wmx_ControlerBase.InOut.GetOutAnalogDataUChar(InputAddr + Index + Num * 2, Temp)
+            Wmx_ControlerBase.InOut.GetInAnalogDataUChar(InputAddr + Index + Num * 2, Temp)
             Return Temp
         End Get
     End Property
@@ -113,7 +113,7 @@ Public Class Wmx_AD
     Public ReadOnly Property [Short](Num As Byte) As Short
         Get
             Dim Temp As Short
-            Wmx_ControlerBase.InOut.GetOutAnalogDataShort(InputAddr + Index + Num * 2, Temp)
+            Wmx_ControlerBase.InOut.GetInAnalogDataShort(InputAddr + Index + Num * 2, Temp)
             Return Temp
         End Get
     End Property
@@ -121,7 +121,7 @@ Public Class Wmx_AD
     Public ReadOnly Property [UShort](Num As Byte) As UShort
         Get
             Dim Temp As UShort
-            Wmx_ControlerBase.InOut.GetOutAnalogDataUShort(InputAddr + Index + Num * 2, Temp)
+            Wmx_ControlerBase.InOut.GetInAnalogDataUShort(InputAddr + Index + Num * 2, Temp)
             Return Temp
         End Get
     End Property

@@ -318,6 +318,10 @@ namespace WMX3ApiCLR
         public int GetOutBit(int addr, int bit, ref byte value) { byte v = 0; int r = Engine.Call(api, () => Engine.GetBit(Engine.Out, addr, bit, out v)); value = v; return r; }
         public int SetOutBit(int addr, int bit, byte value) => Engine.Call(api, () => Engine.SetBit(Engine.Out, addr, bit, value != 0));
 
+        public int GetInAnalogDataChar(int addr, ref sbyte v) { var b = new byte[1]; int r = GetInBytes(addr, 1, b); v = unchecked((sbyte)b[0]); return r; }
+        public int GetInAnalogDataUChar(int addr, ref byte v) { var b = new byte[1]; int r = GetInBytes(addr, 1, b); v = b[0]; return r; }
+        public int GetInAnalogDataShort(int addr, ref short v) { var b = new byte[2]; int r = GetInBytes(addr, 2, b); v = BitConverter.ToInt16(b, 0); return r; }
+        public int GetInAnalogDataUShort(int addr, ref ushort v) { var b = new byte[2]; int r = GetInBytes(addr, 2, b); v = BitConverter.ToUInt16(b, 0); return r; }
         public int GetOutAnalogDataChar(int addr, ref sbyte v) { var b = new byte[1]; int r = GetOutBytes(addr, 1, b); v = unchecked((sbyte)b[0]); return r; }
         public int GetOutAnalogDataUChar(int addr, ref byte v) { var b = new byte[1]; int r = GetOutBytes(addr, 1, b); v = b[0]; return r; }
         public int GetOutAnalogDataShort(int addr, ref short v) { var b = new byte[2]; int r = GetOutBytes(addr, 2, b); v = BitConverter.ToInt16(b, 0); return r; }
