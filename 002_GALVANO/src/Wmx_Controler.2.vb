@@ -89,8 +89,8 @@ Partial Public NotInheritable Class Wmx_Controler
                 ' The Pos form treats each Target as an absolute end position.
                 Ret = CoreMotion.Motion.StartLinearIntplPos(LinearIntplCommand)
                 Dim Str$ = Application.Strings.线性插补命令2.Localize
-                ' Ret is handed to ErrProcess for reporting. Flow then continues to the busy
-                ' marking below without checking a result here.
+                ' Ret is handed to ErrProcess for reporting. Flow then continues to the result
+                ' check below.
                 ErrProcess(ErrModule.CoreMotion, Application.Strings.开始绝对线性插补命令2.Localize, Ret, False, Str, StrAlarm, 740)
             Case Module1.Posi_Mode.相对
                 '结构体声明
@@ -111,6 +111,9 @@ Partial Public NotInheritable Class Wmx_Controler
                 Ret = CoreMotion.Motion.StartLinearIntplMov(LinearIntplCommand)
                 ErrProcess(ErrModule.CoreMotion, Application.Strings.开始相对线性插补命令2.Localize, Ret, False, Application.Strings.线性插补命令2.Localize, StrAlarm, 757)
         End Select
+        If Ret <> 0 Then
+            Return False
+        End If
         ' The busy flags are set by this code, not read back from the controller, so they mark the
         ' axes busy from the moment the command is issued.
         Axis1._AxisBusy = True
@@ -218,6 +221,9 @@ Partial Public NotInheritable Class Wmx_Controler
                 Ret = CoreMotion.Motion.StartLinearIntplMov(LinearIntplCommand)
                 ErrProcess(ErrModule.CoreMotion, Application.Strings.开始相对线性插补命令2.Localize, Ret, False, Application.Strings.线性插补命令3.Localize, StrAlarm, 848)
         End Select
+        If Ret <> 0 Then
+            Return False
+        End If
         ' All three axes are marked busy together, because they move as one path.
         Axis1._AxisBusy = True
         Axis2._AxisBusy = True
@@ -331,6 +337,9 @@ Partial Public NotInheritable Class Wmx_Controler
                 Ret = CoreMotion.Motion.StartLinearIntplMov(LinearIntplCommand)
                 ErrProcess(ErrModule.CoreMotion, Application.Strings.开始相对线性插补命令2.Localize, Ret, False, Application.Strings.线性插补命令4.Localize, StrAlarm, 951)
         End Select
+        If Ret <> 0 Then
+            Return False
+        End If
         ' All four axes are marked busy after the command call, and each gets its own tick count.
         Axis1._AxisBusy = True
         Axis2._AxisBusy = True
@@ -455,6 +464,9 @@ Partial Public NotInheritable Class Wmx_Controler
                 Ret = CoreMotion.Motion.StartLinearIntplMov(LinearIntplCommand)
                 ErrProcess(ErrModule.CoreMotion, Application.Strings.开始相对线性插补命令2.Localize, Ret, False, Application.Strings.线性插补命令5.Localize, StrAlarm, 1066)
         End Select
+        If Ret <> 0 Then
+            Return False
+        End If
         ' All five axes are marked busy after the command call.
         Axis1._AxisBusy = True
         Axis2._AxisBusy = True
@@ -591,6 +603,9 @@ Partial Public NotInheritable Class Wmx_Controler
                 Ret = CoreMotion.Motion.StartLinearIntplMov(LinearIntplCommand)
                 ErrProcess(ErrModule.CoreMotion, Application.Strings.开始相对线性插补命令2.Localize, Ret, False, Application.Strings.线性插补命令6.Localize, StrAlarm, 1193)
         End Select
+        If Ret <> 0 Then
+            Return False
+        End If
         ' All six axes are marked busy and stamped with a tick count after the command call.
         Axis1._AxisBusy = True
         Axis2._AxisBusy = True
