@@ -120,9 +120,12 @@ Partial Public NotInheritable Class Wmx_Controler
                 ErrProcess(ErrModule.CoreMotion, "The relative circular movement => " & " error code:", rtv, False, "", _cFile, 1780)
 
         End Select
+        If rtv <> 0 Then
+            Return False
+        End If
 
         ' All three axes are marked busy and stamped with the start tick once the start call has
-        ' been issued in either mode. The return code goes only to ErrProcess.
+        ' been issued in either mode.
         AxisX._AxisBusy = True
         AxisY._AxisBusy = True
         AxisZ._AxisBusy = True
@@ -157,6 +160,7 @@ Partial Public NotInheritable Class Wmx_Controler
         If (PLC.PLCRun = False) Then Exit Sub
         ' Dropping EN clears all three flags of this slot, so the step starts over the next time
         ' it is enabled.
+        If (EN = False) AndAlso (Not Link) AndAlso (PLC.Dot_S(PLC.SNum, 0) = True) Then PLC.DotBusy = False
         If (EN = False) Then PLC.Dot_S(PLC.SNum, 0) = False : PLC.Dot_S(PLC.SNum, 1) = False : PLC.Dot_S(PLC.SNum, 2) = False
 
         If Link Then
@@ -204,6 +208,7 @@ Partial Public NotInheritable Class Wmx_Controler
     ''' </summary>
     Public Shared Sub Dot_PRun(ByVal Axis1 As Wmx_Axis, ByVal Axis2 As Wmx_Axis, ByVal RunNum As UShort, ByVal EN As Boolean, ByVal Run As Boolean, Optional ByVal Link As Boolean = Nothing)
         If (PLC.PLCRun = False) Then Exit Sub
+        If (EN = False) AndAlso (Not Link) AndAlso (PLC.Dot_S(PLC.SNum, 0) = True) Then PLC.DotBusy = False
         If (EN = False) Then PLC.Dot_S(PLC.SNum, 0) = False : PLC.Dot_S(PLC.SNum, 1) = False : PLC.Dot_S(PLC.SNum, 2) = False
 
         If Link Then
@@ -245,6 +250,7 @@ Partial Public NotInheritable Class Wmx_Controler
     ''' </summary>
     Public Shared Sub Dot_PRun(ByVal Axis1 As Wmx_Axis, ByVal Axis2 As Wmx_Axis, ByVal Axis3 As Wmx_Axis, ByVal RunNum As UShort, ByVal EN As Boolean, ByVal Run As Boolean, Optional ByVal Link As Boolean = Nothing)
         If (PLC.PLCRun = False) Then Exit Sub
+        If (EN = False) AndAlso (Not Link) AndAlso (PLC.Dot_S(PLC.SNum, 0) = True) Then PLC.DotBusy = False
         If (EN = False) Then PLC.Dot_S(PLC.SNum, 0) = False : PLC.Dot_S(PLC.SNum, 1) = False : PLC.Dot_S(PLC.SNum, 2) = False
 
         If Link Then
@@ -288,6 +294,7 @@ Partial Public NotInheritable Class Wmx_Controler
     ''' </summary>
     Public Shared Sub Dot_PRun(ByVal Axis1 As Wmx_Axis, ByVal Axis2 As Wmx_Axis, ByVal Axis3 As Wmx_Axis, ByVal Axis4 As Wmx_Axis, ByVal RunNum As UShort, ByVal EN As Boolean, ByVal Run As Boolean, Optional ByVal Link As Boolean = Nothing)
         If (PLC.PLCRun = False) Then Exit Sub
+        If (EN = False) AndAlso (Not Link) AndAlso (PLC.Dot_S(PLC.SNum, 0) = True) Then PLC.DotBusy = False
         If (EN = False) Then PLC.Dot_S(PLC.SNum, 0) = False : PLC.Dot_S(PLC.SNum, 1) = False : PLC.Dot_S(PLC.SNum, 2) = False
 
         If Link Then
@@ -333,6 +340,7 @@ Partial Public NotInheritable Class Wmx_Controler
     ''' </summary>
     Public Shared Sub Dot_PRun(ByVal Axis1 As Wmx_Axis, ByVal Axis2 As Wmx_Axis, ByVal Axis3 As Wmx_Axis, ByVal Axis4 As Wmx_Axis, ByVal Axis5 As Wmx_Axis, ByVal RunNum As UShort, ByVal EN As Boolean, ByVal Run As Boolean, Optional ByVal Link As Boolean = Nothing)
         If (PLC.PLCRun = False) Then Exit Sub
+        If (EN = False) AndAlso (Not Link) AndAlso (PLC.Dot_S(PLC.SNum, 0) = True) Then PLC.DotBusy = False
         If (EN = False) Then PLC.Dot_S(PLC.SNum, 0) = False : PLC.Dot_S(PLC.SNum, 1) = False : PLC.Dot_S(PLC.SNum, 2) = False
 
         If Link Then
@@ -379,6 +387,7 @@ Partial Public NotInheritable Class Wmx_Controler
     ''' </summary>
     Public Shared Sub Dot_PRun(ByVal Axis1 As Wmx_Axis, ByVal Axis2 As Wmx_Axis, ByVal Axis3 As Wmx_Axis, ByVal Axis4 As Wmx_Axis, ByVal Axis5 As Wmx_Axis, ByVal Axis6 As Wmx_Axis, ByVal RunNum As UShort, ByVal EN As Boolean, ByVal Run As Boolean, Optional ByVal Link As Boolean = Nothing)
         If (PLC.PLCRun = False) Then Exit Sub
+        If (EN = False) AndAlso (Not Link) AndAlso (PLC.Dot_S(PLC.SNum, 0) = True) Then PLC.DotBusy = False
         If (EN = False) Then PLC.Dot_S(PLC.SNum, 0) = False : PLC.Dot_S(PLC.SNum, 1) = False : PLC.Dot_S(PLC.SNum, 2) = False
 
         If Link Then
@@ -428,6 +437,7 @@ Partial Public NotInheritable Class Wmx_Controler
     ''' </summary>
     Public Shared Sub Dot_PRun(ByVal Axis1 As Wmx_Axis, ByVal Axis2 As Wmx_Axis, ByVal Axis3 As Wmx_Axis, ByVal Axis4 As Wmx_Axis, ByVal Axis5 As Wmx_Axis, ByVal Axis6 As Wmx_Axis, ByVal Axis7 As Wmx_Axis, ByVal RunNum As UShort, ByVal EN As Boolean, ByVal Run As Boolean, Optional ByVal Link As Boolean = Nothing)
         If (PLC.PLCRun = False) Then Exit Sub
+        If (EN = False) AndAlso (Not Link) AndAlso (PLC.Dot_S(PLC.SNum, 0) = True) Then PLC.DotBusy = False
         If (EN = False) Then PLC.Dot_S(PLC.SNum, 0) = False : PLC.Dot_S(PLC.SNum, 1) = False : PLC.Dot_S(PLC.SNum, 2) = False
 
         If Link Then
@@ -480,6 +490,7 @@ Partial Public NotInheritable Class Wmx_Controler
     ''' </summary>
     Public Shared Sub Dot_PRun(ByVal Axis1 As Wmx_Axis, ByVal Axis2 As Wmx_Axis, ByVal Axis3 As Wmx_Axis, ByVal Axis4 As Wmx_Axis, ByVal Axis5 As Wmx_Axis, ByVal Axis6 As Wmx_Axis, ByVal Axis7 As Wmx_Axis, ByVal Axis8 As Wmx_Axis, ByVal RunNum As UShort, ByVal EN As Boolean, ByVal Run As Boolean, Optional ByVal Link As Boolean = Nothing)
         If (PLC.PLCRun = False) Then Exit Sub
+        If (EN = False) AndAlso (Not Link) AndAlso (PLC.Dot_S(PLC.SNum, 0) = True) Then PLC.DotBusy = False
         If (EN = False) Then PLC.Dot_S(PLC.SNum, 0) = False : PLC.Dot_S(PLC.SNum, 1) = False : PLC.Dot_S(PLC.SNum, 2) = False
 
         If Link Then
@@ -545,6 +556,7 @@ Partial Public NotInheritable Class Wmx_Controler
         ' valve and waits for On. There is no Link mode, so this always claims and releases
         ' DotBusy itself.
         If (PLC.PLCRun = False) Then Exit Sub
+        If (EN = False) AndAlso ((PLC.Dot_S(PLC.SNum, 0) = True) OrElse (PLC.Dot_S(PLC.SNum, 1) = True) OrElse (PLC.Dot_S(PLC.SNum, 2) = True)) Then PLC.DotBusy = False
         If (EN = False) Then PLC.Dot_S(PLC.SNum, 0) = False : PLC.Dot_S(PLC.SNum, 1) = False : PLC.Dot_S(PLC.SNum, 2) = False
 
         ' Starting needs DotBusy clear and the slot fully idle.
