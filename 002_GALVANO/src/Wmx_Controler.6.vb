@@ -32,6 +32,7 @@ Namespace GALVANO
 			' A False EN clears this slot's three step flags on every call, so the routine can
 			' neither start nor advance while disabled.
 			If EN = False Then
+				If PLC.Dot_S(PLC.SNum, 0) = True OrElse PLC.Dot_S(PLC.SNum, 1) = True OrElse PLC.Dot_S(PLC.SNum, 2) = True Then PLC.DotBusy = False
 				PLC.Dot_S(PLC.SNum, 0) = False
 				PLC.Dot_S(PLC.SNum, 1) = False
 				PLC.Dot_S(PLC.SNum, 2) = False
@@ -151,6 +152,7 @@ Namespace GALVANO
 			If PLC.PLCRun = False Then Exit Sub
 
 			If EN = False Then
+				If PLC.Dot_S(PLC.SNum, 0) = True OrElse PLC.Dot_S(PLC.SNum, 1) = True OrElse PLC.Dot_S(PLC.SNum, 2) = True Then PLC.DotBusy = False
 				PLC.Dot_S(PLC.SNum, 0) = False
 				PLC.Dot_S(PLC.SNum, 1) = False
 				PLC.Dot_S(PLC.SNum, 2) = False
@@ -234,6 +236,7 @@ Namespace GALVANO
 			If PLC.PLCRun = False Then Exit Sub
 
 			If EN = False Then
+				If PLC.Dot_S(PLC.SNum, 0) = True OrElse PLC.Dot_S(PLC.SNum, 1) = True OrElse PLC.Dot_S(PLC.SNum, 2) = True Then PLC.DotBusy = False
 				PLC.Dot_S(PLC.SNum, 0) = False
 				PLC.Dot_S(PLC.SNum, 1) = False
 				PLC.Dot_S(PLC.SNum, 2) = False
@@ -315,6 +318,7 @@ Namespace GALVANO
 			' point and is lowered.
 			If PLC.PLCRun = False Then Exit Sub
 			If EN = False Then
+				If PLC.Dot_S(PLC.SNum, 0) = True OrElse PLC.Dot_S(PLC.SNum, 1) = True OrElse PLC.Dot_S(PLC.SNum, 2) = True Then PLC.DotBusy = False
 				PLC.Dot_S(PLC.SNum, 0) = False
 				PLC.Dot_S(PLC.SNum, 1) = False
 				PLC.Dot_S(PLC.SNum, 2) = False
@@ -400,6 +404,7 @@ Namespace GALVANO
 							   Optional ByVal VectorEN As Boolean = True)
 			If PLC.PLCRun = False Then Exit Sub
 			If EN = False Then
+				If PLC.Dot_S(PLC.SNum, 0) = True OrElse PLC.Dot_S(PLC.SNum, 1) = True OrElse PLC.Dot_S(PLC.SNum, 2) = True Then PLC.DotBusy = False
 				PLC.Dot_S(PLC.SNum, 0) = False
 				PLC.Dot_S(PLC.SNum, 1) = False
 				PLC.Dot_S(PLC.SNum, 2) = False
@@ -488,6 +493,7 @@ Namespace GALVANO
 					  Optional ByVal VectorEN As Boolean = True)
 			If PLC.PLCRun = False Then Exit Sub
 			If EN = False Then
+				If PLC.Dot_S(PLC.SNum, 0) = True OrElse PLC.Dot_S(PLC.SNum, 1) = True OrElse PLC.Dot_S(PLC.SNum, 2) = True Then PLC.DotBusy = False
 				PLC.Dot_S(PLC.SNum, 0) = False
 				PLC.Dot_S(PLC.SNum, 1) = False
 				PLC.Dot_S(PLC.SNum, 2) = False
@@ -572,6 +578,7 @@ Namespace GALVANO
 			' and then ends the cycle; steps 1 and 2 are only ever cleared, never set.
 			If PLC.PLCRun = False Then Exit Sub
 			If EN = False Then
+				If PLC.Dot_S(PLC.SNum, 0) = True OrElse PLC.Dot_S(PLC.SNum, 1) = True OrElse PLC.Dot_S(PLC.SNum, 2) = True Then PLC.DotBusy = False
 				PLC.Dot_S(PLC.SNum, 0) = False
 				PLC.Dot_S(PLC.SNum, 1) = False
 				PLC.Dot_S(PLC.SNum, 2) = False
@@ -634,6 +641,7 @@ Namespace GALVANO
 			If PLC.PLCRun = False Then Exit Sub
 
 			If EN = False Then
+				If PLC.Dot_S(PLC.SNum, 0) = True OrElse PLC.Dot_S(PLC.SNum, 1) = True OrElse PLC.Dot_S(PLC.SNum, 2) = True Then PLC.DotBusy = False
 				PLC.Dot_S(PLC.SNum, 0) = False
 				PLC.Dot_S(PLC.SNum, 1) = False
 				PLC.Dot_S(PLC.SNum, 2) = False
@@ -741,6 +749,7 @@ Namespace GALVANO
 
 			If PLC.PLCRun = False Then Exit Sub
 			If EN = False Then
+				If PLC.Dot_S(PLC.SNum, 0) = True OrElse PLC.Dot_S(PLC.SNum, 1) = True OrElse PLC.Dot_S(PLC.SNum, 2) = True Then PLC.DotBusy = False
 				PLC.Dot_S(PLC.SNum, 0) = False
 				PLC.Dot_S(PLC.SNum, 1) = False
 				PLC.Dot_S(PLC.SNum, 2) = False
