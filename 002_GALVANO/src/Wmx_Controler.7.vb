@@ -30,6 +30,9 @@ Partial Public NotInheritable Class Wmx_Controler
         ' With EN False this row drops out of whatever step it was in, and every step below also
         ' requires EN.
         If EN = False Then
+            If Dot_S(SNum, 0) = True OrElse Dot_S(SNum, 1) = True OrElse Dot_S(SNum, 2) = True Then
+                DotBusy = False
+            End If
             Dot_S(SNum, 0) = False
             Dot_S(SNum, 1) = False
             Dot_S(SNum, 2) = False
@@ -122,6 +125,9 @@ Partial Public NotInheritable Class Wmx_Controler
         ' DotBusy.
         If PLCRun = False Then Return
         If EN = False Then
+            If Dot_S(SNum, 0) = True OrElse Dot_S(SNum, 1) = True OrElse Dot_S(SNum, 2) = True Then
+                DotBusy = False
+            End If
             Dot_S(SNum, 0) = False
             Dot_S(SNum, 1) = False
             Dot_S(SNum, 2) = False
