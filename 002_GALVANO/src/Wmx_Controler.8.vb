@@ -149,6 +149,10 @@ Partial Public NotInheritable Class Wmx_Controler
             ' Dropping EN or Run clears every step of this Num. The sequence restarts from row 0
             ' only after Run is set again.
             If Not EN OrElse Not Run Then
+                If Flag(Num, 0) OrElse Flag(Num, 1) OrElse Flag(Num, 2) OrElse Flag(Num, 3) OrElse Flag(Num, 4) OrElse Flag(Num, 5) Then
+                    UV = False
+                    PLC.DotBusy = False
+                End If
                 Flag(Num, 0) = False
                 Flag(Num, 1) = False
                 Flag(Num, 2) = False
@@ -285,6 +289,10 @@ Partial Public NotInheritable Class Wmx_Controler
         If PLC.PLCRun Then
             PLC.Tim_Internal = True
             If Not EN OrElse Not Run Then
+                If Flag(Num, 0) OrElse Flag(Num, 1) OrElse Flag(Num, 2) OrElse Flag(Num, 3) OrElse Flag(Num, 4) OrElse Flag(Num, 5) Then
+                    UV = False
+                    PLC.DotBusy = False
+                End If
                 Flag(Num, 0) = False
                 Flag(Num, 1) = False
                 Flag(Num, 2) = False
@@ -404,6 +412,10 @@ Partial Public NotInheritable Class Wmx_Controler
         If PLC.PLCRun Then
             PLC.Tim_Internal = True
             If Not EN OrElse Not Run Then
+                If Flag(Num, 0) OrElse Flag(Num, 1) OrElse Flag(Num, 2) Then
+                    UV = False
+                    PLC.DotBusy = False
+                End If
                 Flag(Num, 0) = False
                 Flag(Num, 1) = False
                 Flag(Num, 2) = False
@@ -490,6 +502,10 @@ Partial Public NotInheritable Class Wmx_Controler
         If PLC.PLCRun Then
             PLC.Tim_Internal = True
             If Not EN OrElse Not Run Then
+                If Flag(Num, 0) OrElse Flag(Num, 1) OrElse Flag(Num, 2) Then
+                    UV = False
+                    PLC.DotBusy = False
+                End If
                 Flag(Num, 0) = False
                 Flag(Num, 1) = False
                 Flag(Num, 2) = False
