@@ -62,19 +62,19 @@ Namespace GALVANO
             End Get
         End Property
         ''' <summary>
-        ''' Each channel occupies 2 bytes, so channel Num sits at InputAddr + Index + Num * 2. For
-        ''' Index 8 and Num 3, that is InputAddr + 14. The setter reads first and writes only when
+        ''' Each channel occupies 2 bytes, so channel Num sits at OutputAddr + Index + Num * 2. For
+        ''' Index 8 and Num 3, that is OutputAddr + 14. The setter reads first and writes only when
         ''' the value differs.
         ''' </summary>
         Default Public Property [SByte](ByVal Num As Byte) As SByte
             Get
                 Dim Out As SByte
-                Wmx_ControlerBase.InOut.GetOutAnalogDataChar(InputAddr + Index + Num * 2, Out)
+                Wmx_ControlerBase.InOut.GetOutAnalogDataChar(OutputAddr + Index + Num * 2, Out)
                 Return Out
             End Get
             Set(ByVal value As SByte)
                 If Me(Num) <> value Then
-                    Wmx_ControlerBase.InOut.SetOutAnalogDataChar(InputAddr + Index + Num * 2, value)
+                    Wmx_ControlerBase.InOut.SetOutAnalogDataChar(OutputAddr + Index + Num * 2, value)
                 End If
             End Set
         End Property
@@ -84,12 +84,12 @@ Namespace GALVANO
         Public Property [Byte](ByVal Num As Byte) As Byte
             Get
                 Dim Out As Byte
-                Wmx_ControlerBase.InOut.GetOutAnalogDataUChar(InputAddr + Index + Num * 2, Out)
+                Wmx_ControlerBase.InOut.GetOutAnalogDataUChar(OutputAddr + Index + Num * 2, Out)
                 Return Out
             End Get
             Set(ByVal value As Byte)
                 If Me.Byte(Num) <> value Then
-                    Wmx_ControlerBase.InOut.SetOutAnalogDataUChar(InputAddr + Index + Num * 2, value)
+                    Wmx_ControlerBase.InOut.SetOutAnalogDataUChar(OutputAddr + Index + Num * 2, value)
                 End If
             End Set
         End Property
@@ -99,24 +99,24 @@ Namespace GALVANO
         Public Property [Short](ByVal Num As Byte) As Int16
             Get
                 Dim Out As Short
-                Wmx_ControlerBase.InOut.GetOutAnalogDataShort(InputAddr + Index + Num * 2, Out)
+                Wmx_ControlerBase.InOut.GetOutAnalogDataShort(OutputAddr + Index + Num * 2, Out)
                 Return Out
             End Get
             Set(ByVal value As Int16)
                 If Me.Short(Num) <> value Then
-                    Wmx_ControlerBase.InOut.SetOutAnalogDataShort(InputAddr + Index + Num * 2, value)
+                    Wmx_ControlerBase.InOut.SetOutAnalogDataShort(OutputAddr + Index + Num * 2, value)
                 End If
             End Set
         End Property
         Public Property [UShort](ByVal Num As Byte) As UInt16
             Get
                 Dim Out As UShort
-                Wmx_ControlerBase.InOut.GetOutAnalogDataUShort(InputAddr + Index + Num * 2, Out)
+                Wmx_ControlerBase.InOut.GetOutAnalogDataUShort(OutputAddr + Index + Num * 2, Out)
                 Return Out
             End Get
             Set(ByVal value As UInt16)
                 If Me.UShort(Num) <> value Then
-                    Wmx_ControlerBase.InOut.SetOutAnalogDataUShort(InputAddr + Index + Num * 2, value)
+                    Wmx_ControlerBase.InOut.SetOutAnalogDataUShort(OutputAddr + Index + Num * 2, value)
                 End If
             End Set
         End Property
