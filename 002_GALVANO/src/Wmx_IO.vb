@@ -417,7 +417,6 @@ Partial Public Class Wmx_IO
                 MyOutCH = Wmx_ControlerBase.Card.Out_CH
                 MyOutAddr = Me.NodeInfo.OutputAddr + outIndex
                 MyOutByteCount = 3
-                inIndex += 2
                 outIndex += 3
                 Wmx_ControlerBase.Card.Out_CH += 2
             Case ModeType.XB6_0016B_16Y_PNP, ModeType.XB6_0016A_16Y_NPN, ModeType.EX_310H_16Y_PNP, ModeType.SM_OD16N, ModeType.SM_OD16P
