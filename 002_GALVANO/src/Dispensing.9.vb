@@ -213,7 +213,10 @@ Partial Public Class Dispensing
                         planInput.controlPointsInput.Add(New ControlPoint(OutList(i).Mode, OutList(i).Value, OutList(i).PulseNum, OutList(i).OnValue, OutList(i).OffValue))
                     Next
                 End If
-                RobotTrajectoryPlanningFunc(iDMC, planInput, planOutput, MachineType.XYZC)
+                Dim planResult = RobotTrajectoryPlanningFunc(iDMC, planInput, planOutput, MachineType.XYZC)
+                If planResult < -1 Then
+                    Throw New ArgumentException("解算异常，异常ID:" & planResult.ToString)
+                End If
                 Dim cycle As Integer = planOutput.motionData.Count \ 1000
                 Dim remainder As Integer = planOutput.motionData.Count Mod 1000
                 For j = 0 To cycle
@@ -290,8 +293,8 @@ Partial Public Class Dispensing
                     Next
                 End If
                 Dim planError = RobotTrajectoryPlanningFunc(iDMC, planInput, planOutput, MachineType.XYZCA)
-                ' Only this mode checks the planner result. Values of -1 or higher pass, and the
-                ' other modes ignore the return value.
+                ' The four- and five-axis modes check the planner result. Values of -1 or higher pass,
+                ' and the two- and three-axis modes ignore the return value.
                 If planError < -1 Then
                     Throw New ArgumentException("解算异常，异常ID:" & planError.ToString)
                 End If
