@@ -20,8 +20,11 @@ Partial Public NotInheritable Class Wmx_Controler
         If PLCRun = False Then Exit Sub
 
         ' With EN False, this row's step flags are cleared on every cycle. None of the step blocks
-        ' below run, because each of them also tests EN. DotBusy is not changed here.
+        ' below run, because each of them also tests EN. A row that held DotBusy releases it.
         If EN = False Then
+            If Dot_S(SNum, 0) = True OrElse Dot_S(SNum, 1) = True OrElse Dot_S(SNum, 2) = True Then
+                DotBusy = False
+            End If
             '初始化
             Dot_S(SNum, 0) = False
             Dot_S(SNum, 1) = False
@@ -120,6 +123,9 @@ Partial Public NotInheritable Class Wmx_Controler
         If PLCRun = False Then Exit Sub
 
         If EN = False Then
+            If Dot_S(SNum, 0) = True OrElse Dot_S(SNum, 1) = True OrElse Dot_S(SNum, 2) = True Then
+                DotBusy = False
+            End If
             '初始化
             Dot_S(SNum, 0) = False
             Dot_S(SNum, 1) = False
@@ -210,6 +216,9 @@ Partial Public NotInheritable Class Wmx_Controler
         If PLCRun = False Then Exit Sub
 
         If EN = False Then
+            If Dot_S(SNum, 0) = True OrElse Dot_S(SNum, 1) = True OrElse Dot_S(SNum, 2) = True Then
+                DotBusy = False
+            End If
             '初始化
             Dot_S(SNum, 0) = False
             Dot_S(SNum, 1) = False
@@ -285,6 +294,9 @@ Partial Public NotInheritable Class Wmx_Controler
         If PLCRun = False Then Exit Sub
 
         If EN = False Then
+            If Dot_S(SNum, 0) = True OrElse Dot_S(SNum, 1) = True OrElse Dot_S(SNum, 2) = True Then
+                DotBusy = False
+            End If
             '初始化
             Dot_S(SNum, 0) = False
             Dot_S(SNum, 1) = False
@@ -338,6 +350,9 @@ Partial Public NotInheritable Class Wmx_Controler
         If PLCRun = False Then Exit Sub
 
         If EN = False Then
+            If Dot_S(SNum, 0) = True OrElse Dot_S(SNum, 1) = True OrElse Dot_S(SNum, 2) = True Then
+                DotBusy = False
+            End If
             '初始化
             Dot_S(SNum, 0) = False
             Dot_S(SNum, 1) = False
@@ -417,6 +432,9 @@ Partial Public NotInheritable Class Wmx_Controler
         If PLCRun = False Then Exit Sub
 
         If EN = False Then
+            If Dot_S(SNum, 0) = True OrElse Dot_S(SNum, 1) = True OrElse Dot_S(SNum, 2) = True Then
+                DotBusy = False
+            End If
             '初始化
             Dot_S(SNum, 0) = False
             Dot_S(SNum, 1) = False
@@ -489,6 +507,9 @@ Partial Public NotInheritable Class Wmx_Controler
         If PLCRun = False Then Exit Sub
 
         If EN = False Then
+            If Dot_S(SNum, 0) = True OrElse Dot_S(SNum, 1) = True OrElse Dot_S(SNum, 2) = True Then
+                DotBusy = False
+            End If
             '初始化
             Dot_S(SNum, 0) = False
             Dot_S(SNum, 1) = False
@@ -560,6 +581,9 @@ Partial Public NotInheritable Class Wmx_Controler
         If PLCRun = False Then Exit Sub
 
         If EN = False Then
+            If Dot_S(SNum, 0) = True OrElse Dot_S(SNum, 1) = True OrElse Dot_S(SNum, 2) = True Then
+                DotBusy = False
+            End If
             '初始化
             Dot_S(SNum, 0) = False
             Dot_S(SNum, 1) = False
@@ -637,6 +661,9 @@ Partial Public NotInheritable Class Wmx_Controler
         If PLCRun = False Then Exit Sub
 
         If EN = False Then
+            If Dot_S(SNum, 0) = True OrElse Dot_S(SNum, 1) = True OrElse Dot_S(SNum, 2) = True Then
+                DotBusy = False
+            End If
             '初始化
             Dot_S(SNum, 0) = False
             Dot_S(SNum, 1) = False
@@ -720,6 +747,9 @@ Partial Public NotInheritable Class Wmx_Controler
         If PLCRun = False Then Exit Sub
 
         If EN = False Then
+            If Dot_S(SNum, 0) = True OrElse Dot_S(SNum, 1) = True OrElse Dot_S(SNum, 2) = True Then
+                DotBusy = False
+            End If
             '初始化
             Dot_S(SNum, 0) = False
             Dot_S(SNum, 1) = False
