@@ -154,6 +154,9 @@ Partial Public NotInheritable Class Wmx_Controler
             Case Else
 
         End Select
+        If ErrCode <> 0 Then
+            Return False
+        End If
         ' Every axis is flagged busy and stamped with a start tick after the command is issued.
         ' Each GetTickCount call is separate, so the stamps can differ by a tick.
         Axis1._AxisBusy = True
@@ -334,6 +337,9 @@ Partial Public NotInheritable Class Wmx_Controler
             Case Else
 
         End Select
+        If ErrCode <> 0 Then
+            Return False
+        End If
         ' Busy flags and start ticks are set for all eight axes, even those whose target equals
         ' their position.
         Axis1._AxisBusy = True
@@ -433,6 +439,9 @@ Partial Public NotInheritable Class Wmx_Controler
             Case Else
 
         End Select
+        If ErrCode <> 0 Then
+            Return False
+        End If
         ' Both plane axes are flagged busy with their own start tick.
         AxisX._AxisBusy = True
         AxisY._AxisBusy = True
@@ -518,6 +527,9 @@ Partial Public NotInheritable Class Wmx_Controler
             Case Else
 
         End Select
+        If ErrCode <> 0 Then
+            Return False
+        End If
         ' All three axes are flagged busy with their own start tick.
         AxisX._AxisBusy = True
         AxisY._AxisBusy = True
@@ -598,6 +610,9 @@ Partial Public NotInheritable Class Wmx_Controler
             Case Else
 
         End Select
+        If ErrCode <> 0 Then
+            Return False
+        End If
         ' Both axes are flagged busy with their own start tick.
         AxisX._AxisBusy = True
         AxisY._AxisBusy = True

@@ -283,8 +283,11 @@ Partial Public NotInheritable Class Wmx_Controler
 
                 ErrProcess(ErrModule.CoreMotion, "Start Move failed [StartMov]", SystemParam, False)
         End Select
+        If SystemParam <> 0 Then
+            Return False
+        End If
 
-        ' The busy flag and tick are set even if the start call reported an error.
+        ' The busy flag and tick are set once the start call succeeded.
         Axis._AxisBusy = True
         Axis.MyBusyTickCount = GetTickCount()
         Return True
