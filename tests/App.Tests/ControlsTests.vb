@@ -176,6 +176,22 @@ Public Class ControlsTests
     End Sub
 
     <Fact>
+    Public Sub NumInput_MaxAndMinTypes_StoreTheTypedLimitInTheirSlots()
+        PLC.SaveBase.Write(323164 + 7 * 8, 0.0) : PLC.SaveBase.Write(847444 + 7 * 8, 0.0)
+        ControlsRig.OnUi(Sub()
+                             For Each T In {Data_Type.Max, Data_Type.Min}
+                                 Dim Input As New TestNumInput With {.Type = T, .MaxNum = 10, .DecimalPlaces = 1}
+                                 Input.Addr = 7
+                                 Using F = ControlsRig.Host(Input)
+                                     ControlsRig.WithDialog(Of NumKeyPad)(Sub(P) ControlsRig.Enter(P, "2.5"), AddressOf Input.Press)
+                                 End Using
+                             Next
+                         End Sub)
+        Assert.Equal(2.5, PLC.SaveBase.ReadDouble(323164 + 7 * 8))
+        Assert.Equal(2.5, PLC.SaveBase.ReadDouble(847444 + 7 * 8))
+    End Sub
+
+    <Fact>
     Public Sub NumInput_ValueOutsideMaxMin_IsRefused_AndTheRegisterKeepsItsValue()
         Dim Msg As String = Nothing, StillOpen As Boolean
         ControlsRig.OnUi(Sub()

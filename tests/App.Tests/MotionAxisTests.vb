@@ -70,6 +70,10 @@ Public Class MotionAxisTests
         Assert.True(Wmx_Controler.Line2(X, Y, 1, 2, 100, Module1.Posi_Mode.相对))
         Assert.True(MotionRig.ScanUntil(Function() Not X.Busy AndAlso Not Y.Busy))
         Assert.Equal(1, X.Position, 6) : Assert.Equal(2, Y.Position, 6)
+        ' A servo dropped since the last scan: the controller refuses the start, Line2 says so and no axis is left busy.
+        Wmx_ControlerBase.CoreMotion.AxisControl.SetServoOn(Y.Num, 0)
+        Assert.False(Wmx_Controler.Line2(X, Y, 1, 2, 100, Module1.Posi_Mode.相对))
+        Assert.False(X.Busy)
     End Sub
 
     <Fact>

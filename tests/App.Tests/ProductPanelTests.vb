@@ -24,6 +24,10 @@ Public Class ProductPanelTests
                 Assert.Equal(80.5, Panle.Length)
                 Assert.Equal(2.25, Panle.ITO_U)
                 Assert.Equal(150000, PLC.DT(60000).L)
+                ' Before a chip is picked, the first chip's length and height have registers of their own.
+                Assert.Equal(60107, Input(F, "PlcNumInput12").Addr)
+                ProductRig.Enter(Input(F, "PlcNumInput23"), 1.5)
+                Assert.Equal(1.5, Panle.IC_Height(0))
 
                 ' Two chips: the picker offers both; the second one's X goes to its record.
                 ProductRig.Enter(Input(F, "PlcNumInput8"), 2)
