@@ -151,18 +151,16 @@ Partial Public Class DisControl
                                 For i1 = 0 To Old_Num.Count - 1
                                     If i1 > 0 Then
                                         For i2 = 0 To i1 - 1
-                                            Dim flag As Boolean = True
-                                            ' flag is always True, so each comparison reduces to
-                                            ' the bracketed condition. The If rejects an array
-                                            ' that starts before the other and ends strictly
-                                            ' between the other's start and end rows. For example,
-                                            ' rows 2–8 against rows 5–10 throws. Rows 2–12 against
-                                            ' 5–10 (nested) passes, and so does 2–4 against 5–10
+                                            ' The If rejects an array that starts before the other
+                                            ' and ends strictly between the other's start and end
+                                            ' rows. For example, rows 2–8 against rows 5–10 throws.
+                                            ' Rows 2–12 against 5–10 (nested) passes, and so does
+                                            ' 2–4 against 5–10
                                             ' (disjoint). The ElseIf applies when this array
                                             ' starts after the other one.
-                                            If flag = (Old_Num(i1).PosNum < Old_Num(i2).PosNum) AndAlso Not ((Old_Num(i1).EndPosNum < Old_Num(i2).PosNum AndAlso Old_Num(i1).EndPosNum < Old_Num(i2).EndPosNum) Or (Old_Num(i1).EndPosNum > Old_Num(i2).PosNum AndAlso Old_Num(i1).EndPosNum > Old_Num(i2).EndPosNum)) Then
+                                            If (Old_Num(i1).PosNum < Old_Num(i2).PosNum) AndAlso Not ((Old_Num(i1).EndPosNum < Old_Num(i2).PosNum AndAlso Old_Num(i1).EndPosNum < Old_Num(i2).EndPosNum) Or (Old_Num(i1).EndPosNum > Old_Num(i2).PosNum AndAlso Old_Num(i1).EndPosNum > Old_Num(i2).EndPosNum)) Then
                                                 Throw New ArgumentException($"Line{Old_Num(i1).PosNum} - {Old_Num(i1).EndPosNum} Array Overlap")
-                                            ElseIf flag = (Old_Num(i1).PosNum > Old_Num(i2).PosNum) AndAlso Not ((Old_Num(i1).EndPosNum > Old_Num(i2).PosNum AndAlso Old_Num(i1).EndPosNum > Old_Num(i2).EndPosNum) Or (Old_Num(i1).EndPosNum > Old_Num(i2).PosNum AndAlso Old_Num(i1).EndPosNum < Old_Num(i2).EndPosNum)) Then
+                                            ElseIf (Old_Num(i1).PosNum > Old_Num(i2).PosNum) AndAlso Not ((Old_Num(i1).EndPosNum > Old_Num(i2).PosNum AndAlso Old_Num(i1).EndPosNum > Old_Num(i2).EndPosNum) Or (Old_Num(i1).EndPosNum > Old_Num(i2).PosNum AndAlso Old_Num(i1).EndPosNum < Old_Num(i2).EndPosNum)) Then
                                                 Throw New ArgumentException($"Line{Old_Num(i1).PosNum} - {Old_Num(i1).EndPosNum} Array Overlap")
                                             End If
                                         Next
@@ -170,12 +168,11 @@ Partial Public Class DisControl
 
                                     If i1 < Old_Num.Count - 1 Then
                                         For i2 = i1 + 1 To Old_Num.Count - 1
-                                            Dim flag As Boolean = True
                                             ' These are the same two tests as above, applied
                                             ' against the arrays listed after i1.
-                                            If flag = (Old_Num(i1).PosNum < Old_Num(i2).PosNum) AndAlso Not ((Old_Num(i1).EndPosNum < Old_Num(i2).PosNum AndAlso Old_Num(i1).EndPosNum < Old_Num(i2).EndPosNum) Or (Old_Num(i1).EndPosNum > Old_Num(i2).PosNum AndAlso Old_Num(i1).EndPosNum > Old_Num(i2).EndPosNum)) Then
+                                            If (Old_Num(i1).PosNum < Old_Num(i2).PosNum) AndAlso Not ((Old_Num(i1).EndPosNum < Old_Num(i2).PosNum AndAlso Old_Num(i1).EndPosNum < Old_Num(i2).EndPosNum) Or (Old_Num(i1).EndPosNum > Old_Num(i2).PosNum AndAlso Old_Num(i1).EndPosNum > Old_Num(i2).EndPosNum)) Then
                                                 Throw New ArgumentException($"Line{Old_Num(i1).PosNum} - {Old_Num(i1).EndPosNum} Array Overlap")
-                                            ElseIf flag = (Old_Num(i1).PosNum > Old_Num(i2).PosNum) AndAlso Not ((Old_Num(i1).EndPosNum > Old_Num(i2).PosNum AndAlso Old_Num(i1).EndPosNum > Old_Num(i2).EndPosNum) Or (Old_Num(i1).EndPosNum > Old_Num(i2).PosNum AndAlso Old_Num(i1).EndPosNum < Old_Num(i2).EndPosNum)) Then
+                                            ElseIf (Old_Num(i1).PosNum > Old_Num(i2).PosNum) AndAlso Not ((Old_Num(i1).EndPosNum > Old_Num(i2).PosNum AndAlso Old_Num(i1).EndPosNum > Old_Num(i2).EndPosNum) Or (Old_Num(i1).EndPosNum > Old_Num(i2).PosNum AndAlso Old_Num(i1).EndPosNum < Old_Num(i2).EndPosNum)) Then
                                                 Throw New ArgumentException($"Line{Old_Num(i1).PosNum} - {Old_Num(i1).EndPosNum} Array Overlap")
                                             End If
                                         Next
@@ -193,12 +190,11 @@ Partial Public Class DisControl
                             ' test below can then never fire because i starts at 1.
                             Dim endc As Integer
                             For i = 1 To obj.Count - 1
-                                Dim flag As Boolean = True
-                                If flag = (TypeOf obj(i) Is Dispensing.DJ_SubEnd) Then
+                                If (TypeOf obj(i) Is Dispensing.DJ_SubEnd) Then
                                     Dim DJ_SubEnd1 As Dispensing.DJ_SubEnd = DirectCast(obj(i), Dispensing.DJ_SubEnd)
                                     DJ_SubEnd1.PosNum = i
                                     Old_DJSubEnd.Add(DJ_SubEnd1)
-                                ElseIf flag = (TypeOf obj(i) Is Dispensing.DJ_ProEnd) Then
+                                ElseIf (TypeOf obj(i) Is Dispensing.DJ_ProEnd) Then
                                     endc = i
                                 End If
                             Next
@@ -208,8 +204,7 @@ Partial Public Class DisControl
                             ' DJ_SubEnd before the next DJ_Sub.
                             Dim Rs As Boolean
                             For i = 1 To obj.Count - 1
-                                Dim flag As Boolean = True
-                                If flag = (TypeOf obj(i) Is Dispensing.DJ_Sub) Then
+                                If (TypeOf obj(i) Is Dispensing.DJ_Sub) Then
                                     Dim DJ_Sub1 As Dispensing.DJ_Sub = DirectCast(obj(i), Dispensing.DJ_Sub)
                                     ' A subroutine start on or before the last DJ_ProEnd row is
                                     ' rejected.
@@ -232,7 +227,7 @@ Partial Public Class DisControl
                                     End If
                                     DJ_Sub1.PosNum = i
                                     Old_DJSub.Add(DJ_Sub1)
-                                ElseIf flag = (TypeOf obj(i) Is Dispensing.DJ_SubEnd) Then
+                                ElseIf (TypeOf obj(i) Is Dispensing.DJ_SubEnd) Then
                                     Dim DJ_SubEnd1 As Dispensing.DJ_SubEnd = DirectCast(obj(i), Dispensing.DJ_SubEnd)
                                     If Rs = True Then
                                         Rs = False
@@ -690,10 +685,9 @@ Partial Public Class DisControl
                                 For i1 = 0 To Old_Num.Count - 1
                                     If i1 > 0 Then
                                         For i2 = 0 To i1 - 1
-                                            Dim flag As Boolean = True
-                                            If flag = (Old_Num(i1).PosNum < Old_Num(i2).PosNum) AndAlso Not ((Old_Num(i1).EndPosNum < Old_Num(i2).PosNum AndAlso Old_Num(i1).EndPosNum < Old_Num(i2).EndPosNum) Or (Old_Num(i1).EndPosNum > Old_Num(i2).PosNum AndAlso Old_Num(i1).EndPosNum > Old_Num(i2).EndPosNum)) Then
+                                            If (Old_Num(i1).PosNum < Old_Num(i2).PosNum) AndAlso Not ((Old_Num(i1).EndPosNum < Old_Num(i2).PosNum AndAlso Old_Num(i1).EndPosNum < Old_Num(i2).EndPosNum) Or (Old_Num(i1).EndPosNum > Old_Num(i2).PosNum AndAlso Old_Num(i1).EndPosNum > Old_Num(i2).EndPosNum)) Then
                                                 Throw New ArgumentException($"第{Old_Num(i1).PosNum} - {Old_Num(i1).EndPosNum}行阵列重叠")
-                                            ElseIf flag = (Old_Num(i1).PosNum > Old_Num(i2).PosNum) AndAlso Not ((Old_Num(i1).EndPosNum > Old_Num(i2).PosNum AndAlso Old_Num(i1).EndPosNum > Old_Num(i2).EndPosNum) Or (Old_Num(i1).EndPosNum > Old_Num(i2).PosNum AndAlso Old_Num(i1).EndPosNum < Old_Num(i2).EndPosNum)) Then
+                                            ElseIf (Old_Num(i1).PosNum > Old_Num(i2).PosNum) AndAlso Not ((Old_Num(i1).EndPosNum > Old_Num(i2).PosNum AndAlso Old_Num(i1).EndPosNum > Old_Num(i2).EndPosNum) Or (Old_Num(i1).EndPosNum > Old_Num(i2).PosNum AndAlso Old_Num(i1).EndPosNum < Old_Num(i2).EndPosNum)) Then
                                                 Throw New ArgumentException($"第{Old_Num(i1).PosNum} - {Old_Num(i1).EndPosNum}行阵列重叠")
                                             End If
                                         Next
@@ -701,10 +695,9 @@ Partial Public Class DisControl
 
                                     If i1 < Old_Num.Count - 1 Then
                                         For i2 = i1 + 1 To Old_Num.Count - 1
-                                            Dim flag As Boolean = True
-                                            If flag = (Old_Num(i1).PosNum < Old_Num(i2).PosNum) AndAlso Not ((Old_Num(i1).EndPosNum < Old_Num(i2).PosNum AndAlso Old_Num(i1).EndPosNum < Old_Num(i2).EndPosNum) Or (Old_Num(i1).EndPosNum > Old_Num(i2).PosNum AndAlso Old_Num(i1).EndPosNum > Old_Num(i2).EndPosNum)) Then
+                                            If (Old_Num(i1).PosNum < Old_Num(i2).PosNum) AndAlso Not ((Old_Num(i1).EndPosNum < Old_Num(i2).PosNum AndAlso Old_Num(i1).EndPosNum < Old_Num(i2).EndPosNum) Or (Old_Num(i1).EndPosNum > Old_Num(i2).PosNum AndAlso Old_Num(i1).EndPosNum > Old_Num(i2).EndPosNum)) Then
                                                 Throw New ArgumentException($"第{Old_Num(i1).PosNum} - {Old_Num(i1).EndPosNum}行阵列重叠")
-                                            ElseIf flag = (Old_Num(i1).PosNum > Old_Num(i2).PosNum) AndAlso Not ((Old_Num(i1).EndPosNum > Old_Num(i2).PosNum AndAlso Old_Num(i1).EndPosNum > Old_Num(i2).EndPosNum) Or (Old_Num(i1).EndPosNum > Old_Num(i2).PosNum AndAlso Old_Num(i1).EndPosNum < Old_Num(i2).EndPosNum)) Then
+                                            ElseIf (Old_Num(i1).PosNum > Old_Num(i2).PosNum) AndAlso Not ((Old_Num(i1).EndPosNum > Old_Num(i2).PosNum AndAlso Old_Num(i1).EndPosNum > Old_Num(i2).EndPosNum) Or (Old_Num(i1).EndPosNum > Old_Num(i2).PosNum AndAlso Old_Num(i1).EndPosNum < Old_Num(i2).EndPosNum)) Then
                                                 Throw New ArgumentException($"第{Old_Num(i1).PosNum} - {Old_Num(i1).EndPosNum}行阵列重叠")
                                             End If
                                         Next
@@ -720,12 +713,11 @@ Partial Public Class DisControl
                             ' starts at 1.
                             Dim endc As Integer
                             For i = 1 To obj.Count - 1
-                                Dim flag As Boolean = True
-                                If flag = (TypeOf obj(i) Is Dispensing.DJ_SubEnd) Then
+                                If (TypeOf obj(i) Is Dispensing.DJ_SubEnd) Then
                                     Dim DJ_SubEnd1 As Dispensing.DJ_SubEnd = DirectCast(obj(i), Dispensing.DJ_SubEnd)
                                     DJ_SubEnd1.PosNum = i
                                     Old_DJSubEnd.Add(DJ_SubEnd1)
-                                ElseIf flag = (TypeOf obj(i) Is Dispensing.DJ_ProEnd) Then
+                                ElseIf (TypeOf obj(i) Is Dispensing.DJ_ProEnd) Then
                                     endc = i
                                 End If
                             Next
@@ -734,8 +726,7 @@ Partial Public Class DisControl
                             ' inside that span is rejected as nesting.
                             Dim Rs As Boolean
                             For i = 1 To obj.Count - 1
-                                Dim flag As Boolean = True
-                                If flag = (TypeOf obj(i) Is Dispensing.DJ_Sub) Then
+                                If (TypeOf obj(i) Is Dispensing.DJ_Sub) Then
                                     Dim DJ_Sub1 As Dispensing.DJ_Sub = DirectCast(obj(i), Dispensing.DJ_Sub)
                                     If i <= endc Then
                                         Throw New ArgumentException($"第{i}行是子程序在结束点之前")
@@ -758,7 +749,7 @@ Partial Public Class DisControl
                                     End If
                                     DJ_Sub1.PosNum = i
                                     Old_DJSub.Add(DJ_Sub1)
-                                ElseIf flag = (TypeOf obj(i) Is Dispensing.DJ_SubEnd) Then
+                                ElseIf (TypeOf obj(i) Is Dispensing.DJ_SubEnd) Then
                                     Dim DJ_SubEnd1 As Dispensing.DJ_SubEnd = DirectCast(obj(i), Dispensing.DJ_SubEnd)
                                     If Rs = True Then
                                         Rs = False
