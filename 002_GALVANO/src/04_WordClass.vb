@@ -206,11 +206,11 @@ Public Class WordClass
                 ' Max and Min are Doubles in SaveBase at a fixed byte base, 8 bytes per address.
                 ' For example, addr 3 reads offset 323164 + 3 * 8 = 323188.
                 Case Data_Type.Max
-                    Return PLC.SaveBase.ReadDouble(323164 + addr * 8)
+                    Return PLC.SaveBase.ReadDouble(ResourceService.SaveBase.Max_No + addr * 8)
                 ' Same layout as Max, from a separate base. The setter writes to the same two
                 ' bases, so both tables stay consistent with reads.
                 Case Data_Type.Min
-                    Return PLC.SaveBase.ReadDouble(847444 + addr * 8)
+                    Return PLC.SaveBase.ReadDouble(ResourceService.SaveBase.Min_No + addr * 8)
                 ' Axis and encoder values come from the controller card, not from PLC memory.
                 Case Data_Type.Axis_Current_Speed
                     Return Wmx_ControlerBase.Card.Axis(addr).Current_Speed
@@ -401,9 +401,9 @@ Public Class WordClass
                 Case Data_Type.Max
                     ' CDbl turns Nothing into 0. A non-numeric string throws InvalidCastException
                     ' before the write.
-                    PLC.SaveBase.Write(323164 + addr * 8, CDbl(value))
+                    PLC.SaveBase.Write(ResourceService.SaveBase.Max_No + addr * 8, CDbl(value))
                 Case Data_Type.Min
-                    PLC.SaveBase.Write(847444 + addr * 8, CDbl(value))
+                    PLC.SaveBase.Write(ResourceService.SaveBase.Min_No + addr * 8, CDbl(value))
                 ' VB Case blocks do not fall through. Writing Axis_Position therefore does nothing
                 ' and never reaches the Axis_Encoder branch below.
                 Case Data_Type.Axis_Position

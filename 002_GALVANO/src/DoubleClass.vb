@@ -218,12 +218,12 @@ Public Class DoubleClass
                     ' Each address owns one 8-byte slot, matching the Double written. For example,
                     ' Addr = 3 writes at 323164 + 24 = 323188. Addr is a UShort, so Addr * 8 is
                     ' computed as Integer and peaks at 524280.
-                    PLC.SaveBase.Write(323164 + Addr * 8, value)
+                    PLC.SaveBase.Write(ResourceService.SaveBase.Max_No + Addr * 8, value)
                 Case Data_Type.Min
                     ' The Min table begins 524280 bytes (65535 slots) after the Max table. Max
                     ' addresses up to 65534 therefore stay clear of it, and both tables must keep
                     ' their 8-byte stride.
-                    PLC.SaveBase.Write(847444 + Addr * 8, value)
+                    PLC.SaveBase.Write(ResourceService.SaveBase.Min_No + Addr * 8, value)
                 Case Data_Type.Axis_Encoder
                     ' Writing ActualPos replaces the axis's actual position. The getter's
                     ' Axis_Encoder branch reads back the same member.
@@ -430,9 +430,9 @@ Public Class DoubleClass
                 Case Data_Type.Max
                     ' This reads the same slot the setter writes: 8 bytes at offset 323164 + Addr
                     ' * 8.
-                    Return PLC.SaveBase.ReadDouble(323164 + Addr * 8)
+                    Return PLC.SaveBase.ReadDouble(ResourceService.SaveBase.Max_No + Addr * 8)
                 Case Data_Type.Min
-                    Return PLC.SaveBase.ReadDouble(847444 + Addr * 8)
+                    Return PLC.SaveBase.ReadDouble(ResourceService.SaveBase.Min_No + Addr * 8)
                 ' These two types have no setter branch, so they can be read but never written.
                 Case Data_Type.Axis_Current_Speed
                     Return Wmx_ControlerBase.Card.Axis(Addr).Current_Speed

@@ -1136,13 +1136,13 @@ Partial Public Class PLC
                 ' 323164, so Addr 3 reads from 323164 + 3 × 8 = 323188. The Min table starts
                 ' 847444 − 323164 = 524280 bytes later, which is 65535 × 8. A Max Addr of 65535 or
                 ' more therefore reads from the Min table, so Addr must stay in 0 .. 65534 here.
-                OrigStr = (Format(SaveBase.ReadDouble(323164 + Addr * 8), DecimalPlaces))
+                OrigStr = (Format(SaveBase.ReadDouble(ResourceService.SaveBase.Max_No + Addr * 8), DecimalPlaces))
             '*****************************************
             Case Data_Type.Min
                 ' Min limits use the same 8-byte stride from byte 847444, so Addr 2 reads from
                 ' 847444 + 16 = 847460. Like Max, the stored value is already a Double, so it is
                 ' not divided by 10 ^ DecimalPlaces; DecimalPlaces only reaches Format.
-                OrigStr = (Format(SaveBase.ReadDouble(847444 + Addr * 8), DecimalPlaces))
+                OrigStr = (Format(SaveBase.ReadDouble(ResourceService.SaveBase.Min_No + Addr * 8), DecimalPlaces))
             '*****************************************
         End Select
 

@@ -302,11 +302,11 @@ Partial Public Class PLC
                 ' Each Max slot is one 8-byte Double in SaveBase, starting at offset 323164. For
                 ' example, Addr 3 reads offset 323164 + 3 * 8 = 323188. DTType and DecimalPlaces
                 ' are ignored here, so the stored Double comes back unscaled.
-                Return SaveBase.ReadDouble(323164 + (CInt(Addr) * 8))
+                Return SaveBase.ReadDouble(ResourceService.SaveBase.Max_No + (CInt(Addr) * 8))
             Case Data_Type.Min
                 ' Min slots use the same 8-byte stride, starting at offset 847444. For example,
                 ' Addr 3 reads offset 847468. No decimal scaling is applied.
-                Return SaveBase.ReadDouble(847444 + (CInt(Addr) * 8))
+                Return SaveBase.ReadDouble(ResourceService.SaveBase.Min_No + (CInt(Addr) * 8))
             Case Data_Type.Axis_Current_Speed
                 ' Axis and encoder values come straight from Wmx_ControlerBase.Card. Addr is used
                 ' as the axis index, and no decimal scaling is applied.
@@ -508,9 +508,9 @@ Partial Public Class PLC
                 ' This writes the raw Double at the same offset that GetValue reads for Max. Keep
                 ' the base offset and the stride of 8 in step with that read, or stored limits
                 ' will come back from the wrong slot.
-                SaveBase.Write(323164 + (CInt(Addr) * 8), value)
+                SaveBase.Write(ResourceService.SaveBase.Max_No + (CInt(Addr) * 8), value)
             Case Data_Type.Min
-                SaveBase.Write(847444 + (CInt(Addr) * 8), value)
+                SaveBase.Write(ResourceService.SaveBase.Min_No + (CInt(Addr) * 8), value)
             Case Data_Type.Axis_Encoder
                 ' The value is written to the axis unscaled and takes effect immediately. Any
                 ' rounding comes only from the property's own type.

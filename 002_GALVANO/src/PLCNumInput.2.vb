@@ -641,24 +641,24 @@ Partial Public Class PLCNumInput
                         Case Data_Type.Max
                             ' The value read here is used both as the keypad's starting value and
                             ' as the "from" value in the log.
-                            Dim nn As Double = SaveBase.ReadDouble(323164 + Addr * 8)
+                            Dim nn As Double = SaveBase.ReadDouble(ResourceService.SaveBase.Max_No + Addr * 8)
                             NumKeyPad.SourceValue = FormatDbl(nn, MyDecimalPlaces)
                             If NumKeyPad.ShowDialog(FindForm()) = Windows.Forms.DialogResult.OK Then
                                 ' The old value here is formatted with MyDecimalPlaces and the new
                                 ' one with DecimalPlaces.
                                 AddLog(LoginName & "修改" & LogName & "。原因：" & NumKeyPad.CauseString & "，" & ShowText & "地址[MA" & Addr & "]最大设定值由" & Format(nn, MyDecimalPlaces) & "变更为" & Format(NumKeyPad.NumOutput, DecimalPlaces), ProgramNum)
-                                SaveBase.Write(323164 + Addr * 8, NumKeyPad.NumOutput)
+                                SaveBase.Write(ResourceService.SaveBase.Max_No + Addr * 8, NumKeyPad.NumOutput)
                                 ' As in the other cases, listeners get the entered value.
                                 OnDataUpdate(NumKeyPad.NumOutput)
                             End If
                         ' This mirrors the Max case: same 8-byte slot layout per Addr, but its own
                         ' base offset.
                         Case Data_Type.Min
-                            Dim nn As Double = SaveBase.ReadDouble(847444 + Addr * 8)
+                            Dim nn As Double = SaveBase.ReadDouble(ResourceService.SaveBase.Min_No + Addr * 8)
                             NumKeyPad.SourceValue = FormatDbl(nn, MyDecimalPlaces)
                             If NumKeyPad.ShowDialog(FindForm()) = Windows.Forms.DialogResult.OK Then
                                 AddLog(LoginName & "修改" & LogName & "。原因：" & NumKeyPad.CauseString & "，" & ShowText & "地址[MA" & Addr & "]最小设定值由" & Format(nn, MyDecimalPlaces) & "变更为" & Format(NumKeyPad.NumOutput, DecimalPlaces), ProgramNum)
-                                SaveBase.Write(847444 + Addr * 8, NumKeyPad.NumOutput)
+                                SaveBase.Write(ResourceService.SaveBase.Min_No + Addr * 8, NumKeyPad.NumOutput)
                                 OnDataUpdate(NumKeyPad.NumOutput)
                             End If
                     End Select

@@ -419,11 +419,11 @@ Partial Public Class PLCNumInput
                 If AddrMaxMin = -1 Then
                     ' With AddrMaxMin -1 the entry follows Addr; entries are one Double, 8 bytes
                     ' apart, so Addr 10 reads offset 323164 + 10 * 8 = 323244.
-                    MyMax1 = PLC.SaveBase.ReadDouble(323164 + Addr * 8)
+                    MyMax1 = PLC.SaveBase.ReadDouble(ResourceService.SaveBase.Max_No + Addr * 8)
                 ElseIf AddrMaxMin >= 0 AndAlso AddrMaxMin <= 65534 Then
                     ' Here the entry follows AddrMaxMin instead of Addr: AddrMaxMin 5 reads offset
                     ' 323164 + 40 = 323204 whatever Addr is.
-                    MyMax1 = PLC.SaveBase.ReadDouble(323164 + AddrMaxMin * 8)
+                    MyMax1 = PLC.SaveBase.ReadDouble(ResourceService.SaveBase.Max_No + AddrMaxMin * 8)
                 End If
             End If
             Return MyMax1
@@ -591,9 +591,9 @@ Partial Public Class PLCNumInput
             If PLC.Runing Then
                 If AddrMaxMin = -1 Then
                     ' Addr 10 reads offset 847444 + 10 * 8 = 847524.
-                    MyMin1 = PLC.SaveBase.ReadDouble(847444 + Addr * 8)
+                    MyMin1 = PLC.SaveBase.ReadDouble(ResourceService.SaveBase.Min_No + Addr * 8)
                 ElseIf AddrMaxMin >= 0 AndAlso AddrMaxMin <= 65534 Then
-                    MyMin1 = PLC.SaveBase.ReadDouble(847444 + AddrMaxMin * 8)
+                    MyMin1 = PLC.SaveBase.ReadDouble(ResourceService.SaveBase.Min_No + AddrMaxMin * 8)
                 End If
             End If
             Return MyMin1

@@ -177,7 +177,7 @@ Public Class ControlsTests
 
     <Fact>
     Public Sub NumInput_MaxAndMinTypes_StoreTheTypedLimitInTheirSlots()
-        PLC.SaveBase.Write(323164 + 7 * 8, 0.0) : PLC.SaveBase.Write(847444 + 7 * 8, 0.0)
+        PLC.SaveBase.Write(ResourceService.SaveBase.Max_No + 7 * 8, 0.0) : PLC.SaveBase.Write(ResourceService.SaveBase.Min_No + 7 * 8, 0.0)
         ControlsRig.OnUi(Sub()
                              For Each T In {Data_Type.Max, Data_Type.Min}
                                  Dim Input As New TestNumInput With {.Type = T, .MaxNum = 10, .DecimalPlaces = 1}
@@ -187,8 +187,8 @@ Public Class ControlsTests
                                  End Using
                              Next
                          End Sub)
-        Assert.Equal(2.5, PLC.SaveBase.ReadDouble(323164 + 7 * 8))
-        Assert.Equal(2.5, PLC.SaveBase.ReadDouble(847444 + 7 * 8))
+        Assert.Equal(2.5, PLC.SaveBase.ReadDouble(ResourceService.SaveBase.Max_No + 7 * 8))
+        Assert.Equal(2.5, PLC.SaveBase.ReadDouble(ResourceService.SaveBase.Min_No + 7 * 8))
     End Sub
 
     <Fact>
