@@ -9,14 +9,14 @@ Public Class DispensingCXZ
     Private ReadOnly PathCommandPoint As List(Of PathIntplLookaheadCommandPoint)
 
     Public Shared Property AdvancedMotion As AdvancedMotion
-    Private Shared instanceCount As Integer
+    Private Shared InstanceCount As Integer
 
     ''' <summary>
     ''' AdvancedMotion is Shared: the first instance creates it and every later one uses it.
     ''' </summary>
     Public Sub New(AxisC As Wmx_Axis, AxisX As Wmx_Axis, AxisZ As Wmx_Axis, ByVal iDMC As Integer, Optional points As UInt32 = 10000)
         If AdvancedMotion Is Nothing Then AdvancedMotion = New AdvancedMotion(Wmx_ControlerBase.Wmx3Lib)
-        Threading.Interlocked.Increment(instanceCount)
+        Threading.Interlocked.Increment(InstanceCount)
         Me.AxisC = AxisC
         Me.AxisX = AxisX
         Me.AxisZ = AxisZ
@@ -44,7 +44,7 @@ Public Class DispensingCXZ
     Public Sub Close()
         ClearPath()
         ' The Shared AdvancedMotion that every instance uses is disposed only when the last instance closes.
-        If Threading.Interlocked.Decrement(instanceCount) = 0 Then
+        If Threading.Interlocked.Decrement(InstanceCount) = 0 Then
             AdvancedMotion.Dispose()
             AdvancedMotion = Nothing
         End If
