@@ -39,6 +39,14 @@ Public Class ControlsRig
             T.SetApartmentState(ApartmentState.STA)
             T.Start()
             Ready.WaitOne()
+            ' At the run's end the windows are closed and the loop left before Mono unloads the domain:
+            ' a thread aborted while it paints can hold the unload past its time limit.
+            AddHandler AppDomain.CurrentDomain.DomainUnload, Sub() Ui.Invoke(Sub()
+                                                                              For Each F In Application.OpenForms.Cast(Of Form)().ToList()
+                                                                                  F.Dispose()
+                                                                              Next
+                                                                              Application.ExitThread()
+                                                                          End Sub)
         End If
         Dim Err As Exception = Nothing
         Ui.Invoke(Sub()
