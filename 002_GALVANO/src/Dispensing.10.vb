@@ -99,10 +99,7 @@ Partial Public Class Dispensing
                         PathCommandPoint.Add(tempType)
 
                         '添加输出指令
-                        Dim temp As Integer
-                        ' temp has no initializer, so VB keeps its value between loop passes. It
-                        ' carries the last matched toggle index from one point to the next.
-                        OutEx(m, z, temp, outputParam)
+                        OutEx(m, z, outputParam)
                     Next
                     AddPath(H)
                 Next
@@ -173,8 +170,7 @@ Partial Public Class Dispensing
                         PathCommandPoint.Add(tempType)
 
                         ''添加输出指令
-                        Dim temp As Integer
-                        OutEx(m, z, temp, outputParam)
+                        OutEx(m, z, outputParam)
 
                     Next
                     AddPath(H)
@@ -271,8 +267,7 @@ Partial Public Class Dispensing
                         PathCommandPoint.Add(tempType)
 
                         ''添加输出指令
-                        Dim temp As Integer
-                        OutEx(m, z, temp, outputParam)
+                        OutEx(m, z, outputParam)
 
                     Next
                     AddPath(H)
@@ -359,8 +354,7 @@ Partial Public Class Dispensing
                         PathCommandPoint.Add(tempType)
 
                         ''添加输出指令
-                        Dim temp As Integer
-                        OutEx(m, z, temp, outputParam)
+                        OutEx(m, z, outputParam)
 
                     Next
 
@@ -408,7 +402,7 @@ Partial Public Class Dispensing
         StartDot.MoveSelect = MoveOffset.Num
     End Sub
 
-    Private Sub OutEx(i As Integer, k As Integer, ByRef HH As Integer, output As TrajectoryPlanning.OutputParam)
+    Private Sub OutEx(i As Integer, k As Integer, output As TrajectoryPlanning.OutputParam)
         ' Queues the output bits that trigger at motion point i * 1000 + k, directly after that
         ' point's command.
         If OutList.Count > 0 Then
@@ -445,8 +439,6 @@ Partial Public Class Dispensing
                                 ' Write the changed entry back into the list so the flipped state
                                 ' is read at the next point.
                                 OutList(L) = temp
-                                ' Remember where the match was found.
-                                HH = H
                                 Exit For
                             End If
                         Next

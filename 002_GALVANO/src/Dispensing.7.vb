@@ -245,9 +245,6 @@ Partial Public Class Dispensing
                 '下发点位
                 Dim DotNum As Integer = LineResult.motionData.Count \ 1000
                 Dim tail As Integer = LineResult.motionData.Count Mod 1000
-                ' OutIndex starts at 0 on every call and is shared by all chunks. OutEx gets the
-                ' chunk index and the in-chunk index separately.
-                Dim OutIndex As Integer
                 For i As Integer = 0 To DotNum
                     Dim dotnum1 As Integer
                     If i = DotNum Then
@@ -274,7 +271,7 @@ Partial Public Class Dispensing
                         ' the last point, and the next call starts from it.
                         Me.AxisC_EndAngle = LineResult.motionData(i * 1000 + j).C
                         Me.PathCommandPoint.Add(CommandPoint)
-                        Call OutEx(i, j, OutIndex, LineResult)
+                        Call OutEx(i, j, LineResult)
                     Next
                     Call AddPath(H)
                 Next
@@ -346,7 +343,6 @@ Partial Public Class Dispensing
                 '下发点位
                 Dim DotNum As Integer = LineResult.motionData.Count \ 1000
                 Dim tail As Integer = LineResult.motionData.Count Mod 1000
-                Dim OutIndex As Integer
                 For i As Integer = 0 To DotNum
                     Dim dotnum1 As Integer
                     If i = DotNum Then
@@ -374,7 +370,7 @@ Partial Public Class Dispensing
                         CommandPoint.SetSegmentCompositeVel = True
                         CommandPoint.SmoothRadius = Me.DJINIT.CornerRadial
                         Me.PathCommandPoint.Add(CommandPoint)
-                        Call OutEx(i, j, OutIndex, LineResult)
+                        Call OutEx(i, j, LineResult)
                     Next
                     Call AddPath(H)
                 Next

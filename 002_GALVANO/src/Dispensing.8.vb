@@ -186,7 +186,6 @@ Partial Public Class Dispensing
                 Dim ncount As Integer = size \ 1000
                 Dim last As Integer = size Mod 1000
                 Dim tempLast As Integer
-                Dim EDO As Integer
                 For i1 = 0 To ncount
 
                     If i1 = ncount Then
@@ -216,7 +215,7 @@ Partial Public Class Dispensing
                         ' starts its tool angle from where this arc left the C axis.
                         AxisC_EndAngle = info.motionData(i1 * 1000 + i).C
                         PathCommandPoint.Add(data_linear)
-                        OutEx(i1, i, EDO, info)
+                        OutEx(i1, i, info)
                     Next
                     ' AddPath(H) runs once after every chunk. When the point count is an exact
                     ' multiple of 1000, or zero, the final pass queues no segments but AddPath
@@ -285,7 +284,6 @@ Partial Public Class Dispensing
                 Dim ncount As Integer = size \ 1000
                 Dim last As Integer = size Mod 1000
                 Dim tempLast As Integer
-                Dim EDO As Integer
                 For i1 = 0 To ncount
 
                     If i1 = ncount Then
@@ -314,7 +312,7 @@ Partial Public Class Dispensing
                         data_linear.SetSegmentCompositeVel = True
                         data_linear.SmoothRadius = DJINIT.CornerRadial
                         PathCommandPoint.Add(data_linear)
-                        OutEx(i1, i, EDO, info)
+                        OutEx(i1, i, info)
                     Next
                     AddPath(H)
                 Next

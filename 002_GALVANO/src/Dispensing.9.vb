@@ -34,7 +34,6 @@ Partial Public Class Dispensing
                 If EndDot.Vel <= 0 Then Throw New System.ArgumentException("速度值不能为0")
                 Dim planInput As InputParam = New InputParam()
                 Dim planOutput = New OutputParam()
-                Dim cornerTime As Integer
                 ' Y and Z are negated for the planner. In the XY and XYZ modes they are negated
                 ' back when the axis targets are formed.
                 planInput.keyPoints.Add(New XYZABC(StartDot.Position.X, -StartDot.Position.Y, -StartDot.Position.Z, StartDot.A, StartDot.B, StartDot.C, 0))
@@ -94,7 +93,7 @@ Partial Public Class Dispensing
                         ContiHelixAsixXY.SetSegmentCompositeVel = True
                         ContiHelixAsixXY.SmoothRadius = DJINIT.CornerRadial
                         PathCommandPoint.Add(ContiHelixAsixXY)
-                        OutEx(j, k, cornerTime, planOutput)
+                        OutEx(j, k, planOutput)
                     Next
                     AddPath(H)
                 Next
@@ -113,7 +112,6 @@ Partial Public Class Dispensing
                 If EndDot.Vel <= 0 Then Throw New System.ArgumentException("速度值不能为0")
                 Dim planInput As InputParam = New InputParam()
                 Dim planOutput = New OutputParam()
-                Dim cornerTime As Integer
                 planInput.keyPoints.Add(New XYZABC(StartDot.Position.X, -StartDot.Position.Y, -StartDot.Position.Z, StartDot.A, StartDot.B, StartDot.C, 0))
                 planInput.keyPoints.Add(New XYZABC(EndDot.Position.X, -EndDot.Position.Y, -EndDot.Position.Z, EndDot.A, EndDot.B, EndDot.C, 0))
                 planInput.center.X = CenDot.Position.X
@@ -158,7 +156,7 @@ Partial Public Class Dispensing
                         ContiLineAsix.SetSegmentCompositeVel = True
                         ContiLineAsix.SmoothRadius = DJINIT.CornerRadial
                         PathCommandPoint.Add(ContiLineAsix)
-                        OutEx(j, k, cornerTime, planOutput)
+                        OutEx(j, k, planOutput)
                     Next
                     AddPath(H)
                 Next
@@ -174,7 +172,6 @@ Partial Public Class Dispensing
                 If EndDot.Vel <= 0 Then Throw New System.ArgumentException("速度值不能为0")
                 Dim planInput As InputParam = New InputParam()
                 Dim planOutput = New OutputParam()
-                Dim cornerTime As Integer
                 planInput.keyPoints.Add(New XYZABC(StartDot.Position.X, -StartDot.Position.Y, -StartDot.Position.Z, StartDot.A, StartDot.B, StartDot.C, 0))
                 planInput.keyPoints.Add(New XYZABC(EndDot.Position.X, -EndDot.Position.Y, -EndDot.Position.Z, EndDot.A, EndDot.B, EndDot.C, 0))
                 planInput.center.X = CenDot.Position.X
@@ -250,7 +247,7 @@ Partial Public Class Dispensing
                         ' call.
                         AxisC_EndAngle = planOutput.motionData(j * 1000 + k).C
                         PathCommandPoint.Add(ContiHelixAxix)
-                        OutEx(j, k, cornerTime, planOutput)
+                        OutEx(j, k, planOutput)
                     Next
                     AddPath(H)
                 Next
@@ -269,7 +266,6 @@ Partial Public Class Dispensing
                 If EndDot.Vel <= 0 Then Throw New System.ArgumentException("速度值不能为0")
                 Dim planInput As InputParam = New InputParam()
                 Dim planOutput = New OutputParam()
-                Dim cornerTime As Integer
                 ' In this mode C goes to the planner as 360 - C, so 90 becomes 270. The planned C
                 ' is sent to the axis unchanged.
                 planInput.keyPoints.Add(New XYZABC(StartDot.Position.X, -StartDot.Position.Y, -StartDot.Position.Z, StartDot.A, StartDot.B, 360 - StartDot.C, 0))
@@ -327,7 +323,7 @@ Partial Public Class Dispensing
                         ContiLineAxix.SetSegmentCompositeVel = True
                         ContiLineAxix.SmoothRadius = DJINIT.CornerRadial
                         PathCommandPoint.Add(ContiLineAxix)
-                        OutEx(j, k, cornerTime, planOutput)
+                        OutEx(j, k, planOutput)
                     Next
                     AddPath(H)
                 Next

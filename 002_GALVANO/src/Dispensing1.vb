@@ -98,8 +98,7 @@ Partial Public Class Dispensing
                         cmdP.SetSegmentCompositeVel = True
                         cmdP.SmoothRadius = DJINIT.CornerRadial
                         PathCommandPoint.Add(cmdP)
-                        Dim Index As Integer
-                        OutEx(i, j, Index, output)
+                        OutEx(i, j, output)
                     Next
                     AddPath(H)
                 Next
@@ -170,8 +169,7 @@ Partial Public Class Dispensing
                         cmdP.SetSegmentCompositeVel = True
                         cmdP.SmoothRadius = DJINIT.CornerRadial
                         PathCommandPoint.Add(cmdP)
-                        Dim Index As Integer
-                        OutEx(i, j, Index, output)
+                        OutEx(i, j, output)
                     Next
                     AddPath(H)
                 Next
@@ -271,8 +269,7 @@ Partial Public Class Dispensing
                         ' the last point sent. The next call starts from that angle.
                         AxisC_EndAngle = output.motionData(i * 1000 + j).C
                         PathCommandPoint.Add(cmdP)
-                        Dim Index As Integer
-                        OutEx(i, j, Index, output)
+                        OutEx(i, j, output)
                     Next
                     AddPath(H)
                 Next
@@ -360,8 +357,7 @@ Partial Public Class Dispensing
                         cmdP.SetSegmentCompositeVel = True
                         cmdP.SmoothRadius = DJINIT.CornerRadial
                         PathCommandPoint.Add(cmdP)
-                        Dim Index As Integer
-                        OutEx(i, j, Index, output)
+                        OutEx(i, j, output)
                     Next
                     AddPath(H)
                 Next
