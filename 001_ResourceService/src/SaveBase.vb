@@ -88,7 +88,7 @@ Public Class SaveBase
     Public Const Bit_No As Integer = UnitObj_No + UnitObject_AddrCount * UnitObj_Count + 4
     ''' <summary>
     ''' The flag word at Bit_No takes 2 bytes; RunState 1, Yield_MaxNum an Int32, User 88,
-    ''' Language_No 1, CloseProgram_No 2, State_No 2.
+    ''' Language_No 1, CloseProgram_No 2, State_No 4.
     ''' </summary>
     Public Const RunState As Integer = Bit_No + 2
     Public Const Yield_MaxNum As Integer = RunState + 1
@@ -97,7 +97,7 @@ Public Class SaveBase
     Public Const CloseProgram_No As Integer = Language_No + 1
     Public Const State_No As Integer = CloseProgram_No + 2
     ''' <summary>Production counts kept by AddOutCom: OK as Int32 at OutCom_No, NG at OutCom_No + 4.</summary>
-    Public Const OutCom_No As Integer = State_No + 2
+    Public Const OutCom_No As Integer = State_No + 4
 
     ''' <summary>
     ''' Total size of the shared block and the data file; a new region must go before this so
@@ -139,14 +139,14 @@ Public Class SaveBase
     End Enum
 
     ''' <summary>
-    ''' 16 flags per address: No 0–15 use State_No, 16–31 State_No + 1; State_No + 2 is OutCom_No.
+    ''' 16 flags per 2-byte word: No 0–15 use State_No, 16–31 State_No + 2; State_No + 4 is OutCom_No.
     ''' </summary>
     Default Public Property State(ByVal No As Integer) As Boolean
         Get
-            Return ReadBoolean(State_No + No \ 16, CByte(No Mod 16))
+            Return ReadBoolean(State_No + (No \ 16) * 2, CByte(No Mod 16))
         End Get
         Set(ByVal value As Boolean)
-            Write(State_No + No \ 16, CByte(No Mod 16), value)
+            Write(State_No + (No \ 16) * 2, CByte(No Mod 16), value)
         End Set
     End Property
 

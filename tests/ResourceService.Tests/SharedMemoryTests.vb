@@ -66,4 +66,18 @@ Public Class SharedMemoryTests
         Assert.True(A.ProduceLogUpdata)
         A.Close() : B.Close() : Service.Close()
     End Sub
+
+    <Fact>
+    Public Sub EachOfTheThirtyTwoStateFlagsHasItsOwnBit_OutsideTheCounts()
+        Dim Service As New SharedMemory
+        Service.Open("PLC", SaveBase.SaveNum)
+        Dim A = Client(Shm)
+        For Each No In {0, 8, 15, 16, 24, 31}
+            A(No) = True
+            Assert.Equal({No}, Enumerable.Range(0, 32).Where(Function(I) A(I)))
+            Assert.Equal(0, A.ReadInt32(SaveBase.OutCom_No))
+            A(No) = False
+        Next
+        A.Close() : Service.Close()
+    End Sub
 End Class
