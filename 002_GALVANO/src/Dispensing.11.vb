@@ -95,7 +95,7 @@ Partial Public Class Dispensing
                                 Y = Strs(i).Remove(0, 2)
                             ElseIf TEMP = Strs(i).StartsWith("Z=") Then
                                 Z = Strs(i).Remove(0, 2)
-                            ElseIf TEMP = (Dis.Mode = TableMode.XYZCAB AndAlso Strs(i).StartsWith("A=")) Then
+                            ElseIf TEMP = (Dis.Mode >= 5 AndAlso Strs(i).StartsWith("A=")) Then
                                 A = Strs(i).Remove(0, 2)
                             ElseIf TEMP = (Dis.Mode >= 5 AndAlso Strs(i).StartsWith("B=")) Then
                                 B = Strs(i).Remove(0, 2)
@@ -217,7 +217,7 @@ Partial Public Class Dispensing
                                 Y = Strs(i).Remove(0, 2)
                             ElseIf TEMP = Strs(i).StartsWith("Z=") Then
                                 Z = Strs(i).Remove(0, 2)
-                            ElseIf TEMP = (Dis.Mode = TableMode.XYZCAB AndAlso Strs(i).StartsWith("A=")) Then
+                            ElseIf TEMP = (Dis.Mode >= 5 AndAlso Strs(i).StartsWith("A=")) Then
                                 A = Strs(i).Remove(0, 2)
                             ElseIf TEMP = (Dis.Mode >= 5 AndAlso Strs(i).StartsWith("B=")) Then
                                 B = Strs(i).Remove(0, 2)

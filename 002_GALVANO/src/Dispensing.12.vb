@@ -51,7 +51,7 @@ Partial Public Class Dispensing
                                     Y = CDbl(TT(i).Remove(0, 2))
                                 Case TT(i).StartsWith("Z:")
                                     Z = CDbl(TT(i).Remove(0, 2))
-                                Case Dis.Mode = TableMode.XYZCAB AndAlso TT(i).StartsWith("A:")
+                                Case Dis.Mode >= TableMode.XYZCAB AndAlso TT(i).StartsWith("A:")
                                     A = CDbl(TT(i).Remove(0, 2))
                                 Case Dis.Mode >= TableMode.XYZCAB AndAlso TT(i).StartsWith("B:")
                                     B = CDbl(TT(i).Remove(0, 2))

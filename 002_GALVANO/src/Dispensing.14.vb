@@ -319,10 +319,10 @@ Partial Public Class Dispensing
                                     Y = cmp(i).Remove(0, 2)
                                 Case cmp(i).StartsWith(CCD03)
                                     Z = cmp(i).Remove(0, 2)
-                                Case Dis.Mode = TableMode.XYZCAB AndAlso cmp(i).StartsWith(CCD04)
+                                Case Dis.Mode >= TableMode.XYXYCAB AndAlso cmp(i).StartsWith(CCD04)
                                     A = cmp(i).Remove(0, 2)
-                                ' B and C are read under the same table-mode test that ToStr uses
-                                ' when writing them.
+                                ' A, B and C are read under the same table-mode test that ToStr
+                                ' uses when writing them.
                                 Case Dis.Mode >= TableMode.XYXYCAB AndAlso cmp(i).StartsWith(CCD05)
                                     B = cmp(i).Remove(0, 2)
                                 Case Dis.Mode >= TableMode.XYXYCAB AndAlso cmp(i).StartsWith(CCD15)

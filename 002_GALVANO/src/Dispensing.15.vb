@@ -83,9 +83,8 @@ Partial Public Class Dispensing
                             Y = Tmp(n).Remove(0, 2)
                         Case Tmp(n).StartsWith(EncodedStrings.Decode(116992))
                             Z = Tmp(n).Remove(0, 2)
-                        ' A is read only in XYZCAB mode, and B and C only when Mode is 5 or more.
-                        ' Otherwise they keep 0.
-                        Case Dis.Mode = TableMode.XYZCAB AndAlso Tmp(n).StartsWith(EncodedStrings.Decode(117000))
+                        ' A, B and C are read only when Mode is 5 or more. Otherwise they keep 0.
+                        Case Dis.Mode >= 5 AndAlso Tmp(n).StartsWith(EncodedStrings.Decode(117000))
                             A = Tmp(n).Remove(0, 2)
                         Case Dis.Mode >= 5 AndAlso Tmp(n).StartsWith(EncodedStrings.Decode(117008))
                             B = Tmp(n).Remove(0, 2)

@@ -83,6 +83,21 @@ Public Class DispensingTextTests
     End Sub
 
     <Fact>
+    Public Sub Rotary_A_reads_back_in_every_mode_that_writes_it()
+        Dim Dis = DispensingRig.Dis
+        Dim Mode = Dis.Mode
+        Try
+            Dis.Mode = Dispensing.TableMode.XYZCA
+            For Each Obj As Object In {New Dispensing.DJ_Move With {.A = 30}, New Dispensing.DJ_Start With {.A = 30}, New Dispensing.DJ_Line With {.A = 30}, New Dispensing.DJ_AOI With {.A = 30}}
+                Dim Back = Dispensing.DJ_SetStr(Dispensing.DJ_GetStr(Obj, Dis), Dis)
+                Assert.Equal(30.0, CDbl(Back.GetType().GetField("A").GetValue(Back)))
+            Next
+        Finally
+            Dis.Mode = Mode
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub Missing_fields_take_the_defaults()
         Dim Dis = DispensingRig.Dis
         Dim Dot = CType(Dispensing.DJ_SetStr("DJ_Dot" & vbTab & "X=3", Dis), Dispensing.DJ_Dot)
