@@ -1103,7 +1103,7 @@ Partial Public Class PLC
                 ' axis entries apply.
                 If Wmx_ControlerBase.Enable Then
 
-                    OrigStr = Format(Wmx_ControlerBase.Card.Encoder(Addr).ActVel, DecimalPlaces)
+                    OrigStr = Format(Wmx_ControlerBase.Card.Encoder(Addr).EncoderPos, DecimalPlaces)
                 End If
             '*****************************************
             Case Data_Type.Axis_Position

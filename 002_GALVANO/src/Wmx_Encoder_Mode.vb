@@ -61,17 +61,5 @@ Namespace GALVANO
                 EncoderPos(PPR) = value
             End Set
         End Property
-        ''' <summary>Speed in counts per second, from the change of EncoderPos since the last read.</summary>
-        Public ReadOnly Property ActVel As Double
-            Get
-                Dim P As Double = EncoderPos(), T As Double = VelClock.Elapsed.TotalSeconds
-                If T > 0 AndAlso VelClock.IsRunning Then MyActVel = (P - VelPos) / T
-                VelPos = P
-                VelClock.Restart()
-                Return MyActVel
-            End Get
-        End Property
-        Private ReadOnly VelClock As New Stopwatch
-        Private VelPos, MyActVel As Double
     End Class
 End Namespace
