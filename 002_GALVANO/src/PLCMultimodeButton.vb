@@ -725,7 +725,7 @@ Public Class PLCMultimodeButton
                             Else
                                 ' A new row gets the text in the positions used for English, and
                                 ' the other text arguments are empty.
-                                PLC.IO_db.Add(a, Bit_Type.X.ToString, "", Remarks, Explain, "")
+                                PLC.IO_db.Add(a, Bit_Type.X.ToString, "", "", Remarks, Explain)
                             End If
 
                         Case Else
@@ -756,7 +756,7 @@ Public Class PLCMultimodeButton
                                 PLC.IO_db._repository.UpdateAsync(df(0), Nothing).Wait()
 
                             Else
-                                PLC.IO_db.Add(a, Bit_Type.Y.ToString, "", Remarks, Explain, "")
+                                PLC.IO_db.Add(a, Bit_Type.Y.ToString, "", "", Remarks, Explain)
                             End If
 
                         Case Else
@@ -786,7 +786,7 @@ Public Class PLCMultimodeButton
                                 PLC.IO_db._repository.UpdateAsync(df(0), Nothing).Wait()
 
                             Else
-                                PLC.IO_db.Add(a, Bit_Type.R.ToString, "", Remarks, Explain, "")
+                                PLC.IO_db.Add(a, Bit_Type.R.ToString, "", "", Remarks, Explain)
                             End If
 
                         Case Else
@@ -816,7 +816,7 @@ Public Class PLCMultimodeButton
                                 PLC.IO_db._repository.UpdateAsync(df(0), Nothing).Wait()
 
                             Else
-                                PLC.IO_db.Add(a, Bit_Type.HR.ToString, "", Remarks, Explain, "")
+                                PLC.IO_db.Add(a, Bit_Type.HR.ToString, "", "", Remarks, Explain)
                             End If
 
                         Case Else
@@ -846,7 +846,7 @@ Public Class PLCMultimodeButton
                                 PLC.IO_db._repository.UpdateAsync(df(0), Nothing).Wait()
 
                             Else
-                                PLC.IO_db.Add(a, Bit_Type.S.ToString, "", Remarks, Explain, "")
+                                PLC.IO_db.Add(a, Bit_Type.S.ToString, "", "", Remarks, Explain)
                             End If
 
                         Case Else
@@ -874,7 +874,7 @@ Public Class PLCMultimodeButton
                                 PLC.IO_db._repository.UpdateAsync(df(0), Nothing).Wait()
 
                             Else
-                                PLC.IO_db.Add(a, Bit_Type.L.ToString, "", Remarks, Explain, "")
+                                PLC.IO_db.Add(a, Bit_Type.L.ToString, "", "", Remarks, Explain)
                             End If
 
                         Case Else
@@ -905,7 +905,7 @@ Public Class PLCMultimodeButton
                                 PLC.IO_db._repository.UpdateAsync(df(0), Nothing).Wait()
 
                             Else
-                                PLC.IO_db.Add(a, Bit_Type.DT.ToString, "", Remarks, Explain, "")
+                                PLC.IO_db.Add(a, Bit_Type.DT.ToString, "", "", Remarks, Explain)
                             End If
 
                         Case Else
@@ -934,7 +934,7 @@ Public Class PLCMultimodeButton
                                 PLC.IO_db._repository.UpdateAsync(df(0), Nothing).Wait()
 
                             Else
-                                PLC.IO_db.Add(a, Bit_Type.LW.ToString, "", Remarks, Explain, "")
+                                PLC.IO_db.Add(a, Bit_Type.LW.ToString, "", "", Remarks, Explain)
                             End If
 
                         Case Else
@@ -964,7 +964,7 @@ Public Class PLCMultimodeButton
                                 PLC.IO_db._repository.UpdateAsync(df(0), Nothing).Wait()
 
                             Else
-                                PLC.IO_db.Add(a, Bit_Type.T.ToString, "", Remarks, Explain, "")
+                                PLC.IO_db.Add(a, Bit_Type.T.ToString, "", "", Remarks, Explain)
                             End If
 
                         Case Else
@@ -993,7 +993,7 @@ Public Class PLCMultimodeButton
                                 PLC.IO_db._repository.UpdateAsync(df(0), Nothing).Wait()
 
                             Else
-                                PLC.IO_db.Add(a, Bit_Type.CT.ToString, "", Remarks, Explain, "")
+                                PLC.IO_db.Add(a, Bit_Type.CT.ToString, "", "", Remarks, Explain)
                             End If
 
                         Case Else

@@ -38,7 +38,7 @@ Partial Public Class PLCNumInput
                                 ' The two language branches pass Remarks and Explain in different
                                 ' argument positions of Add. Keep them in step with Add's
                                 ' parameter order, and leave the unused slots as empty strings.
-                                IO_db.Add(Addr, Bit_Type.X.ToString, "", Remarks, Explain, "")
+                                IO_db.Add(Addr, Bit_Type.X.ToString, "", "", Remarks, Explain)
                             End If
                         Case Else
                             If list1.Count > 0 Then
@@ -60,7 +60,7 @@ Partial Public Class PLCNumInput
                                 list1(0).E_EN = Explain
                                 IO_db._repository.UpdateAsync(list1(0), Nothing).Wait()
                             Else
-                                IO_db.Add(Addr, Bit_Type.Y.ToString, "", Remarks, Explain, "")
+                                IO_db.Add(Addr, Bit_Type.Y.ToString, "", "", Remarks, Explain)
                             End If
                         Case Else
                             If list1.Count > 0 Then
@@ -72,9 +72,8 @@ Partial Public Class PLCNumInput
                             End If
                     End Select
                 Case Data_Type.WR
-                    ' Relay areas are looked up by their stored Chinese type names. Inputs and
-                    ' outputs are looked up by letter.
-                    Dim list = IO_db._repository.GetListAsync(Of Io_row)(Function(p) p.Addr = Addr AndAlso p.Type = "辅助继电器", 0, 50, False, Nothing).Result.Item1
+                    ' Every area is looked up by the letter that Add stores, as Io_db's readers do.
+                    Dim list = IO_db._repository.GetListAsync(Of Io_row)(Function(p) p.Addr = Addr AndAlso p.Type = "R", 0, 50, False, Nothing).Result.Item1
                     Dim list1 = list.OrderBy(Function(p) p.Addr).ToList
                     Select Case Language.SysLanguage
                         Case Language.LanguageEnum.英文
@@ -83,7 +82,7 @@ Partial Public Class PLCNumInput
                                 list1(0).E_EN = Explain
                                 IO_db._repository.UpdateAsync(list1(0), Nothing).Wait()
                             Else
-                                IO_db.Add(Addr, Bit_Type.R.ToString, "", Remarks, Explain, "")
+                                IO_db.Add(Addr, Bit_Type.R.ToString, "", "", Remarks, Explain)
                             End If
                         Case Else
                             If list1.Count > 0 Then
@@ -95,7 +94,7 @@ Partial Public Class PLCNumInput
                             End If
                     End Select
                 Case Data_Type.WHR
-                    Dim list = IO_db._repository.GetListAsync(Of Io_row)(Function(p) p.Addr = Addr AndAlso p.Type = "保持型辅助继电器", 0, 50, False, Nothing).Result.Item1
+                    Dim list = IO_db._repository.GetListAsync(Of Io_row)(Function(p) p.Addr = Addr AndAlso p.Type = "HR", 0, 50, False, Nothing).Result.Item1
                     Dim list1 = list.OrderBy(Function(p) p.Addr).ToList
                     Select Case Language.SysLanguage
                         Case Language.LanguageEnum.英文
@@ -104,7 +103,7 @@ Partial Public Class PLCNumInput
                                 list1(0).E_EN = Explain
                                 IO_db._repository.UpdateAsync(list1(0), Nothing).Wait()
                             Else
-                                IO_db.Add(Addr, Bit_Type.HR.ToString, "", Remarks, Explain, "")
+                                IO_db.Add(Addr, Bit_Type.HR.ToString, "", "", Remarks, Explain)
                             End If
                         Case Else
                             If list1.Count > 0 Then
@@ -116,7 +115,7 @@ Partial Public Class PLCNumInput
                             End If
                     End Select
                 Case Data_Type.WS
-                    Dim list = IO_db._repository.GetListAsync(Of Io_row)(Function(p) p.Addr = Addr AndAlso p.Type = "步进继电器", 0, 50, False, Nothing).Result.Item1
+                    Dim list = IO_db._repository.GetListAsync(Of Io_row)(Function(p) p.Addr = Addr AndAlso p.Type = "S", 0, 50, False, Nothing).Result.Item1
                     Dim list1 = list.OrderBy(Function(p) p.Addr).ToList
                     Select Case Language.SysLanguage
                         Case Language.LanguageEnum.英文
@@ -125,7 +124,7 @@ Partial Public Class PLCNumInput
                                 list1(0).E_EN = Explain
                                 IO_db._repository.UpdateAsync(list1(0), Nothing).Wait()
                             Else
-                                IO_db.Add(Addr, Bit_Type.S.ToString, "", Remarks, Explain, "")
+                                IO_db.Add(Addr, Bit_Type.S.ToString, "", "", Remarks, Explain)
                             End If
                         Case Else
                             If list1.Count > 0 Then
@@ -137,7 +136,7 @@ Partial Public Class PLCNumInput
                             End If
                     End Select
                 Case Data_Type.WL
-                    Dim list = IO_db._repository.GetListAsync(Of Io_row)(Function(p) p.Addr = Addr AndAlso p.Type = "特殊继电器", 0, 50, False, Nothing).Result.Item1
+                    Dim list = IO_db._repository.GetListAsync(Of Io_row)(Function(p) p.Addr = Addr AndAlso p.Type = "L", 0, 50, False, Nothing).Result.Item1
                     Dim list1 = list.OrderBy(Function(p) p.Addr).ToList
                     Select Case Language.SysLanguage
                         Case Language.LanguageEnum.英文
@@ -146,7 +145,7 @@ Partial Public Class PLCNumInput
                                 list1(0).E_EN = Explain
                                 IO_db._repository.UpdateAsync(list1(0), Nothing).Wait()
                             Else
-                                IO_db.Add(Addr, Bit_Type.L.ToString, "", Remarks, Explain, "")
+                                IO_db.Add(Addr, Bit_Type.L.ToString, "", "", Remarks, Explain)
                             End If
                         Case Else
                             If list1.Count > 0 Then
@@ -162,7 +161,7 @@ Partial Public Class PLCNumInput
                     ' both hit record 12, and -0.5 becomes -1. The floored value is also what Add
                     ' stores for a new row.
                     Dim addrInt = Int(Addr)
-                    Dim list = IO_db._repository.GetListAsync(Of Io_row)(Function(p) p.Addr = addrInt AndAlso p.Type = "数据寄存器", 0, 50, False, Nothing).Result.Item1
+                    Dim list = IO_db._repository.GetListAsync(Of Io_row)(Function(p) p.Addr = addrInt AndAlso p.Type = "DT", 0, 50, False, Nothing).Result.Item1
                     Dim list1 = list.OrderBy(Function(p) p.Addr).ToList
                     Select Case Language.SysLanguage
                         Case Language.LanguageEnum.英文
@@ -171,7 +170,7 @@ Partial Public Class PLCNumInput
                                 list1(0).E_EN = Explain
                                 IO_db._repository.UpdateAsync(list1(0), Nothing).Wait()
                             Else
-                                IO_db.Add(addrInt, Bit_Type.DT.ToString, "", Remarks, Explain, "")
+                                IO_db.Add(addrInt, Bit_Type.DT.ToString, "", "", Remarks, Explain)
                             End If
                         Case Else
                             If list1.Count > 0 Then
@@ -184,7 +183,7 @@ Partial Public Class PLCNumInput
                     End Select
                 Case Data_Type.LW
                     Dim addrInt = Int(Addr)
-                    Dim list = IO_db._repository.GetListAsync(Of Io_row)(Function(p) p.Addr = addrInt AndAlso p.Type = "链接寄存器", 0, 50, False, Nothing).Result.Item1
+                    Dim list = IO_db._repository.GetListAsync(Of Io_row)(Function(p) p.Addr = addrInt AndAlso p.Type = "LW", 0, 50, False, Nothing).Result.Item1
                     Dim list1 = list.OrderBy(Function(p) p.Addr).ToList
                     Select Case Language.SysLanguage
                         Case Language.LanguageEnum.英文
@@ -193,7 +192,7 @@ Partial Public Class PLCNumInput
                                 list1(0).E_EN = Explain
                                 IO_db._repository.UpdateAsync(list1(0), Nothing).Wait()
                             Else
-                                IO_db.Add(addrInt, Bit_Type.LW.ToString, "", Remarks, Explain, "")
+                                IO_db.Add(addrInt, Bit_Type.LW.ToString, "", "", Remarks, Explain)
                             End If
                         Case Else
                             If list1.Count > 0 Then
@@ -208,7 +207,7 @@ Partial Public Class PLCNumInput
                 ' timer number. Editing the text from any of them changes it for all.
                 Case Data_Type.T_SV, Data_Type.T_SV1, Data_Type.T_EV
                     Dim addrInt = Int(Addr)
-                    Dim list = IO_db._repository.GetListAsync(Of Io_row)(Function(p) p.Addr = addrInt AndAlso p.Type = "定时器", 0, 50, False, Nothing).Result.Item1
+                    Dim list = IO_db._repository.GetListAsync(Of Io_row)(Function(p) p.Addr = addrInt AndAlso p.Type = "T", 0, 50, False, Nothing).Result.Item1
                     Dim list1 = list.OrderBy(Function(p) p.Addr).ToList
                     Select Case Language.SysLanguage
                         Case Language.LanguageEnum.英文
@@ -217,7 +216,7 @@ Partial Public Class PLCNumInput
                                 list1(0).E_EN = Explain
                                 IO_db._repository.UpdateAsync(list1(0), Nothing).Wait()
                             Else
-                                IO_db.Add(addrInt, Bit_Type.T.ToString, "", Remarks, Explain, "")
+                                IO_db.Add(addrInt, Bit_Type.T.ToString, "", "", Remarks, Explain)
                             End If
                         Case Else
                             If list1.Count > 0 Then
@@ -232,7 +231,7 @@ Partial Public Class PLCNumInput
                 ' number.
                 Case Data_Type.C_SV, Data_Type.C_EV
                     Dim addrInt = Int(Addr)
-                    Dim list = IO_db._repository.GetListAsync(Of Io_row)(Function(p) p.Addr = addrInt AndAlso p.Type = "计数器", 0, 50, False, Nothing).Result.Item1
+                    Dim list = IO_db._repository.GetListAsync(Of Io_row)(Function(p) p.Addr = addrInt AndAlso p.Type = "CT", 0, 50, False, Nothing).Result.Item1
                     Dim list1 = list.OrderBy(Function(p) p.Addr).ToList
                     Select Case Language.SysLanguage
                         Case Language.LanguageEnum.英文
@@ -241,7 +240,7 @@ Partial Public Class PLCNumInput
                                 list1(0).E_EN = Explain
                                 IO_db._repository.UpdateAsync(list1(0), Nothing).Wait()
                             Else
-                                IO_db.Add(addrInt, Bit_Type.CT.ToString, "", Remarks, Explain, "")
+                                IO_db.Add(addrInt, Bit_Type.CT.ToString, "", "", Remarks, Explain)
                             End If
                         Case Else
                             If list1.Count > 0 Then

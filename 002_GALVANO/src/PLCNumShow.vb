@@ -278,7 +278,7 @@ Public Class PLCNumShow
                             ' completes, and its failures reach the Catch. If no row
                             ' exists, a new row is added with text only in the current language's
                             ' slots.
-                            If Tem.Count > 0 Then Tem(0).R_EN = Remarks : Tem(0).E_EN = Explain : IO_db._repository.UpdateAsync(Tem(0), Nothing).Wait() Else IO_db.Add(AddrValue, Bit_Type.X.ToString, "", Remarks, Explain, "")
+                            If Tem.Count > 0 Then Tem(0).R_EN = Remarks : Tem(0).E_EN = Explain : IO_db._repository.UpdateAsync(Tem(0), Nothing).Wait() Else IO_db.Add(AddrValue, Bit_Type.X.ToString, "", "", Remarks, Explain)
                         Case Else
                             If Tem.Count > 0 Then Tem(0).R_CN = Remarks : Tem(0).E_CN = Explain : IO_db._repository.UpdateAsync(Tem(0), Nothing).Wait() Else IO_db.Add(AddrValue, Bit_Type.X.ToString, Remarks, Explain, "", "")
                     End Select
@@ -288,7 +288,7 @@ Public Class PLCNumShow
                     Dim Tem = IO_db._repository.GetListAsync(Of Io_row)(Function(s) s.Addr = AddrValue AndAlso s.Type = "Y", 0, 50, False, Nothing).Result.Item1.OrderBy(Function(s) s.Addr).ToList
                     Select Case SysLanguage
                         Case Language.LanguageEnum.英文
-                            If Tem.Count > 0 Then Tem(0).R_EN = Remarks : Tem(0).E_EN = Explain : IO_db._repository.UpdateAsync(Tem(0), Nothing).Wait() Else IO_db.Add(AddrValue, Bit_Type.Y.ToString, "", Remarks, Explain, "")
+                            If Tem.Count > 0 Then Tem(0).R_EN = Remarks : Tem(0).E_EN = Explain : IO_db._repository.UpdateAsync(Tem(0), Nothing).Wait() Else IO_db.Add(AddrValue, Bit_Type.Y.ToString, "", "", Remarks, Explain)
                         Case Else
                             If Tem.Count > 0 Then Tem(0).R_CN = Remarks : Tem(0).E_CN = Explain : IO_db._repository.UpdateAsync(Tem(0), Nothing).Wait() Else IO_db.Add(AddrValue, Bit_Type.Y.ToString, Remarks, Explain, "", "")
                     End Select
@@ -298,7 +298,7 @@ Public Class PLCNumShow
                     Dim Tem = IO_db._repository.GetListAsync(Of Io_row)(Function(s) s.Addr = AddrValue AndAlso s.Type = "R", 0, 50, False, Nothing).Result.Item1.OrderBy(Function(s) s.Addr).ToList
                     Select Case SysLanguage
                         Case Language.LanguageEnum.英文
-                            If Tem.Count > 0 Then Tem(0).R_EN = Remarks : Tem(0).E_EN = Explain : IO_db._repository.UpdateAsync(Tem(0), Nothing).Wait() Else IO_db.Add(AddrValue, Bit_Type.R.ToString, "", Remarks, Explain, "")
+                            If Tem.Count > 0 Then Tem(0).R_EN = Remarks : Tem(0).E_EN = Explain : IO_db._repository.UpdateAsync(Tem(0), Nothing).Wait() Else IO_db.Add(AddrValue, Bit_Type.R.ToString, "", "", Remarks, Explain)
                         Case Else
                             If Tem.Count > 0 Then Tem(0).R_CN = Remarks : Tem(0).E_CN = Explain : IO_db._repository.UpdateAsync(Tem(0), Nothing).Wait() Else IO_db.Add(AddrValue, Bit_Type.R.ToString, Remarks, Explain, "", "")
                     End Select
@@ -309,7 +309,7 @@ Public Class PLCNumShow
                     Dim Tem = IO_db._repository.GetListAsync(Of Io_row)(Function(s) s.Addr = AddrValue AndAlso s.Type = "HR", 0, 50, False, Nothing).Result.Item1.OrderBy(Function(s) s.Addr).ToList
                     Select Case SysLanguage
                         Case Language.LanguageEnum.英文
-                            If Tem.Count > 0 Then Tem(0).R_EN = Remarks : Tem(0).E_EN = Explain : IO_db._repository.UpdateAsync(Tem(0), Nothing).Wait() Else IO_db.Add(AddrValue, Bit_Type.HR.ToString, "", Remarks, Explain, "")
+                            If Tem.Count > 0 Then Tem(0).R_EN = Remarks : Tem(0).E_EN = Explain : IO_db._repository.UpdateAsync(Tem(0), Nothing).Wait() Else IO_db.Add(AddrValue, Bit_Type.HR.ToString, "", "", Remarks, Explain)
                         Case Else
                             If Tem.Count > 0 Then Tem(0).R_CN = Remarks : Tem(0).E_CN = Explain : IO_db._repository.UpdateAsync(Tem(0), Nothing).Wait() Else IO_db.Add(AddrValue, Bit_Type.HR.ToString, Remarks, Explain, "", "")
                     End Select
@@ -319,7 +319,7 @@ Public Class PLCNumShow
                     Dim Tem = IO_db._repository.GetListAsync(Of Io_row)(Function(s) s.Addr = AddrValue AndAlso s.Type = "S", 0, 50, False, Nothing).Result.Item1.OrderBy(Function(s) s.Addr).ToList
                     Select Case SysLanguage
                         Case Language.LanguageEnum.英文
-                            If Tem.Count > 0 Then Tem(0).R_EN = Remarks : Tem(0).E_EN = Explain : IO_db._repository.UpdateAsync(Tem(0), Nothing).Wait() Else IO_db.Add(AddrValue, Bit_Type.S.ToString, "", Remarks, Explain, "")
+                            If Tem.Count > 0 Then Tem(0).R_EN = Remarks : Tem(0).E_EN = Explain : IO_db._repository.UpdateAsync(Tem(0), Nothing).Wait() Else IO_db.Add(AddrValue, Bit_Type.S.ToString, "", "", Remarks, Explain)
                         Case Else
                             If Tem.Count > 0 Then Tem(0).R_CN = Remarks : Tem(0).E_CN = Explain : IO_db._repository.UpdateAsync(Tem(0), Nothing).Wait() Else IO_db.Add(AddrValue, Bit_Type.S.ToString, Remarks, Explain, "", "")
                     End Select
@@ -329,7 +329,7 @@ Public Class PLCNumShow
                     Dim Tem = IO_db._repository.GetListAsync(Of Io_row)(Function(s) s.Addr = AddrValue AndAlso s.Type = "L", 0, 50, False, Nothing).Result.Item1.OrderBy(Function(s) s.Addr).ToList
                     Select Case SysLanguage
                         Case Language.LanguageEnum.英文
-                            If Tem.Count > 0 Then Tem(0).R_EN = Remarks : Tem(0).E_EN = Explain : IO_db._repository.UpdateAsync(Tem(0), Nothing).Wait() Else IO_db.Add(AddrValue, Bit_Type.L.ToString, "", Remarks, Explain, "")
+                            If Tem.Count > 0 Then Tem(0).R_EN = Remarks : Tem(0).E_EN = Explain : IO_db._repository.UpdateAsync(Tem(0), Nothing).Wait() Else IO_db.Add(AddrValue, Bit_Type.L.ToString, "", "", Remarks, Explain)
                         Case Else
                             If Tem.Count > 0 Then Tem(0).R_CN = Remarks : Tem(0).E_CN = Explain : IO_db._repository.UpdateAsync(Tem(0), Nothing).Wait() Else IO_db.Add(AddrValue, Bit_Type.L.ToString, Remarks, Explain, "", "")
                     End Select
@@ -339,7 +339,7 @@ Public Class PLCNumShow
                     Dim Tem = IO_db._repository.GetListAsync(Of Io_row)(Function(s) s.Addr = AddrValue AndAlso s.Type = "DT", 0, 50, False, Nothing).Result.Item1.OrderBy(Function(s) s.Addr).ToList
                     Select Case SysLanguage
                         Case Language.LanguageEnum.英文
-                            If Tem.Count > 0 Then Tem(0).R_EN = Remarks : Tem(0).E_EN = Explain : IO_db._repository.UpdateAsync(Tem(0), Nothing).Wait() Else IO_db.Add(AddrValue, Bit_Type.DT.ToString, "", Remarks, Explain, "")
+                            If Tem.Count > 0 Then Tem(0).R_EN = Remarks : Tem(0).E_EN = Explain : IO_db._repository.UpdateAsync(Tem(0), Nothing).Wait() Else IO_db.Add(AddrValue, Bit_Type.DT.ToString, "", "", Remarks, Explain)
                         Case Else
                             If Tem.Count > 0 Then Tem(0).R_CN = Remarks : Tem(0).E_CN = Explain : IO_db._repository.UpdateAsync(Tem(0), Nothing).Wait() Else IO_db.Add(AddrValue, Bit_Type.DT.ToString, Remarks, Explain, "", "")
                     End Select
@@ -349,7 +349,7 @@ Public Class PLCNumShow
                     Dim Tem = IO_db._repository.GetListAsync(Of Io_row)(Function(s) s.Addr = AddrValue AndAlso s.Type = "LW", 0, 50, False, Nothing).Result.Item1.OrderBy(Function(s) s.Addr).ToList
                     Select Case SysLanguage
                         Case Language.LanguageEnum.英文
-                            If Tem.Count > 0 Then Tem(0).R_EN = Remarks : Tem(0).E_EN = Explain : IO_db._repository.UpdateAsync(Tem(0), Nothing).Wait() Else IO_db.Add(AddrValue, Bit_Type.LW.ToString, "", Remarks, Explain, "")
+                            If Tem.Count > 0 Then Tem(0).R_EN = Remarks : Tem(0).E_EN = Explain : IO_db._repository.UpdateAsync(Tem(0), Nothing).Wait() Else IO_db.Add(AddrValue, Bit_Type.LW.ToString, "", "", Remarks, Explain)
                         Case Else
                             If Tem.Count > 0 Then Tem(0).R_CN = Remarks : Tem(0).E_CN = Explain : IO_db._repository.UpdateAsync(Tem(0), Nothing).Wait() Else IO_db.Add(AddrValue, Bit_Type.LW.ToString, Remarks, Explain, "", "")
                     End Select
@@ -361,7 +361,7 @@ Public Class PLCNumShow
                     Dim Tem = IO_db._repository.GetListAsync(Of Io_row)(Function(s) s.Addr = AddrValue AndAlso s.Type = "T", 0, 50, False, Nothing).Result.Item1.OrderBy(Function(s) s.Addr).ToList
                     Select Case SysLanguage
                         Case Language.LanguageEnum.英文
-                            If Tem.Count > 0 Then Tem(0).R_EN = Remarks : Tem(0).E_EN = Explain : IO_db._repository.UpdateAsync(Tem(0), Nothing).Wait() Else IO_db.Add(AddrValue, Bit_Type.T.ToString, "", Remarks, Explain, "")
+                            If Tem.Count > 0 Then Tem(0).R_EN = Remarks : Tem(0).E_EN = Explain : IO_db._repository.UpdateAsync(Tem(0), Nothing).Wait() Else IO_db.Add(AddrValue, Bit_Type.T.ToString, "", "", Remarks, Explain)
                         Case Else
                             If Tem.Count > 0 Then Tem(0).R_CN = Remarks : Tem(0).E_CN = Explain : IO_db._repository.UpdateAsync(Tem(0), Nothing).Wait() Else IO_db.Add(AddrValue, Bit_Type.T.ToString, Remarks, Explain, "", "")
                     End Select
@@ -373,7 +373,7 @@ Public Class PLCNumShow
                     Dim Tem = IO_db._repository.GetListAsync(Of Io_row)(Function(s) s.Addr = AddrValue AndAlso s.Type = "CT", 0, 50, False, Nothing).Result.Item1.OrderBy(Function(s) s.Addr).ToList
                     Select Case SysLanguage
                         Case Language.LanguageEnum.英文
-                            If Tem.Count > 0 Then Tem(0).R_EN = Remarks : Tem(0).E_EN = Explain : IO_db._repository.UpdateAsync(Tem(0), Nothing).Wait() Else IO_db.Add(AddrValue, Bit_Type.CT.ToString, "", Remarks, Explain, "")
+                            If Tem.Count > 0 Then Tem(0).R_EN = Remarks : Tem(0).E_EN = Explain : IO_db._repository.UpdateAsync(Tem(0), Nothing).Wait() Else IO_db.Add(AddrValue, Bit_Type.CT.ToString, "", "", Remarks, Explain)
                         Case Else
                             If Tem.Count > 0 Then Tem(0).R_CN = Remarks : Tem(0).E_CN = Explain : IO_db._repository.UpdateAsync(Tem(0), Nothing).Wait() Else IO_db.Add(AddrValue, Bit_Type.CT.ToString, Remarks, Explain, "", "")
                     End Select

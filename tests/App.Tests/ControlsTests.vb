@@ -124,8 +124,8 @@ End Class
 ''' <summary>The controls with the mouse presses the tests make.</summary>
 Public Class TestNumInput
     Inherits PLCNumInput
-    Public Sub Press()
-        OnMouseDown(New MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0))
+    Public Sub Press(Optional Button As MouseButtons = MouseButtons.Left)
+        OnMouseDown(New MouseEventArgs(Button, 1, 5, 5, 0))
     End Sub
 End Class
 Public Class TestButton
@@ -197,6 +197,28 @@ Public Class ControlsTests
                          End Sub)
         Assert.Equal(2.5, PLC.SaveBase.ReadDouble(ResourceService.SaveBase.Max_No + 7 * 8))
         Assert.Equal(2.5, PLC.SaveBase.ReadDouble(ResourceService.SaveBase.Min_No + 7 * 8))
+    End Sub
+
+    <Fact>
+    Public Sub NumInput_RemarkEditedTwiceInEnglish_IsReadBackInEnglish()
+        ControlsRig.Block.Write(ResourceService.SaveBase.Language_No, CByte(1))
+        Try
+            ControlsRig.OnUi(Sub()
+                                 Dim Input = NewInput(1202)
+                                 Using F = ControlsRig.Host(Input)
+                                     For Each Remark In {"Feed", "Feed rate"}
+                                         ControlsRig.WithDialog(Of RemarksEditForm)(Sub(R)
+                                                                                        R.Remarks = Remark : R.Explain = Remark & " of head 1"
+                                                                                        ControlsRig.Find(Of Button)(R, "OKButton").PerformClick()
+                                                                                    End Sub, Sub() Input.Press(MouseButtons.Middle))
+                                     Next
+                                 End Using
+                             End Sub)
+            Assert.Equal("Feed rate", PLC.IO_db.Remarks(Data_Type.DT, 1202))
+            Assert.Equal("Feed rate of head 1", PLC.IO_db.Explain(Data_Type.DT, 1202))
+        Finally
+            ControlsRig.Block.Write(ResourceService.SaveBase.Language_No, CByte(0))
+        End Try
     End Sub
 
     <Fact>
