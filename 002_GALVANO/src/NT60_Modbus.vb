@@ -22,7 +22,7 @@ Public Class NT60_Modbus
         Machine_F
         Machine_R
     End Enum
-    ''' <summary>Bits of the drive's alarm code.</summary>
+    ''' <summary>Bits of the drive's alarm code; a bit not named here shows as its number.</summary>
     Public Enum AlarmCodeBit
         IVE = 0
     End Enum

@@ -75,23 +75,23 @@ Partial Public Class NT60Form
             For N As Integer = 0 To 8
                 Select Case N
                     Case 0
-                        If NT60.Axis(Z).ALM_Code.GetBit(NT60_Modbus.AlarmCodeBit.IVE) Then Err += "" & NT60_Modbus.AlarmCodeBit.IVE.ToString
+                        If NT60.Axis(Z).ALM_Code.GetBit(N) Then Err += "" & CType(N, NT60_Modbus.AlarmCodeBit).ToString
                     Case 1
-                        If NT60.Axis(Z).ALM_Code.GetBit(NT60_Modbus.AlarmCodeBit.IVE) Then Err += "" & NT60_Modbus.AlarmCodeBit.IVE.ToString
+                        If NT60.Axis(Z).ALM_Code.GetBit(N) Then Err += "" & CType(N, NT60_Modbus.AlarmCodeBit).ToString
                     Case 2
-                        If NT60.Axis(Z).ALM_Code.GetBit(NT60_Modbus.AlarmCodeBit.IVE) Then Err += "" & NT60_Modbus.AlarmCodeBit.IVE.ToString
+                        If NT60.Axis(Z).ALM_Code.GetBit(N) Then Err += "" & CType(N, NT60_Modbus.AlarmCodeBit).ToString
                     Case 3
-                        If NT60.Axis(Z).ALM_Code.GetBit(NT60_Modbus.AlarmCodeBit.IVE) Then Err += "" & NT60_Modbus.AlarmCodeBit.IVE.ToString
+                        If NT60.Axis(Z).ALM_Code.GetBit(N) Then Err += "" & CType(N, NT60_Modbus.AlarmCodeBit).ToString
                     Case 4
-                        If NT60.Axis(Z).ALM_Code.GetBit(NT60_Modbus.AlarmCodeBit.IVE) Then Err += "" & NT60_Modbus.AlarmCodeBit.IVE.ToString
+                        If NT60.Axis(Z).ALM_Code.GetBit(N) Then Err += "" & CType(N, NT60_Modbus.AlarmCodeBit).ToString
                     Case 5
-                        If NT60.Axis(Z).ALM_Code.GetBit(NT60_Modbus.AlarmCodeBit.IVE) Then Err += "" & NT60_Modbus.AlarmCodeBit.IVE.ToString
+                        If NT60.Axis(Z).ALM_Code.GetBit(N) Then Err += "" & CType(N, NT60_Modbus.AlarmCodeBit).ToString
                     Case 6
-                        If NT60.Axis(Z).ALM_Code.GetBit(NT60_Modbus.AlarmCodeBit.IVE) Then Err += "" & NT60_Modbus.AlarmCodeBit.IVE.ToString
+                        If NT60.Axis(Z).ALM_Code.GetBit(N) Then Err += "" & CType(N, NT60_Modbus.AlarmCodeBit).ToString
                     Case 7
-                        If NT60.Axis(Z).ALM_Code.GetBit(NT60_Modbus.AlarmCodeBit.IVE) Then Err += "" & NT60_Modbus.AlarmCodeBit.IVE.ToString
+                        If NT60.Axis(Z).ALM_Code.GetBit(N) Then Err += "" & CType(N, NT60_Modbus.AlarmCodeBit).ToString
                     Case 8
-                        If NT60.Axis(Z).ALM_Code.GetBit(NT60_Modbus.AlarmCodeBit.IVE) Then Err += "" & NT60_Modbus.AlarmCodeBit.IVE.ToString
+                        If NT60.Axis(Z).ALM_Code.GetBit(N) Then Err += "" & CType(N, NT60_Modbus.AlarmCodeBit).ToString
                 End Select
             Next
             ' The label text is rebuilt from its heading on every tick, so earlier alarm names do

@@ -279,7 +279,8 @@ Public Module WorkScreenSteps
     ''' <summary>
     ''' NT60's first drive for 景泰 in 手动: a click on 停止 while 回零 homes it from a jog away; 最大速度's
     ''' keypad range and 0, 2000, 500 typed there, each with the box and the drive's MaxVel after it; 保存
-    ''' and the drive's max vel register (&amp;H42-43, pulses); the box for an operator.
+    ''' and the drive's max vel register (&amp;H42-43, pulses); alarm bits 0 and 1 in the alarm label; the
+    ''' box for an operator.
     ''' </summary>
     Sub Drive()
         Dim F = OpenInManual(Of NT60Form)("NT60Button")
@@ -315,6 +316,10 @@ Public Module WorkScreenSteps
         Dim R() As UShort = Nothing
         DataRig.WaitFor(Function() F.NT60.Send_Data(1, Modbus.Command_FUN.读字, &H42, 2, R) AndAlso (CInt(R(0)) << 16 Or R(1)) = 200000)
         StartSteps.Put("saved", CInt(R(0)) << 16 Or R(1))
+        F.NT60.Send_Data(1, Modbus.Command_FUN.写字H6, 1, 3, R)
+        DataRig.WaitFor(Function() F.AlmCode.Text <> F.AlmCode.Headlinet)
+        StartSteps.Put("alarms", F.AlmCode.Text.Substring(F.AlmCode.Headlinet.Length))
+        F.NT60.Send_Data(1, Modbus.Command_FUN.写字H6, 1, 0, R)
         StartSteps.OnUi(Sub() LogIn(_User.操作员))
         StartSteps.Put("operator", Enabled(F, "MaxVel"))
         StartSteps.OnUi(Sub() F.Close())
@@ -481,6 +486,7 @@ Public Class WorkScreenTests
         Assert.Equal("True,False,True", CStr(S.Data("stopped")))
         Assert.Equal("1..1000|100.000,100|1..1000|100.000,100|1..1000|500,500", CStr(S.Data("keyed")))
         Assert.Equal(200000, CInt(S.Data("saved")))
+        Assert.Equal("IVE1", CStr(S.Data("alarms")))
         Assert.Equal("False", CStr(S.Data("operator")))
     End Sub
 
