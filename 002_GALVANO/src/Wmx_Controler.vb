@@ -129,9 +129,10 @@ Partial Public NotInheritable Class Wmx_Controler
             Case 1647, 2590, 17185
                 BestSystemParam = Ecat.SetAxisMode(Axis.NodeInfo.Id, 0, EcApiCLR.EcOperationMode.HM)
                 ErrProcess(ErrModule.Ecat, "set Home Para failed [SetHomeParam]", BestSystemParam)
-                ' Blocks until the master reports axis 0 in HM mode, sleeping 1 ms per round.
-                ' There is no timeout.
-                While Card.EcMasterInfo.Slaves(Axis.NodeInfo.Id).AxisInfo(0).OperationMode <> EcApiCLR.EcOperationMode.HM
+                ' Waits until the master reports axis 0 in HM mode, sleeping 1 ms per round, for
+                ' at most 5 s; then the start below is sent and a refusal is shown as its error.
+                Dim Waited = Stopwatch.StartNew
+                While Card.EcMasterInfo.Slaves(Axis.NodeInfo.Id).AxisInfo(0).OperationMode <> EcApiCLR.EcOperationMode.HM AndAlso Waited.ElapsedMilliseconds < 5000
                     For i = 0 To 1
                         ' The cached master info is refreshed only when one of the first two
                         ' modules is WMXSlave.dll. Otherwise the loop keeps reading the same
