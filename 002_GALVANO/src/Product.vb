@@ -1155,8 +1155,8 @@ Partial Public Class Product
         MyTextBox_4.Width = Me.ID_Length * 12
     End Sub
     ''' <summary>
-    ''' The Delete key deletes only while 删除 is enabled. There is no check against the loaded recipe
-    ''' here. Dis_db and the product log are removed by Id, and DelComplete is
+    ''' The Delete key deletes only while 删除 is enabled, and, as 删除, refuses the loaded recipe.
+    ''' Dis_db and the product log are removed by Id, and DelComplete is
     ''' raised before the log is removed.
     ''' </summary>
     Private Sub PrescriptionDataGridView_KeyDown(sender As Object, e As KeyEventArgs) Handles PrescriptionDataGridView.KeyDown
@@ -1167,6 +1167,10 @@ Partial Public Class Product
                 Try
                     ' `Or` evaluates both sides, and either condition aborts.
                     If e.KeyCode <> Keys.Delete Or Not 删除.Enabled Then Exit Sub
+                    If SelectRow.ProductName = ProductRow.ProductName Then
+                        MessageBox.Show("Please Load Else Model,then Delete This Model !", "警告")
+                        Exit Sub
+                    End If
                     If MsgBox("Delete " & SelectRow.ProductName & " ?", MsgBoxStyle.OkCancel, "Warning") = vbOK Then
                         RaiseEvent DelStart(SelectRow)
                         MessgForm = New MessgForm() With {.str = "Delete Model"}
@@ -1191,6 +1195,10 @@ Partial Public Class Product
             Case Else
                 Try
                     If e.KeyCode <> Keys.Delete Or Not 删除.Enabled Then Exit Sub
+                    If SelectRow.ProductName = ProductRow.ProductName Then
+                        MessageBox.Show("请先加载其它车型,才能删除该车型!", "警告")
+                        Exit Sub
+                    End If
                     If MsgBox("删除 " & SelectRow.ProductName & " 车型,是否继续? ", MsgBoxStyle.OkCancel, "警告") = vbOK Then
                         RaiseEvent DelStart(SelectRow)
                         MessgForm = New MessgForm() With {.str = "删除中..."}

@@ -117,6 +117,12 @@ Public Class ProductTests
             End Sub)
     End Sub
 
+    Private Shared Function PressOK(F As Form) As Boolean
+        Dim B = F.Controls.OfType(Of Button).FirstOrDefault(Function(x) x.DialogResult = DialogResult.OK OrElse x.Text = "OK")
+        If B IsNot Nothing Then B.PerformClick()
+        Return B IsNot Nothing
+    End Function
+
     <Fact>
     Sub The_loaded_product_and_the_first_row_are_not_deleted()
         ProductRig.OnUi(
@@ -125,6 +131,18 @@ Public Class ProductTests
                 Dim A = ProductRig.NewProduct("L" & T, "l" & T.Substring(0, 6), 10)
                 Assert.True(P.Prescription_load(A.Id))
                 P.Del(ProductRig.RowOf(A.ProductName))
+                Assert.Single(PLC.Product_db.Find(A.Id))
+                ' Nor does the Delete key on its row, 删除 enabled as for an engineer in 手动, every message answered OK.
+                Dim Grid = ProductRig.Grid("PrescriptionDataGridView")
+                Grid.Rows(ProductRig.RowOf(A.ProductName)).Selected = True
+                PLC.User = _User.工程师 : PLC.Manual(0) = True
+                Try
+                    PLC.IterateThroughControls(P)
+                    Assert.True(DataRig.Find(Of Button)(P, "删除").Enabled)
+                    Assert.Empty(ProductRig.WithDialogs(Sub() ProductRig.Raise(Grid, "OnKeyDown", New KeyEventArgs(Keys.Delete)), AddressOf PressOK))
+                Finally
+                    PLC.Manual(0) = False
+                End Try
                 Assert.Single(PLC.Product_db.Find(A.Id))
                 Dim First = ProductRig.Grid("PrescriptionDataGridView").Rows(0).Cells(0).Value.ToString
                 P.Del(0)
