@@ -13,6 +13,7 @@ Public Class UserForm
         If Me.DesignMode Then Return
 
         Password.UserNum = User
+        If SysLanguage = LanguageEnum.英文 Then Grade.Items.Clear() : Grade.Items.AddRange("Operator", "Engineer", "administrator")
 
         UserRow = User_db.Find_ID_OrderBy
         UserDataGridView.Rows.Clear()
