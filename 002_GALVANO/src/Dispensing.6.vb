@@ -425,12 +425,12 @@ Partial Public Class Dispensing
                                 ' included. With Tolerance 0.5, a reading of -0.5 passes and 0.6
                                 ' fails. AltimetryD here is the step cast during the scan on an
                                 ' earlier pass, not recast from Temp_Obj.
+                                If AltimetryD.SavePos >= 0 Then
+                                    CCD_Pos_Num = AltimetryD.SavePos
+                                Else
+                                    CCD_Pos_Num = CounterValue(0) - AltimetryD.SavePos - 1
+                                End If
                                 If MesZ >= -AltimetryD.Tolerance AndAlso MesZ <= AltimetryD.Tolerance Then
-                                    If AltimetryD.SavePos >= 0 Then
-                                        CCD_Pos_Num = AltimetryD.SavePos
-                                    Else
-                                        CCD_Pos_Num = CounterValue(0) - AltimetryD.SavePos - 1
-                                    End If
                                     CCD_Pos_List(CCD_Pos_Num).Zp = Altimetry : CCD_Pos_List(CCD_Pos_Num).OK = True
                                     S(2) = False
                                     If H = Continue_Obj.Count Then MyBusy = False Else S(1) = True
@@ -540,8 +540,8 @@ Partial Public Class Dispensing
                                 End Select
                             Case TypeOf Temp_Obj Is DJ_AxisStop
                                 AxisStop = CType(Temp_Obj, DJ_AxisStop)
-                                If AxisExt(AxisWait.Num).All(False) Then
-                                    AxisExt(AxisWait.Num).All(False) = False
+                                If AxisExt(AxisStop.Num).All(False) Then
+                                    AxisExt(AxisStop.Num).All(False) = False
                                 End If
                                 S(2) = False
                                 If H = Continue_Obj.Count Then MyBusy = False Else S(1) = True

@@ -161,9 +161,8 @@ Public Class DispensingRunTests
         Assert.False(DispensingRig.Output(Dis.YOut(0)))
     End Sub
 
-    <Fact>
-    Public Sub Program_not_starting_with_init_ends_with_an_alarm()
-        Dim Dis = DispensingRig.Dis()
+    ''' <summary>Runs Steps as the program (not read from the store) while the scan goes on; the alarm it ends with.</summary>
+    Private Shared Function RunSteps(Dis As Dispensing, ParamArray Steps As Object()) As Dispensing.DJ_ALM
         Dim Done As New ManualResetEventSlim, Alm As Dispensing.DJ_ALM
         Dim OnComplete As Dispensing.RunCompleteEventHandler = Sub(D, A)
                                                                    Alm = A : Done.Set()
@@ -172,7 +171,7 @@ Public Class DispensingRunTests
         Try
             Dis.Obj_UpdateEN = False
             Dis.Continue_Obj.Clear()
-            Dis.Continue_Obj.Add(New Dispensing.DJ_Delay With {.Delay = 1})
+            Dis.Continue_Obj.AddRange(Steps)
             DispensingRig.Scanning(Sub()
                                        Assert.True(Dis.Run(New CCDPosition, True, True))
                                        Assert.True(Done.Wait(10000))
@@ -182,7 +181,27 @@ Public Class DispensingRunTests
             RemoveHandler Dis.RunComplete, OnComplete
             Dis.Obj_UpdateEN = True
         End Try
-        Assert.Equal(Dispensing.DJ_ALM.指令执行错误, Alm)
+        Return Alm
+    End Function
+
+    <Fact>
+    Public Sub Program_not_starting_with_init_ends_with_an_alarm()
+        Assert.Equal(Dispensing.DJ_ALM.指令执行错误, RunSteps(DispensingRig.Dis(), New Dispensing.DJ_Delay With {.Delay = 1}))
+    End Sub
+
+    <Fact>
+    Public Sub A_height_out_of_tolerance_fails_the_slot_its_step_names()
+        Dim Dis = DispensingRig.Dis()
+        Dis.CCD_Pos_List(0).OK = True : Dis.CCD_Pos_List(2).OK = True
+        Dis.Altimetry = 5
+        Try
+            Assert.Equal(Dispensing.DJ_ALM.测高失败, RunSteps(Dis, New Dispensing.DJ_Init With {.Vel = 100},
+                New Dispensing.DJ_Altimetry With {.X = 5, .Y = 5, .Speed = 100, .Tolerance = 0.5, .SavePos = 2}))
+        Finally
+            Dis.Altimetry = 0
+        End Try
+        Assert.False(Dis.CCD_Pos_List(2).OK)
+        Assert.True(Dis.CCD_Pos_List(0).OK)
     End Sub
 
     <Fact>
