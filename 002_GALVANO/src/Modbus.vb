@@ -89,7 +89,9 @@ Public Class Modbus
                 End If
                 Select Case Fun '设置回传字节数组
                     Case Command_FUN.读位
-                        ReDim Ack_Byte(Data + 4)
+                        ' A reply for n coils holds slave, function, byte count, one data byte per
+                        ' eight coils and two CRC bytes, so 8 coils give 6 bytes.
+                        ReDim Ack_Byte((Data + 7) \ 8 + 4)
                     Case Command_FUN.读字
                         ' A reply for n words holds slave, function, byte count, 2n data bytes and
                         ' two CRC bytes, so n=2 gives 9 bytes.

@@ -77,25 +77,56 @@ Public Class SerialModbusTests
         End Using
     End Sub
 
-    <Fact>
-    Public Sub Requests_AreEightByteFramesWithCrc()
-        Dim A = Dev.Port("raw"), B = Dev.Port("raw.dev")
+    ''' <summary>Runs Body with a new pty pair: the port the program opens, and the far end read (and written) by the test.</summary>
+    Private Sub WithPtyPair(Name As String, Body As Action(Of String, FileStream))
+        Dim A = Dev.Port(Name), B = Dev.Port(Name & ".dev")
         Dim S = Process.Start("socat", "pty,raw,echo=0,link=" & A & " pty,raw,echo=0,link=" & B)
         Try
             Assert.True(DataRig.WaitFor(Function() File.Exists(B), 5))
-            Using R As New RS485(A, 1, 0) With {.ReturnDelay = 20}, F As New FileStream(B, FileMode.Open, FileAccess.Read)
-                Assert.True(R.SerialPort_Open())
-                Dim Buf(15) As Byte, n = 0
-                R.Write_Data(1, 4097, 412)
-                R.Read_Data(2, 4096, 0)
-                While n < 16
-                    n += F.Read(Buf, n, 16 - n)
-                End While
-                Assert.Equal(Frame(1, 6, &H10, 1, 1, &H9C).Concat(Frame(2, 3, &H10, 0, 0, 1)), Buf)
+            Using F As New FileStream(B, FileMode.Open, FileAccess.Read, FileShare.ReadWrite)
+                Body(A, F)
             End Using
         Finally
             S.Kill()
         End Try
+    End Sub
+
+    Private Shared Function ReadBytes(F As FileStream, Count As Integer) As Byte()
+        Dim Buf(Count - 1) As Byte, n = 0
+        While n < Count
+            n += F.Read(Buf, n, Count - n)
+        End While
+        Return Buf
+    End Function
+
+    <Fact>
+    Public Sub Requests_AreEightByteFramesWithCrc()
+        WithPtyPair("raw", Sub(A, F)
+                               Using R As New RS485(A, 1, 0) With {.ReturnDelay = 20}
+                                   Assert.True(R.SerialPort_Open())
+                                   R.Write_Data(1, 4097, 412)
+                                   R.Read_Data(2, 4096, 0)
+                                   Assert.Equal(Frame(1, 6, &H10, 1, 1, &H9C).Concat(Frame(2, 3, &H10, 0, 0, 1)), ReadBytes(F, 16))
+                               End Using
+                           End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub SendData_TakesTheOneByteReplyOfEightCoils()
+        WithPtyPair("coils", Sub(A, F)
+                                 Using M As New Modbus With {.PortName = A, .ReturnDelay = 1000}, W As New FileStream(F.Name, FileMode.Open, FileAccess.Write, FileShare.ReadWrite)
+                                     Assert.True(M.SerialPort_Open())
+                                     Dim Slave = Tasks.Task.Run(Sub()
+                                                                    ReadBytes(F, 8)
+                                                                    Dim Ack = Frame(1, 1, 1, &HA5)
+                                                                    W.Write(Ack, 0, Ack.Length) : W.Flush()
+                                                                End Sub)
+                                     Dim R() As UShort = Nothing
+                                     Dim Ok = M.Send_Data(1, Modbus.Command_FUN.读位, 0, 8, R)
+                                     Assert.True(Slave.Wait(5000))
+                                     Assert.True(Ok)
+                                 End Using
+                             End Sub)
     End Sub
 
     <Fact>
