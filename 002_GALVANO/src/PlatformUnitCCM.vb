@@ -40,7 +40,7 @@ Public Class PlatformUnitCCM
         NotBc
     End Enum
 
-    Private ReadOnly MyPR(3, 1) As BaseStructure.XYZPosition
+    Private ReadOnly MyPR(3, 2) As BaseStructure.XYZPosition
     ''' <summary>
     ''' Both accessors throw ArgumentException for a Side or Dir outside its enum range, such as a
     ''' cast integer. The message text comes from LanguageManage.
@@ -613,10 +613,10 @@ Public Class PlatformUnitCCM
                             Pos0.Pos.Z = Pos.Pos.Z + OffsetDisXYZ(3).Z
                             Pos0.Pos.X += -(PR(SideType.SideS, SideDirType.Left).Z + PR(SideType.SideS, SideDirType.Right).Z) / 2 - GapEx(Gap(SideType.SideS, Pos.GapPosNum), Pos0.Pos.A).Y
                             Pos0.Pos.Y += -PR(SideType.SideE, SideDirType.Left).Z - PR(SideType.SideS, SideDirType.Normal).X
-                            ' Computed after the Normal shift on Y. Negating Y2 below flips the
-                            ' Normal Y offset along with the tilt term.
-                            Dim Y2 As Double = TiltCorrect(PR(SideType.SideS, SideDirType.Left), PR(SideType.SideS, SideDirType.Right), Pos0.Pos.Y, AngleOffset3D.Value) + PR(SideType.SideS, SideDirType.Normal).Y
-                            Pos0.Pos.Z += -Y2 - GapEx(Gap(SideType.SideS, Pos.GapPosNum), Pos0.Pos.A).X
+                            ' Computed after the Normal shift on Y. South negates the tilt term only;
+                            ' the Normal Y offset is added as in the other modes.
+                            Dim Y2 As Double = -TiltCorrect(PR(SideType.SideS, SideDirType.Left), PR(SideType.SideS, SideDirType.Right), Pos0.Pos.Y, AngleOffset3D.Value) + PR(SideType.SideS, SideDirType.Normal).Y
+                            Pos0.Pos.Z += Y2 - GapEx(Gap(SideType.SideS, Pos.GapPosNum), Pos0.Pos.A).X
                         Case Else
                             Pos0.Pos.X = Pos.Pos.X
                             Pos0.Pos.Y = Pos.Pos.Y

@@ -28,6 +28,22 @@ Public Class VersionsCcmTests
     End Sub
 
     <Fact>
+    Public Sub A_south_normal_point_takes_its_normal_height_alike_in_every_mode()
+        MotionRig.Start()
+        Dim U As New PlatformUnitCCM(0)
+        U.OffsetDisXYZ(3) = New XYZPosition_Plc(Data_Type.DT, DT_Type.DF, 64000, 3)
+        U.Offset2D_XYZ_L(3) = U.OffsetDisXYZ(3) : U.Offset2D_XYZ_R(3) = U.OffsetDisXYZ(3)
+        U.NeedleOffsetY(3) = New DoubleClass(Data_Type.DT, DT_Type.DF, 64030, 3)
+        U.AngleOffset3D = New DoubleClass(Data_Type.DT, DT_Type.DF, 64040, 3)
+        U(PlatformUnitCCM.SideType.SideS, PlatformUnitCCM.SideDirType.Normal) = New BaseStructure.XYZPosition With {.Y = 0.5}
+        Dim P As New DispensingCCM.DisPos With {.Side = DispensingCCM.DisSideType.SideS_Normal}
+        P.Pos.Z = 2
+        For Each Mode In {PlatformUnitCCM.GetPosType._2D, PlatformUnitCCM.GetPosType.Dis, PlatformUnitCCM.GetPosType.NotBc}
+            Assert.Equal(2.5, U.GetPos(P, Mode).Pos.Z, 6)
+        Next
+    End Sub
+
+    <Fact>
     Public Sub Corner_with_a_radius_ends_on_the_arc_before_the_next_point()
         MotionRig.Start()
         Dim A = Enumerable.Range(3, 5).Select(Function(n) MotionRig.Ready(n)).ToArray()
