@@ -45,10 +45,11 @@ passed=0; failed=0
 for dll in tests/*/bin/Debug/net48/*.Tests.dll; do
   for class in $(test_classes "$(dirname "$dll")/../../.."); do
     # WinForms under Mono and Xvfb now and then loses a window message: a class that fails or
-    # hangs is run again, up to five times.
+    # hangs is run again, up to five times. A process still up 10 s after its stop signal (Mono's
+    # crash handler can hang) is killed.
     for attempt in 1 2 3 4 5; do
       # The output goes to a file: a process the test left behind may hold an inherited pipe open.
-      timeout 120 mono "$runner" "$dll" -class "$class" >"$TMPDIR/attempt.log" 2>&1 </dev/null
+      timeout -k 10 120 mono "$runner" "$dll" -class "$class" >"$TMPDIR/attempt.log" 2>&1 </dev/null
       out=$(cat "$TMPDIR/attempt.log")
       line=$(echo "$out" | grep -E 'Total: [0-9]+' | tail -1)
       if [ -n "$line" ] && echo "$line" | grep -q 'Errors: 0, Failed: 0'; then break; fi
