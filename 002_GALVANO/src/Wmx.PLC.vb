@@ -73,26 +73,7 @@ Partial Public Class NT60Form
 
             Dim Err As String = ""
             For N As Integer = 0 To 8
-                Select Case N
-                    Case 0
-                        If NT60.Axis(Z).ALM_Code.GetBit(N) Then Err += "" & CType(N, NT60_Modbus.AlarmCodeBit).ToString
-                    Case 1
-                        If NT60.Axis(Z).ALM_Code.GetBit(N) Then Err += "" & CType(N, NT60_Modbus.AlarmCodeBit).ToString
-                    Case 2
-                        If NT60.Axis(Z).ALM_Code.GetBit(N) Then Err += "" & CType(N, NT60_Modbus.AlarmCodeBit).ToString
-                    Case 3
-                        If NT60.Axis(Z).ALM_Code.GetBit(N) Then Err += "" & CType(N, NT60_Modbus.AlarmCodeBit).ToString
-                    Case 4
-                        If NT60.Axis(Z).ALM_Code.GetBit(N) Then Err += "" & CType(N, NT60_Modbus.AlarmCodeBit).ToString
-                    Case 5
-                        If NT60.Axis(Z).ALM_Code.GetBit(N) Then Err += "" & CType(N, NT60_Modbus.AlarmCodeBit).ToString
-                    Case 6
-                        If NT60.Axis(Z).ALM_Code.GetBit(N) Then Err += "" & CType(N, NT60_Modbus.AlarmCodeBit).ToString
-                    Case 7
-                        If NT60.Axis(Z).ALM_Code.GetBit(N) Then Err += "" & CType(N, NT60_Modbus.AlarmCodeBit).ToString
-                    Case 8
-                        If NT60.Axis(Z).ALM_Code.GetBit(N) Then Err += "" & CType(N, NT60_Modbus.AlarmCodeBit).ToString
-                End Select
+                If NT60.Axis(Z).ALM_Code.GetBit(N) Then Err += "" & CType(N, NT60_Modbus.AlarmCodeBit).ToString
             Next
             ' The label text is rebuilt from its heading on every tick, so earlier alarm names do
             ' not build up.
