@@ -201,24 +201,21 @@ Public Class ControlsTests
 
     <Fact>
     Public Sub NumInput_RemarkEditedTwiceInEnglish_IsReadBackInEnglish()
-        ControlsRig.Block.Write(ResourceService.SaveBase.Language_No, CByte(1))
-        Try
-            ControlsRig.OnUi(Sub()
-                                 Dim Input = NewInput(1202)
-                                 Using F = ControlsRig.Host(Input)
-                                     For Each Remark In {"Feed", "Feed rate"}
-                                         ControlsRig.WithDialog(Of RemarksEditForm)(Sub(R)
-                                                                                        R.Remarks = Remark : R.Explain = Remark & " of head 1"
-                                                                                        ControlsRig.Find(Of Button)(R, "OKButton").PerformClick()
-                                                                                    End Sub, Sub() Input.Press(MouseButtons.Middle))
-                                     Next
-                                 End Using
-                             End Sub)
-            Assert.Equal("Feed rate", PLC.IO_db.Remarks(Data_Type.DT, 1202))
-            Assert.Equal("Feed rate of head 1", PLC.IO_db.Explain(Data_Type.DT, 1202))
-        Finally
-            ControlsRig.Block.Write(ResourceService.SaveBase.Language_No, CByte(0))
-        End Try
+        DataRig.InEnglish(Sub()
+                              ControlsRig.OnUi(Sub()
+                                                   Dim Input = NewInput(1202)
+                                                   Using F = ControlsRig.Host(Input)
+                                                       For Each Remark In {"Feed", "Feed rate"}
+                                                           ControlsRig.WithDialog(Of RemarksEditForm)(Sub(R)
+                                                                                                          R.Remarks = Remark : R.Explain = Remark & " of head 1"
+                                                                                                          ControlsRig.Find(Of Button)(R, "OKButton").PerformClick()
+                                                                                                      End Sub, Sub() Input.Press(MouseButtons.Middle))
+                                                       Next
+                                                   End Using
+                                               End Sub)
+                              Assert.Equal("Feed rate", PLC.IO_db.Remarks(Data_Type.DT, 1202))
+                              Assert.Equal("Feed rate of head 1", PLC.IO_db.Explain(Data_Type.DT, 1202))
+                          End Sub)
     End Sub
 
     <Fact>

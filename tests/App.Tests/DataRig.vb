@@ -83,6 +83,16 @@ Public Module DataRig
         Return CType(Parent.Controls.Find(Name, True).Single(), C)
     End Function
 
+    ''' <summary>Runs Body with English as the system language (the byte Language reads in the shared block), then Chinese again.</summary>
+    Sub InEnglish(Body As Action)
+        Block().Write(ResourceService.SaveBase.Language_No, CByte(1))
+        Try
+            Body()
+        Finally
+            Block().Write(ResourceService.SaveBase.Language_No, CByte(0))
+        End Try
+    End Sub
+
     ''' <summary>Cell texts of a grid, one string per row, cells joined by "|".</summary>
     Function Texts(Grid As DataGridView) As List(Of String)
         Return Grid.Rows.Cast(Of DataGridViewRow).Select(Function(R) String.Join("|", R.Cells.Cast(Of DataGridViewCell).Select(Function(C) If(C.Value Is Nothing, "", C.Value.ToString)))).ToList

@@ -85,20 +85,17 @@ Public Class DataScreenTests
     Sub In_English_the_user_list_offers_the_grades_it_shows()
         Dim Name = "e" & Guid.NewGuid().ToString("N").Substring(0, 8)
         User_db.Add(New User_row With {.Name = Name, .Password = User_db.QueryStringEncodeCode("1"), .Grade = _User.工程师})
-        DataRig.Block().Write(ResourceService.SaveBase.Language_No, CByte(1))
-        Try
-            Using F = DataRig.Open(New UserForm)
-                Dim Grid = DataRig.Find(Of DataGridView)(F, "UserDataGridView")
-                Dim Row = Grid.Rows.Cast(Of DataGridViewRow).Single(Function(r) CStr(r.Cells(0).Value) = Name)
-                Dim Items = CType(Grid.Columns(2), DataGridViewComboBoxColumn).Items
-                Assert.Contains(Row.Cells(2).Value, Items.Cast(Of Object))
-                Row.Selected = True
-                Row.Cells(2).Value = Items(2)
-                Assert.Equal(_User.管理员, User_db.Find(Name).Single().Grade)
-            End Using
-        Finally
-            DataRig.Block().Write(ResourceService.SaveBase.Language_No, CByte(0))
-        End Try
+        DataRig.InEnglish(Sub()
+                              Using F = DataRig.Open(New UserForm)
+                                  Dim Grid = DataRig.Find(Of DataGridView)(F, "UserDataGridView")
+                                  Dim Row = Grid.Rows.Cast(Of DataGridViewRow).Single(Function(r) CStr(r.Cells(0).Value) = Name)
+                                  Dim Items = CType(Grid.Columns(2), DataGridViewComboBoxColumn).Items
+                                  Assert.Contains(Row.Cells(2).Value, Items.Cast(Of Object))
+                                  Row.Selected = True
+                                  Row.Cells(2).Value = Items(2)
+                                  Assert.Equal(_User.管理员, User_db.Find(Name).Single().Grade)
+                              End Using
+                          End Sub)
     End Sub
 
     <Fact>
